@@ -204,6 +204,22 @@ namespace WAVEEXCONTROLLib {
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(-552)]
     public extern virtual void AboutBox();
+    [DispId(1)]
+    public extern virtual int PlayBufferLength { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(1)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(1)] [param: In] set; }
+    [DispId(2)]
+    public extern virtual int RecordBufferLength { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(2)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(2)] [param: In] set; }
+    [DispId(3)]
+    public extern virtual string RecordFormatName { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(3)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(3)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
+    [DispId(4)]
+    public extern virtual string RecordFormatID { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(4)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(4)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
+    [DispId(5)]
+    public extern virtual string WaveOutDevice { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(5)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(5)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
+    [DispId(6)]
+    public extern virtual string WaveInDevice { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(6)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(6)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
+    [DispId(7)]
+    public extern virtual int WaveOutNumDevs { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(7)] get; }
+    [DispId(8)]
+    public extern virtual int WaveInNumDevs { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(8)] get; }
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(9)]
     [return: MarshalAs(UnmanagedType.BStr)]
@@ -228,6 +244,30 @@ namespace WAVEEXCONTROLLib {
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(12)]
     public extern virtual bool Play([In] [Optional] [DefaultParameterValue("")] [MarshalAs(UnmanagedType.BStr)] string OpenFileName);
+    [DispId(15)]
+    public extern virtual IWaveFormat PlaybackFormat { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(15)] [return: MarshalAs(UnmanagedType.Interface)] get; }
+    [DispId(16)]
+    public extern virtual IWaveFormat RecordFormat { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(16)] [return: MarshalAs(UnmanagedType.Interface)] get; }
+    [DispId(17)]
+    public extern virtual bool ReserveProp3 { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(17)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(17)] [param: In] set; }
+    [DispId(18)]
+    public extern virtual bool PlayPaused { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(18)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(18)] [param: In] set; }
+    [DispId(19)]
+    public extern virtual bool RecordPaused { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(19)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(19)] [param: In] set; }
+    [DispId(20)]
+    public extern virtual int PlayVolume { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(20)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(20)] [param: In] set; }
+    [DispId(21)]
+    public extern virtual object WaveInBuffer { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(21)] [return: MarshalAs(UnmanagedType.Struct)] get; }
+    [DispId(23)]
+    public extern virtual int WaveInDeviceID { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(23)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(23)] [param: In] set; }
+    [DispId(24)]
+    public extern virtual int WaveOutDeviceID { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(24)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(24)] [param: In] set; }
+    [DispId(25)]
+    public extern virtual string AboutUserName { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(25)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(25)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
+    [DispId(26)]
+    public extern virtual string AboutLicenseKey { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(26)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(26)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
+    [DispId(27)]
+    public extern virtual string AboutLicenseType { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(27)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(27)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
     /// <summary>
     /// UnmanagedType.Struct marshals the object as a VARIANT, so BufferData crosses as a variant
     /// rather than a typed array.
@@ -238,14 +278,38 @@ namespace WAVEEXCONTROLLib {
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(29)]
     public extern virtual bool ConvertFile([MarshalAs(UnmanagedType.BStr)] [In] string InputFileName, [MarshalAs(UnmanagedType.BStr)] [In] string OutputFileName);
+    [DispId(30)]
+    public extern virtual int RecordTimeOut { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(30)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(30)] [param: In] set; }
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(31)]
     [TypeLibFunc(TypeLibFuncFlags.FHidden)]
     public extern virtual void SetReDirect([In] int Receiver, [In] int pCBFun);
+    [DispId(32)]
+    public extern virtual object ControlInterface { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(32)] [return: MarshalAs(UnmanagedType.Struct)] get; }
+    [DispId(33)]
+    public extern virtual int PlayTotalSamples { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(33)] get; }
+    [DispId(34)]
+    public extern virtual int PlayPosition { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(34)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(34)] [param: In] set; }
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(35)]
     [TypeLibFunc(TypeLibFuncFlags.FHidden)]
     public extern virtual void SetDestination([In] int Receiver, [In] int pCBFun, ref int phWnd);
+    [DispId(36)]
+    public extern virtual bool IsPlaying { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(36)] get; }
+    [DispId(37)]
+    public extern virtual bool IsRecording { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(37)] get; }
+    [DispId(38)]
+    public extern virtual float Amplification { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(38)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(38)] [param: In] set; }
+    [DispId(39)]
+    public extern virtual int ReserveProp1 { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(39)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(39)] [param: In] set; }
+    [DispId(40)]
+    public extern virtual int ReserveProp2 { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(40)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(40)] [param: In] set; }
+    [DispId(41)]
+    public extern virtual bool SynchronizeEvents { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(41)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(41)] [param: In] set; }
+    [DispId(42)]
+    public extern virtual string ReserveProp4 { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(42)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(42)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
+    [DispId(43)]
+    public extern virtual string PlayFormatID { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(43)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(43)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(44)]
     public extern virtual void ConvertStreamStart();
@@ -265,6 +329,19 @@ namespace WAVEEXCONTROLLib {
     [MethodImpl(MethodImplOptions.InternalCall)]
     [DispId(48)]
     public extern virtual void CombineWaveFiles([MarshalAs(UnmanagedType.BStr)] [In] string OutputFile, [MarshalAs(UnmanagedType.BStr)] [In] string SrcFileList);
+    [DispId(51)]
+    public extern virtual string AboutVersion { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(51)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(51)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
+    [DispId(52)]
+    public extern virtual string PlayFormatName { [MethodImpl(MethodImplOptions.InternalCall)] [DispId(52)] [return: MarshalAs(UnmanagedType.BStr)] get; [MethodImpl(MethodImplOptions.InternalCall)] [DispId(52)] [param: MarshalAs(UnmanagedType.BStr), In] set; }
+    public virtual extern event _IWaveExCtrlEvents_OnPlayDoneEventHandler OnPlayDone;
+    public virtual extern event _IWaveExCtrlEvents_OnRecordDoneEventHandler OnRecordDone;
+    public virtual extern event _IWaveExCtrlEvents_OnWaveInDataReadyEventHandler OnWaveInDataReady;
+    public virtual extern event _IWaveExCtrlEvents_OnWaveOutRequestDataEventHandler OnWaveOutRequestData;
+    public virtual extern event _IWaveExCtrlEvents_OnDebugEventHandler OnDebug;
+    public virtual extern event _IWaveExCtrlEvents_OnRecordTimeOutEventHandler OnRecordTimeOut;
+    public virtual extern event _IWaveExCtrlEvents_OnConvertProgressEventHandler OnConvertProgress;
+    public virtual extern event _IWaveExCtrlEvents_OnPositionChangeEventHandler OnPositionChange;
+    public virtual extern event _IWaveExCtrlEvents_OnConvertStreamEventHandler OnConvertStream;
   }
 
 }

@@ -502,7 +502,7 @@ Public Class cCallSession
         sDialToUserID = ""
         G = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
-        AutOperator = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(G)), ADODB.Recordset)
+        AutOperator = New ADODB.Recordset
 
         SQL = "select * from AutOperatorDetail_Table"
         ' Doubling single quotes keeps the digit string inside the SQL literal.
@@ -571,7 +571,7 @@ Public Class cCallSession
         Dim objCallData As cCallData
         Dim G As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
-        RingGroups = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(G)), ADODB.Recordset)
+        RingGroups = New ADODB.Recordset
 
         SQL = "select Extension, RingGroupName"
         SQL &= " FROM RingGroups_Table"
@@ -1933,7 +1933,7 @@ Public Class cCallSession
         Dim objFriendCallData As cCallData
         Dim G As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
-        Login = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(G)), ADODB.Recordset)
+        Login = New ADODB.Recordset
         SQL = "select * from Login_Table"
         SQL = SQL & " Where Login = '" & Replace(sCallerId, "'", "''") & "'"
         Login.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -2031,7 +2031,7 @@ Public Class cCallSession
 
         Do
             G = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-            ForbiddenCountries = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(G)), ADODB.Recordset)
+            ForbiddenCountries = New ADODB.Recordset
             SQL = "select Prefix from ForbiddenCountries_Table"
             SQL = SQL & " Where Val(Prefix) = '" & Val(i) & "'"
             SQL &= " And CallsAllowed = True"

@@ -238,12 +238,21 @@ Public Class cCallSessionRoute
         ElseIf nIncallType = eIncallType.eUser Then
             nToPeerType = eToPeerType.eLineToUser
             sToPeerName = sIncallto
+            sDialToNo = sIncallto
             Return True
         Else
             ' For a type outside the listed ones, nToPeerType keeps the caller's value and
             ' sToPeerName stays cleared.
             If nIncallType = eIncallType.eGroup Then
                 nToPeerType = eToPeerType.eGroup
+                sToPeerName = sIncallto
+            End If
+            If nIncallType = eIncallType.eQueue Then
+                nToPeerType = eToPeerType.eQueue
+                sToPeerName = sIncallto
+            End If
+            If nIncallType = eIncallType.eAutOperator Then
+                nToPeerType = eToPeerType.eAutOperator
                 sToPeerName = sIncallto
             End If
             If nIncallType = eIncallType.eConference Then

@@ -30,8 +30,8 @@ Public Class cGatewayConfig
         nCount = frmGatewayConfig.cmbConnectToUser.Items.Count - 1
 
         If nCount = -1 Then
-            m = strCaptionTexts.Item(1521)
-            MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts.Item(505))
+            m = strCaptionTexts(1521)
+            MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(505))
             frmGatewayMain.Visible = False
             frmGatewayList.Visible = True
             frmAddEditGateway.Visible = False
@@ -73,7 +73,7 @@ Public Class cGatewayConfig
 
             nLineID = 0
 
-            ExtLine = Activator.CreateInstance(Type.GetTypeFromCLSID(clsidRecordset))
+            ExtLine = New ADODB.Recordset
             SQL = "select * from ExtLine_Table"
             ' Cdbl makes the sort numeric rather than textual, so MoveLast lands on the highest
             ' ID. For example, 999 sorts before 1000.
@@ -97,7 +97,7 @@ Public Class cGatewayConfig
 
     Public Sub ReadLogins()
         Dim clsidRecordset = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        Login = Activator.CreateInstance(Type.GetTypeFromCLSID(clsidRecordset))
+        Login = New ADODB.Recordset
         ' Entries are appended without clearing the combo, so this should run once per form load.
         SQL = "select * from Login_Table"
         SQL = SQL & " Order By Login"
@@ -114,7 +114,7 @@ Public Class cGatewayConfig
 
     Public Sub ReadRingGroups()
         Dim clsidRecordset = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        RingGroups = Activator.CreateInstance(Type.GetTypeFromCLSID(clsidRecordset))
+        RingGroups = New ADODB.Recordset
         SQL = "select RingGroupName from RingGroups_Table"
         ' Group By returns each ring group name only once, even when several rows share it.
         SQL = SQL & " Group By RingGroupName"
@@ -134,7 +134,7 @@ Public Class cGatewayConfig
         ' Cleared first, so repeated calls do not duplicate entries.
         frmGatewayConfig.cmbAutOperator.Items.Clear()
         Dim clsidRecordset = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        AutOperator = Activator.CreateInstance(Type.GetTypeFromCLSID(clsidRecordset))
+        AutOperator = New ADODB.Recordset
         SQL = "select AutOperatorName from AutOperator_Table"
         AutOperator.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -151,7 +151,7 @@ Public Class cGatewayConfig
         ' Cleared first, so repeated calls do not duplicate entries.
         frmGatewayConfig.cmbQueue.Items.Clear()
         Dim clsidRecordset = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        Queue = Activator.CreateInstance(Type.GetTypeFromCLSID(clsidRecordset))
+        Queue = New ADODB.Recordset
         SQL = "select QueueName from Queue_Table"
         Queue.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
@@ -239,37 +239,37 @@ Public Class cGatewayConfig
             ' Checks run in field order. The first empty field gets focus and False is returned
             ' before any database access.
             If .txtGatewayID.Text.Length = 0 Then
-                m = strCaptionTexts.Item(1465)
+                m = strCaptionTexts(1465)
                 MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 .txtGatewayID.Focus()
                 Return False
             End If
             If .txtGatewayName.Text.Length = 0 Then
-                m = strCaptionTexts.Item(1466)
+                m = strCaptionTexts(1466)
                 MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 .txtGatewayName.Focus()
                 Return False
             End If
             If .txtAuthUser.Text.Length = 0 Then
-                m = strCaptionTexts.Item(1467)
+                m = strCaptionTexts(1467)
                 MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 .txtAuthUser.Focus()
                 Return False
             End If
             If .txtPassword.Text.Length = 0 Then
-                m = strCaptionTexts.Item(1468)
+                m = strCaptionTexts(1468)
                 MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 .txtPassword.Focus()
                 Return False
             End If
             If .txtGatewayIP.Text.Length = 0 Then
-                m = strCaptionTexts.Item(1469)
+                m = strCaptionTexts(1469)
                 MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 .txtGatewayIP.Focus()
                 Return False
             End If
             If .ListBoxEnableCodec.Items.Count = 0 Then
-                m = strCaptionTexts.Item(1470)
+                m = strCaptionTexts(1470)
                 MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 .txtGatewayIP.Focus()
                 Return False
@@ -292,7 +292,7 @@ Public Class cGatewayConfig
             'Check field
             If .RadioConnectToUser.Checked = True Then
                 If .cmbConnectToUser.SelectedIndex = -1 Then
-                    m = strCaptionTexts.Item(985)
+                    m = strCaptionTexts(985)
                     MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     .cmbConnectToUser.DroppedDown = True
                     Return False
@@ -300,7 +300,7 @@ Public Class cGatewayConfig
             End If
             If .RadioPutInQueue.Checked = True Then
                 If .cmbQueue.SelectedIndex = -1 Then
-                    m = strCaptionTexts.Item(986)
+                    m = strCaptionTexts(986)
                     MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     .cmbQueue.DroppedDown = True
                     Return False
@@ -309,7 +309,7 @@ Public Class cGatewayConfig
         End With
 
         Dim clsidRecordset = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        ExtLine = Activator.CreateInstance(Type.GetTypeFromCLSID(clsidRecordset))
+        ExtLine = New ADODB.Recordset
 
         SQL = "select * from ExtLine_Table"
         ' Val yields 0 for non-numeric text, so such an ID matches no row and is treated as new.
@@ -321,12 +321,12 @@ Public Class cGatewayConfig
             ' No matching row means insert, after a yes to the add prompt. A match means
             ' overwrite, after a yes to the overwrite prompt. Answering No returns False.
             If ExtLine.EOF = True Then
-                m = strCaptionTexts.Item(1451)
-                jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts.Item(505))
+                m = strCaptionTexts(1451)
+                jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
                 If jn = vbYes Then SaveNewLine = False Else Return False
             Else
-                m = strCaptionTexts.Item(1452)
-                jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts.Item(505))
+                m = strCaptionTexts(1452)
+                jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
                 If jn = vbYes Then SaveNewLine = True Else Return False
             End If
 
@@ -336,7 +336,7 @@ Public Class cGatewayConfig
                     ' next block updates the existing row.
                     If SaveNewLine = False Then
                         Dim guid1 = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-                        ExtLine = Activator.CreateInstance(Type.GetTypeFromCLSID(guid1))
+                        ExtLine = New ADODB.Recordset
                         SQL = "select * from ExtLine_Table"
 
                         ExtLine.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -353,21 +353,21 @@ Public Class cGatewayConfig
                         ' stored rows.
                         frmGatewayList.ReadGateways()
 
-                        m = strCaptionTexts.Item(1512)
-                        MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts.Item(509))
+                        m = strCaptionTexts(1512)
+                        MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(509))
 
                         Return True
                     End If
                 Catch ex As Exception
-                    m = strCaptionTexts.Item(1509)
-                    MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts.Item(505))
+                    m = strCaptionTexts(1509)
+                    MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(505))
                     Return False
                 End Try
 
                 Try
                     If SaveNewLine = True Then
                         Dim guid1 = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-                        ExtLine = Activator.CreateInstance(Type.GetTypeFromCLSID(guid1))
+                        ExtLine = New ADODB.Recordset
                         SQL = "select * from ExtLine_Table"
                         SQL = SQL & " Where Cdbl(LineID) = '" & Val(frmAddEditGateway.txtGatewayID.Text) & "'"
 
@@ -381,14 +381,14 @@ Public Class cGatewayConfig
 
                         frmGatewayList.ReadGateways()
 
-                        m = strCaptionTexts.Item(1511)
-                        MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts.Item(509))
+                        m = strCaptionTexts(1511)
+                        MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(509))
 
                         Return True
                     End If
                 Catch ex As Exception
-                    m = strCaptionTexts.Item(1510)
-                    MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts.Item(505))
+                    m = strCaptionTexts(1510)
+                    MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(505))
                     Return False
                 End Try
 
@@ -464,11 +464,11 @@ Public Class cGatewayConfig
         With frmAddEditGateway
             Try
                 ' The prompt shows the name from the text box, but the row is found by nGatewayID.
-                m = strCaptionTexts.Item(1453) & " " & .txtGatewayName.Text
-                jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts.Item(505))
+                m = strCaptionTexts(1453) & " " & .txtGatewayName.Text
+                jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
                 If jn = vbYes Then
                     Dim clsidRecordset = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-                    ExtLine = Activator.CreateInstance(Type.GetTypeFromCLSID(clsidRecordset))
+                    ExtLine = New ADODB.Recordset
                     SQL = "select * from ExtLine_Table"
                     SQL = SQL & " Where Cdbl(LineID) = '" & nGatewayID & "'"
 
@@ -482,8 +482,8 @@ Public Class cGatewayConfig
 
                         frmStart.RemoveLine(nGatewayID, sGatewayName)
 
-                        m = strCaptionTexts.Item(1518)
-                        MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts.Item(509))
+                        m = strCaptionTexts(1518)
+                        MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(509))
 
                         frmGatewayList.ReadGateways()
                         ' After a successful delete, the screen returns to the gateway list.
@@ -492,14 +492,14 @@ Public Class cGatewayConfig
                         frmAddEditGateway.Visible = False
                         frmGatewayConfig.Visible = False
                     Else
-                        m = strCaptionTexts.Item(994)
-                        MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts.Item(505))
+                        m = strCaptionTexts(994)
+                        MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(505))
                     End If
 
                 End If
             Catch ex As Exception
-                m = strCaptionTexts.Item(1520)
-                MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts.Item(505))
+                m = strCaptionTexts(1520)
+                MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(505))
             End Try
         End With
 

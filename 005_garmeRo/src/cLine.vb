@@ -38,7 +38,7 @@ Public Class cLine
         ' Creates the COM class by CLSID and casts it to an ADODB Recordset for the query below.
         Dim monClass As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
-        ExtLine = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(monClass)), Recordset)
+        ExtLine = New ADODB.Recordset
 
         SQL = "select LineID, LineName, DisplayName"
         SQL = SQL & " FROM ExtLine_Table"

@@ -9,7 +9,7 @@ Public Class cServerCOM
     ''' <summary>
     ''' WithEvents is what lets the Handles clauses below bind to this object's events.
     ''' </summary>
-    Private WithEvents m_objServerSIP As VaxTeleSIP
+    Private WithEvents m_objServerSIP As New VaxTeleSIP
 
     Public Sub SetLicenseKey(ByVal sLicenseKey As String)
         m_objServerSIP.SetLicenseKey(sLicenseKey)
@@ -227,21 +227,21 @@ Public Class cServerCOM
 
     '========================================== SIP Event ==================================================
 
-    Public Overridable Sub OnRegisterUser(ByVal sUserLogin As String, ByVal sDomain As String, ByVal nRegId As Integer)
+    Public Overridable Sub OnRegisterUser(ByVal sUserLogin As String, ByVal sDomain As String, ByVal nRegId As Integer) Handles m_objServerSIP.OnRegisterUser
 
     End Sub
 
 
-    Public Overridable Sub OnRegisterUserSuccess(ByVal sUserLogin As String)
+    Public Overridable Sub OnRegisterUserSuccess(ByVal sUserLogin As String) Handles m_objServerSIP.OnRegisterUserSuccess
 
     End Sub
 
 
-    Public Overridable Sub OnLineRegisterFailed(ByVal nLineID As Integer, ByVal nStatusCode As Integer, ByVal sReasonPhrase As String)
+    Public Overridable Sub OnLineRegisterFailed(ByVal nLineID As Integer, ByVal nStatusCode As Integer, ByVal sReasonPhrase As String) Handles m_objServerSIP.OnLineRegisterFailed
 
     End Sub
 
-    Public Overridable Sub OnLineRegisterSuccess(ByVal nLineId As Integer)
+    Public Overridable Sub OnLineRegisterSuccess(ByVal nLineId As Integer) Handles m_objServerSIP.OnLineRegisterSuccess
 
     End Sub
 
@@ -255,81 +255,81 @@ Public Class cServerCOM
 
 
     Public Overridable Sub OnIncomingCallFromUser(ByVal nCallId As Integer, ByVal sUserName As String, ByVal sCallFrom As String, ByVal sCallTo As String, _
-                                  ByVal sFromURI As String, ByVal sToURI As String, ByVal sFromIP As String, ByVal nFromPort As Integer)
+                                  ByVal sFromURI As String, ByVal sToURI As String, ByVal sFromIP As String, ByVal nFromPort As Integer) Handles m_objServerSIP.OnIncomingCallFromUser
 
     End Sub
 
 
     Public Overridable Sub OnIncomingCallAnonymous(ByVal nCallId As Integer, ByVal sCallFrom As String, ByVal sCallTo As String, _
-        ByVal sFromURI As String, ByVal sToURI As String, ByVal sFromIP As String, ByVal nFromPort As Integer)
+        ByVal sFromURI As String, ByVal sToURI As String, ByVal sFromIP As String, ByVal nFromPort As Integer) Handles m_objServerSIP.OnIncomingCallAnonymous
 
 
     End Sub
 
 
-    Public Overridable Sub OnDialCallConnected(ByVal nCallId As Integer)
+    Public Overridable Sub OnDialCallConnected(ByVal nCallId As Integer) Handles m_objServerSIP.OnDialCallConnected
 
     End Sub
 
 
-    Public Overridable Sub OnAcceptIncomingCallConnected(ByVal nCallId As Integer)
+    Public Overridable Sub OnAcceptIncomingCallConnected(ByVal nCallId As Integer) Handles m_objServerSIP.OnAcceptIncomingCallConnected
 
     End Sub
 
 
-    Public Overridable Sub OnDisconnectCall(ByVal nCallId As Integer)
+    Public Overridable Sub OnDisconnectCall(ByVal nCallId As Integer) Handles m_objServerSIP.OnDisconnectCall
 
     End Sub
 
-    Public Overridable Sub OnIncomingCallCancel(ByVal nCallId As Integer)
+    Public Overridable Sub OnIncomingCallCancel(ByVal nCallId As Integer) Handles m_objServerSIP.OnIncomingCallCancel
 
     End Sub
 
-    Public Overridable Sub OnProvisionalResponse(ByVal nCallId As Integer, ByVal nStatusCode As Integer, ByVal sReasonPhrase As String)
+    Public Overridable Sub OnProvisionalResponse(ByVal nCallId As Integer, ByVal nStatusCode As Integer, ByVal sReasonPhrase As String) Handles m_objServerSIP.OnProvisionalResponse
 
     End Sub
 
 
     Public Overridable Sub OnIncomingCallFromLine(ByVal nCallId As Integer, ByVal nLineId As Integer, ByVal sCallFrom As String, ByVal sCallTo As String, _
-                                  ByVal sFromURI As String, ByVal sToURI As String, ByVal sFromIP As String, ByVal nFromPort As Integer)
+                                  ByVal sFromURI As String, ByVal sToURI As String, ByVal sFromIP As String, ByVal nFromPort As Integer) Handles m_objServerSIP.OnIncomingCallFromLine
 
     End Sub
 
 
-    Public Overridable Sub OnDialCallTimeOut(ByVal nCallId As Integer)
+    Public Overridable Sub OnDialCallTimeOut(ByVal nCallId As Integer) Handles m_objServerSIP.OnDialCallTimeOut
 
     End Sub
 
 
-    Public Overridable Sub OnHoldCall(ByVal nCallId As Integer)
+    Public Overridable Sub OnHoldCall(ByVal nCallId As Integer) Handles m_objServerSIP.OnHoldCall
 
     End Sub
 
 
-    Public Overridable Sub OffHoldCall(ByVal nCallId As Integer)
+    Public Overridable Sub OffHoldCall(ByVal nCallId As Integer) Handles m_objServerSIP.OffHoldCall
 
     End Sub
 
 
     Public Overridable Sub OnTransferCallBlind(ByVal nCallId As Integer, ByVal sTransferee As String, ByVal sTransferTo As String, _
-                                ByVal sTransferToURI As String)
+                                ByVal sTransferToURI As String) Handles m_objServerSIP.OnTransferCallBlind
 
     End Sub
 
 
-    Public Overridable Sub OnTransferCallAttend(ByVal nCallId As Integer, ByVal nTransferToCallId As Integer)
+    Public Overridable Sub OnTransferCallAttend(ByVal nCallId As Integer, ByVal nTransferToCallId As Integer) Handles m_objServerSIP.OnTransferCallAttend
 
     End Sub
 
-    Public Overridable Sub OnDigitDetectDTMF(ByVal nSessionId As Integer, ByVal nCallId As Integer, ByVal nDigit As Integer)
+    Public Overridable Sub OnDigitDetectDTMF(ByVal nSessionId As Integer, ByVal nCallId As Integer, ByVal nDigit As Integer) Handles m_objServerSIP.OnDigitDetectDTMF
 
     End Sub
 
-    Public Overridable Sub OnVaxTeleTick(ByVal nTickId As Integer)
+    Public Overridable Sub OnVaxTeleTick(ByVal nTickId As Integer) Handles m_objServerSIP.OnVaxTeleTick
 
     End Sub
 
-    Public Overridable Sub OnPlayWaveToSessionDone(ByVal nPlayWaveId As Integer, ByVal nSessionId As Integer)
+    Public Overridable Sub OnPlayWaveToSessionDone(ByVal nPlayWaveId As Integer, ByVal nSessionId As Integer) Handles m_objServerSIP.OnPlayWaveToSessionDone
 
     End Sub
 

@@ -41,7 +41,7 @@ Public Class cUser
         SetUserRegister(sUserLogin, True)
 
         Dim monClass As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-        Login = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(monClass)), Recordset)
+        Login = New ADODB.Recordset
 
         SQL = "select Login, Nombre, Alias, Codec, RingIncomingCall, Blocked FROM Login_Table"
         ' Single quotes are doubled so that a login containing an apostrophe still forms a valid
@@ -55,7 +55,7 @@ Public Class cUser
         ' login gives 0.
         If Login.EOF = True Then
             Dim monClass2 As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
-            ExtLine = CType(Activator.CreateInstance(Type.GetTypeFromCLSID(monClass2)), Recordset)
+            ExtLine = New ADODB.Recordset
 
             SQL = "select LineID, LineName from ExtLine_Table"
             SQL = SQL & " Where Val(LineID) = '" & Val(sUserLogin) & "'"

@@ -196,7 +196,7 @@ Public Class frmGatewayConfig
         Dim iRsType As Type
         Dim iRsGUID As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
         iRsType = Type.GetTypeFromCLSID(iRsGUID)
-        RingGroups = Activator.CreateInstance(iRsType)
+        RingGroups = New ADODB.Recordset
 
         '****CONSITUIR LA CONSULTA SQL****
         SQL = "select RingGroupName, Extension, Name from RingGroups_Table"
@@ -230,7 +230,7 @@ Public Class frmGatewayConfig
         Dim iRsType As Type
         Dim iRsGUID As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
         iRsType = Type.GetTypeFromCLSID(iRsGUID)
-        AutOperatorDetail = Activator.CreateInstance(iRsType)
+        AutOperatorDetail = New ADODB.Recordset
 
         '****CONSITUIR LA CONSULTA SQL****
         SQL = "select * from AutOperatorDetail_Table"
@@ -262,7 +262,7 @@ Public Class frmGatewayConfig
         Dim iRsType As Type
         Dim iRsGUID As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
         iRsType = Type.GetTypeFromCLSID(iRsGUID)
-        QueueDetail = Activator.CreateInstance(iRsType)
+        QueueDetail = New ADODB.Recordset
 
         '****CONSITUIR LA CONSULTA SQL****
         SQL = "select ID, QueueName, Extension, QueueAgent, Priority from QueueDetail_Table"

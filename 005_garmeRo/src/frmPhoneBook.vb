@@ -195,8 +195,8 @@ Public Class frmPhoneBook
     ''' accountindex, and Groups holding groupid.
     ''' </summary>
     Sub SaveDB()
-        Dim path As String = LocalPath & "\Provisioning\Phonebook\phonebook.xml"
-        Dim gspath As String = LocalPath & "\Provisioning\Phonebook\gs_phonebook.xml"
+        Dim path As String = LocalPath & "\Provisioning\PhoneBook\phonebook.xml"
+        Dim gspath As String = LocalPath & "\Provisioning\PhoneBook\gs_phonebook.xml"
         Dim l_Name As String = ""
         Dim l_Contact As String = ""
         Dim l_PhoneNb As String = ""

@@ -7,7 +7,7 @@ Public Class frmSecurity
     End Sub
 
     Private Sub frmSecurity_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Me.BackColor = mFormColor.mFormBackColor()
+        Me.BackColor = mFormColor.mFormBackColor
         Me.GroupBox1.Text = (mLanguage.strCaptionTexts(659))
         Me.btnEditCountries.Text = (mLanguage.strCaptionTexts(507))
 

@@ -1,0 +1,104 @@
+Imports System.Reflection
+Imports System.Threading
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Runs the program's code as the program runs it: on one Windows Forms thread with a message
+''' loop (the default form instances and the SIP engine's events belong to that thread), in a
+''' scratch copy of the folder beside garmeRo.exe. Message boxes are answered and recorded here.
+''' </summary>
+Public NotInheritable Class UI
+    Public Shared ReadOnly Home As String = Path.Combine(Path.GetTempPath(), "garmeRo-tests")
+    ''' <summary>Texts of the message boxes the harness closed, oldest first.</summary>
+    Public Shared ReadOnly Messages As New List(Of String)
+    ''' <summary>The button the harness presses in the next message boxes.</summary>
+    Public Shared Answer As DialogResult = DialogResult.OK
+    Private Shared Marshal As Control
+
+    Private Shared Sub Start()
+        Dim bin As String = Path.GetDirectoryName(GetType(frmStart).Assembly.Location)
+        If Directory.Exists(Home) Then Directory.Delete(Home, True)
+        For Each f In Directory.GetFiles(bin, "*", SearchOption.AllDirectories)
+            Dim rel As String = f.Substring(bin.Length + 1)
+            If rel.EndsWith(".pck") OrElse rel.StartsWith("SystemMsg") OrElse rel.StartsWith("Templates") OrElse rel = "modell.txt" Then
+                If rel = "pbx.pck" Then Continue For
+                Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(Home, rel)))
+                File.Copy(f, Path.Combine(Home, rel))
+            End If
+        Next
+        Environment.CurrentDirectory = Home
+        Dim started As New ManualResetEvent(False)
+        Dim t As New Thread(Sub()
+                                Marshal = New Control()
+                                Marshal.CreateControl()
+                                Dim closer As New Windows.Forms.Timer With {.Interval = 50}
+                                AddHandler closer.Tick, AddressOf CloseMessageBoxes
+                                closer.Start()
+                                started.Set()
+                                Application.Run()
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        started.WaitOne()
+        Run(Sub()
+                mMain.LocalPath = Home
+                mMain.PhoneBookDBFileNamePath = Home & "\Provisioning\PhoneBook\PhoneBook.pck"
+            End Sub)
+    End Sub
+
+    Private Shared Sub CloseMessageBoxes(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                SyncLock Messages
+                    Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                End SyncLock
+                f.DialogResult = Answer
+            End If
+        Next
+    End Sub
+
+    ''' <summary>Runs the action on the program's thread and passes its exception on.</summary>
+    Public Shared Sub Run(action As Action)
+        Run(Function()
+                action()
+                Return True
+            End Function)
+    End Sub
+
+    Public Shared Function Run(Of T)(f As Func(Of T)) As T
+        SyncLock Messages
+            If Marshal Is Nothing Then Start()
+        End SyncLock
+        Dim result As T
+        Dim failure As Exception = Nothing
+        Marshal.Invoke(New Action(Sub()
+                                      Try
+                                          result = f()
+                                      Catch ex As Exception
+                                          failure = ex
+                                      End Try
+                                  End Sub))
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        Return result
+    End Function
+
+    ''' <summary>Waits until the condition, checked on the program's thread, holds.</summary>
+    Public Shared Sub WaitFor(condition As Func(Of Boolean), Optional seconds As Integer = 10)
+        Dim until As Date = Now.AddSeconds(seconds)
+        Do Until Run(condition)
+            If Now > until Then Throw New TimeoutException("condition not met in " & seconds & " s")
+            Thread.Sleep(50)
+        Loop
+    End Sub
+
+    ''' <summary>Forgets the message boxes seen so far and returns them.</summary>
+    Public Shared Function TakeMessages() As List(Of String)
+        SyncLock Messages
+            Dim seen As New List(Of String)(Messages)
+            Messages.Clear()
+            Return seen
+        End SyncLock
+    End Function
+End Class

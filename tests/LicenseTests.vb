@@ -1,0 +1,41 @@
+''' <summary>
+''' The rules the licence check rests on, without a valid key: the key file's values are kept
+''' encrypted, and a key file whose stored dates do not fit is refused.
+''' </summary>
+Public Class LicenseTests
+
+    <Fact>
+    Public Sub EncryptedTextDecryptsBackAndPlainTextPassesThrough()
+        Dim secret As String = mLicense.Encrypt("25")
+        Assert.NotEqual("25", secret)
+        Assert.NotEqual(secret, mLicense.Encrypt("25"))
+        Assert.Equal("25", mLicense.Decrypt(secret))
+        Assert.Equal("not encrypted", mLicense.Decrypt("not encrypted"))
+    End Sub
+
+    <Fact>
+    Public Sub TrialCheckRefusesKeyFileWhoseDatesDoNotFit()
+        UI.Run(Sub()
+                   Dim db As String = UI.Home & "\pbx.pck"
+                   If Not File.Exists(db) Then File.WriteAllText(db, "")
+                   Dim keyFile As String = Path.Combine(UI.Home, "dates.txt")
+                   Dim lines(17) As String
+                   For i = 0 To 17
+                       lines(i) = "x"
+                   Next
+                   lines(17) = mLicense.Encrypt(FormatDateTime(Now, DateFormat.ShortDate))
+                   mMain.aktKeyFile = keyFile
+                   Dim check As New cLicenseRegister
+                   ' Activation date other than the day pbx.pck was made.
+                   lines(14) = mLicense.Encrypt(FormatDateTime(Now.AddDays(-40), DateFormat.ShortDate))
+                   File.WriteAllLines(keyFile, lines)
+                   Assert.False(check.CheckTrialLicenseRegister(Nothing))
+                   ' The right activation date, but a last run in the future: the clock went back.
+                   lines(14) = mLicense.Encrypt(FormatDateTime(File.GetCreationTime(db), DateFormat.ShortDate))
+                   lines(17) = mLicense.Encrypt(FormatDateTime(Now.AddDays(3), DateFormat.ShortDate))
+                   File.WriteAllLines(keyFile, lines)
+                   Assert.False(check.CheckTrialLicenseRegister(Nothing))
+                   File.Delete(keyFile)
+               End Sub)
+    End Sub
+End Class
