@@ -9,12 +9,22 @@ Imports System.Threading
 ''' scratch copy of the folder beside garmeRo.exe. Message boxes are answered and recorded here.
 ''' </summary>
 Public NotInheritable Class UI
-    Public Shared ReadOnly Home As String = Path.Combine(Path.GetTempPath(), "garmeRo-tests")
+    Public Shared ReadOnly Home As String = Path.Combine(Path.GetTempPath(), "garmeRo-tests-" & Process.GetCurrentProcess().Id)
     ''' <summary>Texts of the message boxes the harness closed, oldest first.</summary>
     Public Shared ReadOnly Messages As New List(Of String)
     ''' <summary>The button the harness presses in the next message boxes.</summary>
     Public Shared Answer As DialogResult = DialogResult.OK
+    ''' <summary>What to do when a modal form of that name comes up (used once).</summary>
+    Public Shared ReadOnly Dialogs As New Dictionary(Of String, Action(Of Form))
+    Private Shared ProgramStarted As Boolean
     Private Shared Marshal As Control
+
+    ''' <summary>The program's default form instances (frmStart etc.); use them inside Run.</summary>
+    Friend Shared ReadOnly Property Forms As garmeRo.My.MyProject.MyForms
+        Get
+            Return garmeRo.My.MyProject.Forms
+        End Get
+    End Property
 
     Private Shared Sub Start()
         Dim bin As String = Path.GetDirectoryName(GetType(frmStart).Assembly.Location)
@@ -55,6 +65,11 @@ Public NotInheritable Class UI
                     Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 End SyncLock
                 f.DialogResult = Answer
+            ElseIf f.Visible AndAlso Dialogs.ContainsKey(f.Name) Then
+                Dim act As Action(Of Form) = Dialogs(f.Name)
+                Dialogs.Remove(f.Name)
+                ' Later, from the message loop: a message box the action opens needs this timer.
+                Marshal.BeginInvoke(act, f)
             End If
         Next
     End Sub
@@ -92,6 +107,28 @@ Public NotInheritable Class UI
             Thread.Sleep(50)
         Loop
     End Sub
+
+    ''' <summary>
+    ''' Starts garmeRo as its start does, behind the licence: a key file that fails the check,
+    ''' the first run's language choice (English), and the settings that an empty listen IP opens,
+    ''' closed unchanged. Once per test run; returns the messages shown on the way.
+    ''' </summary>
+    Public Shared Function StartProgram() As List(Of String)
+        If ProgramStarted Then Return New List(Of String)
+        ProgramStarted = True
+        Run(Sub()
+                File.WriteAllLines(Path.Combine(Home, "test.key"), Enumerable.Repeat("not a key", 18))
+                Dialogs("frmChooseLanguage") = Sub(f)
+                                                   Answer = DialogResult.Yes
+                                                   Forms.frmChooseLanguage.cmbLanguage.SelectedIndex = 0
+                                                   Forms.frmChooseLanguage.cmdOk.PerformClick()
+                                                   Answer = DialogResult.OK
+                                               End Sub
+                Dialogs("frmMainForm") = Sub(f) f.Close()
+                Forms.frmStart.Show()
+            End Sub)
+        Return TakeMessages()
+    End Function
 
     ''' <summary>Forgets the message boxes seen so far and returns them.</summary>
     Public Shared Function TakeMessages() As List(Of String)

@@ -57,7 +57,7 @@ Public Class frmChooseLanguage
         End If
     End Sub
 
-    Private Sub cmbLanguage_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLanguage.TextChanged
+    Private Sub cmbLanguage_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLanguage.TextChanged, cmbLanguage.SelectedIndexChanged
         ' The choice is applied at once, before OK confirms it; answering No keeps it applied.
         AktLang = cmbLanguage.SelectedItem
         Call ChangeLanguage(AktLang)

@@ -473,7 +473,7 @@ Public Class frmStart
     ''' language. Only a differing value writes the Language field of the DNu = 1 row and calls
     ''' ChangeLanguage.
     ''' </summary>
-    Private Sub cmbLanguage_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbLanguage.TextChanged
+    Private Sub cmbLanguage_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbLanguage.TextChanged, cmbLanguage.SelectedIndexChanged
         AktLang = cmbLanguage.Text
         If bezLanguage.Text <> cmbLanguage.Text Then
             bezLanguage.Text = AktLang
