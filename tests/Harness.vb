@@ -16,6 +16,8 @@ Public NotInheritable Class UI
     Public Shared Answer As DialogResult = DialogResult.OK
     ''' <summary>What to do when a modal form of that name comes up (used once).</summary>
     Public Shared ReadOnly Dialogs As New Dictionary(Of String, Action(Of Form))
+    ''' <summary>The messages StartProgram saw, for tests that run after another one started it.</summary>
+    Public Shared ReadOnly StartMessages As New List(Of String)
     Private Shared ProgramStarted As Boolean
     Private Shared Marshal As Control
 
@@ -127,7 +129,8 @@ Public NotInheritable Class UI
                 Dialogs("frmMainForm") = Sub(f) f.Close()
                 Forms.frmStart.Show()
             End Sub)
-        Return TakeMessages()
+        StartMessages.AddRange(TakeMessages())
+        Return New List(Of String)(StartMessages)
     End Function
 
     ''' <summary>Forgets the message boxes seen so far and returns them.</summary>
