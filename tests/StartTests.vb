@@ -30,9 +30,7 @@ Public Class StartTests
                                         Dim counts = Db.SeedCounts()
                                         Dim info = UI.Forms.frmInfo
                                         AddHandler info.bezInfo.TextChanged, Sub() If info.Visible Then steps.Add(info.bezInfo.Text)
-                                        info.Show()
-                                        CheckgarmeRoDB()
-                                        info.Close()
+                                        Db.CheckAsStart()
                                         Db.ReopenAsStart()
                                         Assert.Equal(counts, Db.SeedCounts())
                                     End Sub)
@@ -90,9 +88,7 @@ Public Class StartTests
                                                                                 d.cmdOk.PerformClick()
                                                                                 UI.Answer = DialogResult.OK
                                                                             End Sub
-                                         UI.Forms.frmInfo.Show()
-                                         CheckgarmeRoDB()
-                                         UI.Forms.frmInfo.Close()
+                                         Db.CheckAsStart()
                                          Assert.True(File.Exists(Path.Combine(UI.Home, "pbx.pck")))
                                          Db.ReopenAsStart()
                                          Dim cat As New ADOX.Catalog
@@ -137,9 +133,7 @@ Public Class StartTests
                                         rs.Update()
                                         oConn.Execute("ALTER TABLE Login_Table DROP COLUMN EMail")
                                         oConn.Execute("DROP TABLE SipServer_Table")
-                                        UI.Forms.frmInfo.Show()
-                                        CheckgarmeRoDB()
-                                        UI.Forms.frmInfo.Close()
+                                        Db.CheckAsStart()
                                         Db.ReopenAsStart()
                                         Assert.Equal("Anna", Db.Value("select * from Login_Table Where Login = '100'", "Nombre"))
                                         Assert.True(IsDBNull(Db.Value("select * from Login_Table Where Login = '100'", "EMail")))
@@ -203,6 +197,14 @@ Friend Module Db
         Return {Count("select * from Admin_Table"), Count("select * from AntiHacking_Table"), Count("select * from SipServer_Table"),
                 Count("select * from TelModell_Table"), Count("select * from WeekDays_Table")}
     End Function
+
+    ''' <summary>The database check as frmStart_Load runs it, with the key file it found.</summary>
+    Sub CheckAsStart()
+        aktKeyFile = Directory.GetFiles(LocalPath, "*.key")(0)
+        UI.Forms.frmInfo.Show()
+        CheckgarmeRoDB()
+        UI.Forms.frmInfo.Close()
+    End Sub
 
     ''' <summary>Opens oConn and LangConn as frmStart_Load does after the database check.</summary>
     Sub ReopenAsStart()
