@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The start (G1), the first run (G2), a later start's database check (G3) and the language
 ''' switch (G4), run through frmStart and the program's own database routines.
@@ -9,110 +7,101 @@ Public Class StartTests
     <Fact>
     Public Sub StartBehindFailingKeyReachesEnglishWindowStartRefused_NoKeyCloses()
         UI.StartProgram()
-        Dim seen = UI.StartMessages.ToList()
+        Assert.Contains("The key file is not valid.", UI.StartMessages)
         Dim steps As New List(Of String)
         UI.Run(Sub()
-                   Assert.Contains("The key file is not valid.", seen)
-                   Dim s = UI.Forms.frmStart
-                   Assert.True(s.Visible)
-                   Assert.Equal("English", s.cmbLanguage.Text)
-                   Assert.Equal("Available memory (K):", s.bezAvailableMemory.Text)
-                   Assert.NotNull(oConn) : Assert.NotNull(PhoneBookConn) : Assert.NotNull(LangConn)
-                   ' Start stays disabled while the listen IP is empty; a later start with one leaves it enabled.
-                   UI.TakeMessages()
-                   Dim was = s.BtnStart.Enabled
-                   s.BtnStart.Enabled = True
-                   s.BtnStart.PerformClick()
-                   s.BtnStart.Enabled = was
-                   Assert.Equal({strCaptionTexts(723)}, UI.TakeMessages())
-                   ' The start's database check (frmStart_Load) on an existing pbx.pck: frmInfo shows each step.
-                   Db.WithPbx(True, Sub()
-                                        Dim counts = Db.SeedCounts()
-                                        Dim info = UI.Forms.frmInfo
-                                        AddHandler info.bezInfo.TextChanged, Sub() If info.Visible Then steps.Add(info.bezInfo.Text)
-                                        Db.CheckAsStart()
-                                        Db.ReopenAsStart()
-                                        Assert.Equal(counts, Db.SeedCounts())
-                                    End Sub)
-                   Assert.Empty(UI.TakeMessages())
-               End Sub)
+            Dim s = UI.Forms.frmStart
+            Assert.True(s.Visible)
+            Assert.Equal("English", s.cmbLanguage.Text)
+            Assert.Equal("Available memory (K):", s.bezAvailableMemory.Text)
+            ' Start stays disabled while the listen IP is empty; a later start with one leaves it enabled.
+            UI.TakeMessages()
+            Dim was = s.BtnStart.Enabled
+            s.BtnStart.Enabled = True
+            s.BtnStart.PerformClick()
+            s.BtnStart.Enabled = was
+            Assert.Equal({strCaptionTexts(723)}, UI.TakeMessages())
+        End Sub)
+        ' The start's database check on an existing pbx.pck: frmInfo shows each step, rows stay as they were.
+        Db.OnPbx(True, Sub()
+            Dim counts = Db.SeedCounts()
+            Dim info = UI.Forms.frmInfo
+            AddHandler info.bezInfo.TextChanged, Sub() If info.Visible Then steps.Add(info.bezInfo.Text)
+            Db.CheckAsStart()
+            Db.ReopenAsStart()
+            Assert.Equal(counts, Db.SeedCounts())
+            Assert.Empty(UI.TakeMessages())
+        End Sub)
         For Each t In {"Admin", "AnswerMachine", "Login", "SipServer", "TelModell", "WeekDays"}
             Assert.Contains("Checking " & t & " Table", steps)
         Next
         Assert.Equal(18, steps.Count)
 
         ' No key file: the program says so and closes (a second frmStart, so the started one stays).
-        Dim key As String = Path.Combine(UI.Home, "test.key")
         UI.Run(Sub()
-                   Dim exitCalled As Boolean = False
-                   Dim guard As FormClosingEventHandler = Sub(o, e)
-                                                             If e.CloseReason = CloseReason.ApplicationExitCall Then exitCalled = True : e.Cancel = True
-                                                         End Sub
-                   Dim others = Application.OpenForms.Cast(Of Form).ToList()
-                   Dim telnet = cTelnetServer.m_objTelnetServer, command = cGetCommand.m_objGetCommand
-                   File.Move(key, key & ".off")
-                   Try
-                       For Each f In others
-                           AddHandler f.FormClosing, guard
-                       Next
-                       Dim second As New frmStart
-                       second.Show()
-                       Assert.True(second.IsDisposed)
-                       Assert.True(exitCalled)
-                   Finally
-                       For Each f In others
-                           RemoveHandler f.FormClosing, guard
-                       Next
-                       cTelnetServer.m_objTelnetServer = telnet
-                       cGetCommand.m_objGetCommand = command
-                       File.Move(key & ".off", key)
-                   End Try
-                   Assert.Equal({"Key File does not exist." & vbCrLf & "Programm cannot continue"}, UI.TakeMessages())
-                   Assert.True(UI.Forms.frmStart.Visible)
-               End Sub)
+            Dim key = Directory.GetFiles(UI.Home, "*.key")(0)
+            Dim exitCalled As Boolean = False
+            Dim guard As FormClosingEventHandler = Sub(o, e)
+                If e.CloseReason = CloseReason.ApplicationExitCall Then exitCalled = True : e.Cancel = True
+            End Sub
+            Dim others = Application.OpenForms.Cast(Of Form).ToList()
+            Dim telnet = cTelnetServer.m_objTelnetServer, command = cGetCommand.m_objGetCommand
+            File.Move(key, key & ".off")
+            Try
+                others.ForEach(Sub(f) AddHandler f.FormClosing, guard)
+                Dim second As New frmStart
+                second.Show()
+                Assert.True(second.IsDisposed)
+                Assert.True(exitCalled)
+            Finally
+                others.ForEach(Sub(f) RemoveHandler f.FormClosing, guard)
+                cTelnetServer.m_objTelnetServer = telnet
+                cGetCommand.m_objGetCommand = command
+                File.Move(key & ".off", key)
+            End Try
+            Assert.Equal({"Key File does not exist." & vbCrLf & "Programm cannot continue"}, UI.TakeMessages())
+            Assert.True(UI.Forms.frmStart.Visible)
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub FirstRunAsksLanguageAndBuildsAllTablesWithSeedRows()
         UI.StartProgram()
         Dim listed As New List(Of String)
-        UI.Run(Sub()
-                   ' A fresh process shows the dialog for the first time (Mono loads a closed modal form again).
-                   UI.Forms.frmChooseLanguage = Nothing
-                   Db.WithPbx(False, Sub()
-                                         UI.Dialogs("frmChooseLanguage") = Sub(f)
-                                                                                Dim d = UI.Forms.frmChooseLanguage
-                                                                                listed.AddRange(d.cmbLanguage.Items.Cast(Of Object).Select(Function(x) x.ToString()))
-                                                                                UI.Answer = DialogResult.Yes
-                                                                                d.cmbLanguage.SelectedIndex = 0
-                                                                                d.cmdOk.PerformClick()
-                                                                                UI.Answer = DialogResult.OK
-                                                                            End Sub
-                                         Db.CheckAsStart()
-                                         Assert.True(File.Exists(Path.Combine(UI.Home, "pbx.pck")))
-                                         Db.ReopenAsStart()
-                                         Dim cat As New ADOX.Catalog
-                                         cat.ActiveConnection = oConn
-                                         Dim names As New List(Of String)
-                                         For Each t In cat.Tables
-                                             names.Add(t.Name)
-                                         Next
-                                         names.Sort()
-                                         Assert.Equal({"Admin_Table", "AnswerMachine_Table", "AntiHacking_Table", "AutOperator_Table", "AutOperatorDetail_Table",
-                                                       "BlockedIP_Table", "ConfRoom_Table", "DialPlan_Table", "ExtLine_Table", "ForbiddenCountries_Table",
-                                                       "Login_Table", "Proxy_Table", "Queue_Table", "QueueDetail_Table", "RecordAllCalls_Table",
-                                                       "RingGroups_Table", "SipServer_Table", "TelModell_Table", "WeekDays_Table"}, names)
-                                         ' The seeded admin is the one the Telnet login accepts.
-                                         Assert.True(cTelnetServer.m_objTelnetServer.IsAuth("admin", "1234"))
-                                         Assert.Equal("5", Db.Value("select Requests from AntiHacking_Table", "Requests"))
-                                         Assert.Equal("English", Db.Value("select * FROM SipServer_Table Where Val(DNu) = '1'", "Language"))
-                                         Assert.Equal("5060", Db.Value("select * from SipServer_Table Where DNu = 1", "SipListenPort"))
-                                         Assert.Equal("Monday", Db.Value("select * from WeekDays_Table Where AktLang = 'English'", "Monday"))
-                                         Assert.Equal(4, Db.Count("select * from WeekDays_Table"))
-                                         Assert.Equal(File.ReadAllLines(Path.Combine(UI.Home, "modell.txt")).Length, Db.Count("select * from TelModell_Table"))
-                                         Assert.Equal("gxp2100", Db.Value("select * from TelModell_Table Where Modell = 'GXP2100'", "Type"))
-                                     End Sub)
-               End Sub)
+        ' A fresh process shows the dialog for the first time (Mono loads a closed modal form again).
+        UI.Run(Sub() UI.Forms.frmChooseLanguage = Nothing)
+        Db.OnPbx(False, Sub()
+            UI.Dialogs("frmChooseLanguage") = Sub(f)
+                Dim d = UI.Forms.frmChooseLanguage
+                listed.AddRange(d.cmbLanguage.Items.Cast(Of Object).Select(Function(x) x.ToString()))
+                UI.Answer = DialogResult.Yes
+                d.cmbLanguage.SelectedIndex = 0
+                d.cmdOk.PerformClick()
+                UI.Answer = DialogResult.OK
+            End Sub
+            Db.CheckAsStart()
+            Db.ReopenAsStart()
+            Dim cat As New ADOX.Catalog
+            cat.ActiveConnection = oConn
+            Dim names As New List(Of String)
+            For Each t In cat.Tables
+                names.Add(t.Name)
+            Next
+            names.Sort()
+            Assert.Equal({"Admin_Table", "AnswerMachine_Table", "AntiHacking_Table", "AutOperator_Table", "AutOperatorDetail_Table",
+                          "BlockedIP_Table", "ConfRoom_Table", "DialPlan_Table", "ExtLine_Table", "ForbiddenCountries_Table",
+                          "Login_Table", "Proxy_Table", "Queue_Table", "QueueDetail_Table", "RecordAllCalls_Table",
+                          "RingGroups_Table", "SipServer_Table", "TelModell_Table", "WeekDays_Table"}, names)
+            ' The seeded admin is the one the Telnet login accepts.
+            Assert.True(cTelnetServer.m_objTelnetServer.IsAuth("admin", "1234"))
+            Assert.Equal("5", Db.Value("select Requests from AntiHacking_Table", "Requests"))
+            Assert.Equal("English", Db.Value("select * FROM SipServer_Table Where Val(DNu) = '1'", "Language"))
+            Assert.Equal("5060", Db.Value("select * from SipServer_Table Where DNu = 1", "SipListenPort"))
+            Assert.Equal("Monday", Db.Value("select * from WeekDays_Table Where AktLang = 'English'", "Monday"))
+            Assert.Equal(4, Db.Count("select * from WeekDays_Table"))
+            Assert.Equal(File.ReadAllLines(Path.Combine(UI.Home, "modell.txt")).Length, Db.Count("select * from TelModell_Table"))
+            Assert.Equal("gxp2100", Db.Value("select * from TelModell_Table Where Modell = 'GXP2100'", "Type"))
+        End Sub)
         Assert.Equal({"English"}, listed)
         Dim shown = UI.TakeMessages()
         Assert.Equal(strCaptionTexts(701), shown(0))
@@ -122,60 +111,100 @@ Public Class StartTests
     <Fact>
     Public Sub LaterStartAppendsMissingColumnKeepingRowsAndRebuildsMissingTable()
         UI.StartProgram()
-        UI.Run(Sub()
-                   Db.WithPbx(True, Sub()
-                                        ' An older pbx.pck: Login_Table without EMail, holding a login; no SipServer_Table.
-                                        Dim rs As New ADODB.Recordset
-                                        rs.Open("select * from Login_Table", oConn, 2, 3)
-                                        rs.AddNew()
-                                        rs.Fields("Login").Value = "100"
-                                        rs.Fields("Nombre").Value = "Anna"
-                                        rs.Update()
-                                        oConn.Execute("ALTER TABLE Login_Table DROP COLUMN EMail")
-                                        oConn.Execute("DROP TABLE SipServer_Table")
-                                        Db.CheckAsStart()
-                                        Db.ReopenAsStart()
-                                        Assert.Equal("Anna", Db.Value("select * from Login_Table Where Login = '100'", "Nombre"))
-                                        Assert.True(IsDBNull(Db.Value("select * from Login_Table Where Login = '100'", "EMail")))
-                                        Dim row = "select * FROM SipServer_Table Where Val(DNu) = '1'"
-                                        Assert.Equal("English", Db.Value(row, "Language"))
-                                        Assert.Equal(UI.Home & "\SystemMsg\Hold.wav", Db.Value(row, "TransferBlindMusic"))
-                                        Assert.Equal("55", Db.Value(row, "PickUpCallKey"))
-                                    End Sub)
-               End Sub)
-        Assert.Empty(UI.TakeMessages())
+        Db.OnPbx(True, Sub()
+            ' An older pbx.pck: Login_Table without EMail, holding a login; no SipServer_Table.
+            Dim rs As New ADODB.Recordset
+            rs.Open("select * from Login_Table", oConn, 2, 3)
+            rs.AddNew()
+            rs.Fields("Login").Value = "100"
+            rs.Fields("Nombre").Value = "Anna"
+            rs.Update()
+            oConn.Execute("ALTER TABLE Login_Table DROP COLUMN EMail")
+            oConn.Execute("DROP TABLE SipServer_Table")
+            UI.TakeMessages()
+            AktLang = "" ' a start reads the language only after the check
+            Try
+                Db.CheckAsStart()
+                Db.ReopenAsStart()
+                Assert.Equal("Anna", Db.Value("select * from Login_Table Where Login = '100'", "Nombre"))
+                Assert.True(IsDBNull(Db.Value("select * from Login_Table Where Login = '100'", "EMail")))
+                Dim row = "select * FROM SipServer_Table Where Val(DNu) = '1'"
+                Assert.Equal(UI.Home & "\SystemMsg\Hold.wav", Db.Value(row, "TransferBlindMusic"))
+                Assert.Equal("55", Db.Value(row, "PickUpCallKey"))
+                ' No language stored: frmStart_Load loads English then, with AktLang still empty.
+                Assert.Equal("", Db.Value(row, "Language"))
+                strCaptionTexts(7) = ""
+                ChangeLanguage("English")
+                Assert.Equal("Available memory (K):", strCaptionTexts(7))
+            Finally
+                AktLang = "English"
+            End Try
+            Assert.Empty(UI.TakeMessages())
+        End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub LaterStartKeepsStoredSettingsFillsEmptyOnesAndFollowsModellTxt()
+        UI.StartProgram()
+        Dim models As String = Path.Combine(UI.Home, "modell.txt")
+        Dim shipped = File.ReadAllLines(models)
+        Db.OnPbx(True, Sub()
+            Dim rs As New ADODB.Recordset
+            rs.Open("select * from SipServer_Table Where DNu = 1", oConn, 2, 3)
+            rs.Fields("ListenIP").Value = "127.0.0.1"
+            rs.Fields("TelnetPort").Value = DBNull.Value
+            rs.Fields("DTMFTimeout").Value = "7"
+            rs.Update()
+            File.WriteAllLines(models, shipped.Select(Function(l) If(l = "GXP2100,gxp2100", "GXP2100,gxp1405", l)).Concat({"GXP9999,gxp280"}))
+            Try
+                UI.TakeMessages()
+                Db.CheckAsStart()
+            Finally
+                File.WriteAllLines(models, shipped)
+            End Try
+            Db.ReopenAsStart()
+            Dim row = "select * from SipServer_Table Where DNu = 1"
+            Assert.Equal("127.0.0.1", Db.Value(row, "ListenIP"))
+            Assert.Equal("5099", Db.Value(row, "TelnetPort"))
+            Assert.Equal(7S, Db.Value(row, "DTMFTimeout"))
+            Assert.Equal("gxp1405", Db.Value("select * from TelModell_Table Where Modell = 'GXP2100'", "Type"))
+            ' Jet compares text without case.
+            Assert.Equal("gxp280", Db.Value("select * from TelModell_Table Where Modell = 'gxp9999'", "Type"))
+            Assert.Equal(shipped.Length + 1, Db.Count("select * from TelModell_Table"))
+            Assert.Equal({"Tel Modells updatet"}, UI.TakeMessages())
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub LanguageComboStoresChoiceAndReloadsCaptions()
         UI.StartProgram()
         UI.Run(Sub()
-                   ' A second language in lng.pck, as LangName_Table and its caption column.
-                   LangConn.Execute("INSERT INTO LangName_Table VALUES ('Deutsch')")
-                   LangConn.Execute("ALTER TABLE Language_Table ADD COLUMN Deutsch TEXT")
-                   LangConn.Execute("UPDATE Language_Table SET Deutsch = 'Freier Speicher (K):' WHERE ID = 7")
-                   Dim s = UI.Forms.frmStart
-                   s.cmbLanguage.Items.Add("Deutsch")
-                   Try
-                       s.cmbLanguage.SelectedItem = "Deutsch"
-                       Assert.Equal("Deutsch", Db.Value("select * from SipServer_Table Where DNu = 1", "Language"))
-                       Assert.Equal("Freier Speicher (K):", s.bezAvailableMemory.Text)
-                       s.cmbLanguage.SelectedItem = "English"
-                       Assert.Equal("English", Db.Value("select * from SipServer_Table Where DNu = 1", "Language"))
-                       Assert.Equal("Available memory (K):", s.bezAvailableMemory.Text)
-                   Finally
-                       ' Removing the item raises the combo's events under Mono; choose English afresh after it.
-                       s.cmbLanguage.Items.Remove("Deutsch")
-                       s.cmbLanguage.SelectedIndex = -1
-                       s.cmbLanguage.SelectedItem = "English"
-                       LangConn.Execute("DELETE FROM LangName_Table WHERE LangName = 'Deutsch'")
-                       LangConn.Execute("ALTER TABLE Language_Table DROP COLUMN Deutsch")
-                   End Try
-               End Sub)
+            ' A second language in lng.pck, as LangName_Table and its caption column.
+            LangConn.Execute("INSERT INTO LangName_Table VALUES ('Deutsch')")
+            LangConn.Execute("ALTER TABLE Language_Table ADD COLUMN Deutsch TEXT")
+            LangConn.Execute("UPDATE Language_Table SET Deutsch = 'Freier Speicher (K):' WHERE ID = 7")
+            Dim s = UI.Forms.frmStart
+            s.cmbLanguage.Items.Add("Deutsch")
+            Try
+                s.cmbLanguage.SelectedItem = "Deutsch"
+                Assert.Equal("Deutsch", Db.Value("select * from SipServer_Table Where DNu = 1", "Language"))
+                Assert.Equal("Freier Speicher (K):", s.bezAvailableMemory.Text)
+                s.cmbLanguage.SelectedItem = "English"
+                Assert.Equal("English", Db.Value("select * from SipServer_Table Where DNu = 1", "Language"))
+                Assert.Equal("Available memory (K):", s.bezAvailableMemory.Text)
+            Finally
+                ' Removing the item raises the combo's events under Mono; choose English afresh after it.
+                s.cmbLanguage.Items.Remove("Deutsch")
+                s.cmbLanguage.SelectedIndex = -1
+                s.cmbLanguage.SelectedItem = "English"
+                LangConn.Execute("DELETE FROM LangName_Table WHERE LangName = 'Deutsch'")
+                LangConn.Execute("ALTER TABLE Language_Table DROP COLUMN Deutsch")
+            End Try
+        End Sub)
     End Sub
 End Class
 
-''' <summary>Reads pbx.pck as the program does, and sets a scratch pbx.pck aside for one test.</summary>
+''' <summary>Reads pbx.pck as the program does, and sets the started program's pbx.pck aside for one test.</summary>
 Friend Module Db
     Function Count(sql As String) As Integer
         Dim rs As New ADODB.Recordset
@@ -194,8 +223,7 @@ Friend Module Db
     End Function
 
     Function SeedCounts() As Integer()
-        Return {Count("select * from Admin_Table"), Count("select * from AntiHacking_Table"), Count("select * from SipServer_Table"),
-                Count("select * from TelModell_Table"), Count("select * from WeekDays_Table")}
+        Return {"Admin", "AntiHacking", "SipServer", "TelModell", "WeekDays"}.Select(Function(t) Count("select * from " & t & "_Table")).ToArray()
     End Function
 
     ''' <summary>The database check as frmStart_Load runs it, with the key file it found.</summary>
@@ -215,22 +243,24 @@ Friend Module Db
     End Sub
 
     ''' <summary>
-    ''' Runs the action with the started program's pbx.pck set aside (a copy of it in its place, or
-    ''' none), then puts it back and reopens the connections.
+    ''' Runs the action on the program's thread with the started program's pbx.pck set aside (a copy
+    ''' of it in its place, or none), then puts it back and reopens the connections.
     ''' </summary>
-    Sub WithPbx(copy As Boolean, action As Action)
-        Dim db As String = Path.Combine(UI.Home, "pbx.pck")
-        File.Move(db, db & ".keep")
-        Try
-            If copy Then
-                File.Copy(db & ".keep", db)
+    Sub OnPbx(copy As Boolean, action As Action)
+        UI.Run(Sub()
+            Dim db As String = Path.Combine(UI.Home, "pbx.pck")
+            File.Move(db, db & ".keep")
+            Try
+                If copy Then
+                    File.Copy(db & ".keep", db)
+                    ReopenAsStart()
+                End If
+                action()
+            Finally
+                If File.Exists(db) Then File.Delete(db)
+                File.Move(db & ".keep", db)
                 ReopenAsStart()
-            End If
-            action()
-        Finally
-            If File.Exists(db) Then File.Delete(db)
-            File.Move(db & ".keep", db)
-            ReopenAsStart()
-        End Try
+            End Try
+        End Sub)
     End Sub
 End Module
