@@ -15,9 +15,10 @@ Public Class LicenseTests
 
     <Fact>
     Public Sub TrialCheckRefusesKeyFileWhoseDatesDoNotFit()
+        UI.StartProgram()
         UI.Run(Sub()
                    Dim db As String = UI.Home & "\pbx.pck"
-                   If Not File.Exists(db) Then File.WriteAllText(db, "")
+                   Dim startKey As String = mMain.aktKeyFile
                    Dim keyFile As String = Path.Combine(UI.Home, "dates.txt")
                    Dim lines(17) As String
                    For i = 0 To 17
@@ -36,6 +37,7 @@ Public Class LicenseTests
                    File.WriteAllLines(keyFile, lines)
                    Assert.False(check.CheckTrialLicenseRegister(Nothing))
                    File.Delete(keyFile)
+                   mMain.aktKeyFile = startKey
                End Sub)
     End Sub
 End Class
