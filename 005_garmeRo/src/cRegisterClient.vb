@@ -151,8 +151,13 @@ Public Class cRegisterClient
         m_objSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, _
         ProtocolType.Tcp)
 
-        ' The port is passed as text and converted to Integer implicitly.
-        m_objSocket.BeginConnect(TelAdress, TelPort, Nothing, 0)
+        ' The port is passed as text and converted to Integer implicitly. A port or host that
+        ' cannot be used (Mono resolves the host here) leaves the socket unconnected, so the wait
+        ' below ends in the connect failure message.
+        Try
+            m_objSocket.BeginConnect(TelAdress, TelPort, Nothing, 0)
+        Catch ex As Exception
+        End Try
 
         ' Polls up to 31 times at 100 ms, so it waits about 3.1 s for the connection.
         Dim n As Integer = 0

@@ -353,8 +353,9 @@ Public Class frmAddCountry
             Dim txtColumnID As New DataGridViewTextBoxColumn
             With txtColumnID
                 .HeaderText = ""
-                ' The ID column is hidden but keeps position 0.
-                .Width = 0
+                ' The ID column is hidden but keeps position 0. Its width is the minimum width 5,
+                ' which .NET makes of 0 and Mono requires.
+                .Width = 5
                 .DisplayIndex = 0
                 .DataPropertyName = "ID"
                 .Visible = False

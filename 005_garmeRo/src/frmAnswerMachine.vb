@@ -515,10 +515,11 @@ Public Class frmAnswerMachine
     End Sub
     Public Sub LoadAnswerMachineColumns()
         ' The column order must match the Rows.Add arguments in the loaders: ID, day, start, end.
-        ' The first column holds DNu and stays hidden.
+        ' The first column holds DNu and stays hidden. Its width is the minimum width 5, which
+        ' .NET makes of 0 and Mono requires.
         grdAnswerMachine.Columns.Add(New DataGridViewTextBoxColumn With _
             {.HeaderText = "", _
-            .Width = 0, _
+            .Width = 5, _
             .DisplayIndex = 0, _
             .DataPropertyName = "ID", _
             .Visible = False})

@@ -50,7 +50,7 @@ Public Class frmGatewayConfig
 
     Private Sub cmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDelete.Click
         Dim iID As Integer = CInt(Val(frmAddEditGateway.txtGatewayID.Text))
-        Dim strGateway As String = frmAddEditGateway.txtGatewayID.Text
+        Dim strGateway As String = frmAddEditGateway.txtGatewayName.Text
         m_objGatewayConfig.DeleteGateway(iID, strGateway)
     End Sub
 

@@ -69,7 +69,7 @@ Public Class frmLinesList
 
         Dim mLineID As String
 
-        mLineID = CStr(grdLines.SelectedCells(1).Value)
+        mLineID = CStr(grdLines.SelectedCells(2).Value)
 
         m_objLineConfig.DeleteLine(Me.mLineID, mLineID)
 

@@ -45,7 +45,7 @@ Public Class frmUpdate
                 My.Computer.Network.DownloadFile(UpdateVersionFile, _
                                                  mMain.LocalPath & "\version.txt")
 
-                mMain.AktProgrammVersion = mMain.AktProgrammVersion.Substring(1)
+                mMain.AktProgrammVersion = mMain.AktProgrammVersion.TrimStart("v"c)
                 nInstalledVersion = Val(mMain.AktProgrammVersion.Replace(".", ""))
                 mFileInfo = mMain.LocalPath & "\version.txt"
 
