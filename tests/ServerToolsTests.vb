@@ -7,6 +7,7 @@ Imports System.Reflection
 ''' clear buttons (G17), and the update check against a loopback HTTP server (G19).
 ''' </summary>
 Public Class ServerToolsTests
+    Inherits SettingsHub
     Private Buffer As String = ""
 
     ''' <summary>Reads from the Telnet server through the given text and returns it (Nothing at the end).</summary>

@@ -5,6 +5,7 @@ Imports System.Reflection
 ''' controls as a user does; each test removes the rows it made.
 ''' </summary>
 Public Class SettingsPagesTests
+    Inherits SettingsHub
 
     <Fact>
     Public Sub GeneralPageRefusesEmptyListenIpThenSavesAndReloads()
@@ -420,10 +421,10 @@ End Class
 ''' reads and cleans pbx.pck through the program's ADODB layer. Runs on the program's thread
 ''' unless said otherwise.
 ''' </summary>
-Friend Module SettingsHub
-    Private ModalError As Exception, ModalDone As Boolean
+Public MustInherit Class SettingsHub
+    Private Shared ModalError As Exception, ModalDone As Boolean
 
-    Function Open(tag As String) As frmMainForm
+    Protected Shared Function Open(tag As String) As frmMainForm
         Dim main = UI.Forms.frmMainForm
         If Not main.Visible Then main.Show()
         Dim node = main.TreeView1.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = tag)
@@ -432,15 +433,15 @@ Friend Module SettingsHub
         Return main
     End Function
 
-    Sub Raise(target As Object, method As String, e As EventArgs)
+    Protected Shared Sub Raise(target As Object, method As String, e As EventArgs)
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
     End Sub
 
-    Function GridRow(grid As DataGridView, col As Integer, text As String) As DataGridViewRow
+    Protected Shared Function GridRow(grid As DataGridView, col As Integer, text As String) As DataGridViewRow
         Return grid.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells(col).Value) = text)
     End Function
 
-    Sub ClickRow(grid As DataGridView, col As Integer, text As String)
+    Protected Shared Sub ClickRow(grid As DataGridView, col As Integer, text As String)
         Dim row = GridRow(grid, col, text)
         grid.CurrentCell = row.Cells(col)
         row.Selected = True
@@ -448,12 +449,12 @@ Friend Module SettingsHub
     End Sub
 
     ''' <summary>Message boxes shown since the last call.</summary>
-    Function Said() As String()
+    Protected Shared Function Said() As String()
         Return UI.TakeMessages().ToArray()
     End Function
 
     ''' <summary>Clicks with the message boxes answered Yes.</summary>
-    Sub Yes(click As Action)
+    Protected Shared Sub Yes(click As Action)
         UI.Answer = DialogResult.Yes
         Try
             click()
@@ -462,7 +463,7 @@ Friend Module SettingsHub
         End Try
     End Sub
 
-    Function Q(sql As String, ParamArray args() As Object) As ADODB.Recordset
+    Protected Shared Function Q(sql As String, ParamArray args() As Object) As ADODB.Recordset
         Dim cmd As New ADODB.Command With {.ActiveConnection = oConn, .CommandText = sql}
         For Each a In args
             cmd.Parameters.Append(cmd.CreateParameter("", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, a))
@@ -472,7 +473,7 @@ Friend Module SettingsHub
         Return rs
     End Function
 
-    Sub Remove(sql As String, ParamArray args() As Object)
+    Protected Shared Sub Remove(sql As String, ParamArray args() As Object)
         Dim rs = Q(sql, args)
         Do Until rs.EOF
             rs.Delete()
@@ -481,7 +482,7 @@ Friend Module SettingsHub
     End Sub
 
     ''' <summary>Extensions (Login_Table rows) the pages offer as call targets and members.</summary>
-    Sub AddExtensions(ParamArray logins() As String)
+    Protected Shared Sub AddExtensions(ParamArray logins() As String)
         Dim rs = Q("select * from Login_Table")
         For Each ext In logins
             rs.AddNew() : rs.Fields("Login").Value = ext : rs.Fields("Nombre").Value = "Name " & ext : rs.Update()
@@ -492,7 +493,7 @@ Friend Module SettingsHub
     ''' From the test thread: clicks (from the message loop, as a user does) what opens a modal
     ''' form and returns that form once its Load has finished.
     ''' </summary>
-    Function OpenModal(name As String, click As Action) As Form
+    Protected Shared Function OpenModal(name As String, click As Action) As Form
         ModalError = Nothing : ModalDone = False
         UI.Run(Sub() UI.Forms.frmStart.BeginInvoke(New Action(Sub()
                                                                    Try
@@ -512,8 +513,8 @@ Friend Module SettingsHub
     End Function
 
     ''' <summary>From the test thread: waits until the modal form is gone and its click ended well.</summary>
-    Sub CloseModal(name As String)
+    Protected Shared Sub CloseModal(name As String)
         UI.WaitFor(Function() ModalDone AndAlso Not Application.OpenForms.Cast(Of Form).Any(Function(f) f.Name = name))
         If ModalError IsNot Nothing Then Throw New Exception(ModalError.Message, ModalError)
     End Sub
-End Module
+End Class
