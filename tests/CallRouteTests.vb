@@ -1,0 +1,92 @@
+Imports garmeRo.cDefine
+
+''' <summary>
+''' Issue 3: the routes cCallSessionRoute gives back are the ones cCallSession.OnIncomingCall
+''' branches on. Rows are written as the configuration pages store them.
+''' </summary>
+Public Class CallRouteTests
+
+    ''' <summary>Adds one row (field, value, field, value, ...) as the program's pages do.</summary>
+    Friend Shared Sub AddRow(table As String, ParamArray fieldsAndValues() As Object)
+        Dim rs As New ADODB.Recordset
+        rs.Open("select * from " & table, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        rs.AddNew()
+        For i = 0 To fieldsAndValues.Length - 1 Step 2
+            rs.Fields(CStr(fieldsAndValues(i))).Value = fieldsAndValues(i + 1)
+        Next
+        rs.Update()
+    End Sub
+
+    Friend Shared Sub DeleteRows(sql As String)
+        Dim rs As New ADODB.Recordset
+        rs.Open(sql, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        Do While Not rs.EOF
+            rs.Delete(ADODB.AffectEnum.adAffectCurrent)
+            rs.MoveNext()
+        Loop
+    End Sub
+
+    <Fact>
+    Public Sub LineCallGoesWhereItsStoredIncallTypeSays()
+        UI.StartProgram()
+        UI.Run(Sub()
+                   Dim targets = {"", "7201", "Sales", "7202", "Support", "Menu"}
+                   For t = 0 To 5
+                       AddRow("ExtLine_Table", "LineID", 9100 + t, "LineName", "t3line" & t, "IncallType", CStr(t), "IncallTo", targets(t), "LineType", "Line")
+                   Next
+                   Try
+                       ' Expected: the PEER_TYPE_* branch of OnIncomingCall, and the argument it reads the target from.
+                       Dim expect = {Tuple.Create(PEER_TYPE_REJECT_CALL, ""),
+                                     Tuple.Create(PEER_TYPE_LINE_USER, "peer:7201"),
+                                     Tuple.Create(PEER_TYPE_RING_GROUP, "orbit:Sales"),
+                                     Tuple.Create(PEER_TYPE_USER, "peer:7202"),
+                                     Tuple.Create(PEER_TYPE_QUEUE, "orbit:Support"),
+                                     Tuple.Create(PEER_TYPE_AUTOPERATOR, "orbit:Menu")}
+                       For t = 0 To 5
+                           Dim nToPeerType As Integer = 0, sToOrbitID As String = "", sToPeerName As String = ""
+                           Dim blnAutOperatorFile As Boolean = False
+                           ' The call as cCallSession.vb:127 makes it.
+                           Call New cCallSessionRoute().OnCallFromLine(9100 + t, nToPeerType, sToOrbitID, blnAutOperatorFile, sToPeerName)
+                           Assert.Equal(expect(t).Item1, nToPeerType)
+                           Dim target = expect(t).Item2
+                           If target.StartsWith("peer:") Then Assert.Equal(target.Substring(5), sToPeerName)
+                           If target.StartsWith("orbit:") Then Assert.Equal(target.Substring(6), sToOrbitID)
+                           Assert.Equal(t = 0, blnAutOperatorFile)
+                       Next
+                   Finally
+                       DeleteRows("select * from ExtLine_Table where LineName like 't3line%'")
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ExtensionDialGoesToExtensionLongestPrefixLineOrXPBX()
+        UI.StartProgram()
+        UI.Run(Sub()
+                   AddRow("ExtLine_Table", "LineID", 9110, "LineName", "t3short", "LineType", "Line", "DomainRealm", "sip.a.test")
+                   AddRow("ExtLine_Table", "LineID", 9111, "LineName", "t3long", "LineType", "Line", "DomainRealm", "sip.b.test")
+                   AddRow("ExtLine_Table", "LineID", 9112, "LineName", "t3xpbx", "LineType", "x-PBX", "DomainRealm", "pbx2.test")
+                   AddRow("DialPlan_Table", "Prefijo", "8", "CallPrefix", "", "LineName", "t3short", "Description", "t3")
+                   AddRow("DialPlan_Table", "Prefijo", "8049", "CallPrefix", "9", "LineName", "t3long", "Description", "t3")
+                   AddRow("DialPlan_Table", "Prefijo", "877", "CallPrefix", "5", "LineName", "t3xpbx", "Description", "t3")
+                   Try
+                       ' (dialled, expected peer type, dial number (sToPeerName in cCallSession), target (sToOrbitID))
+                       Dim cases = {Tuple.Create("7201", PEER_TYPE_USER, "7201", ""),
+                                    Tuple.Create("80491234", PEER_TYPE_LINE, "91234", "t3long"),
+                                    Tuple.Create("8301234", PEER_TYPE_LINE, "301234", "t3short"),
+                                    Tuple.Create("877123", PEER_TYPE_REMOTE_PBX, "877123", "pbx2.test")}
+                       For Each c In cases
+                           Dim nToPeerType As Integer = 0, sToOrbitID As String = "", sToPeerName As String = ""
+                           ' The call as cCallSession.vb:89 makes it.
+                           Call New cCallSessionRoute().OnCallFromUser("7200", c.Item1, sToPeerName, nToPeerType, sToOrbitID)
+                           Assert.Equal(c.Item2, nToPeerType)
+                           Assert.Equal(c.Item3, sToPeerName)
+                           If c.Item2 <> PEER_TYPE_USER Then Assert.Equal(c.Item4, sToOrbitID)
+                       Next
+                   Finally
+                       DeleteRows("select * from DialPlan_Table where Description = 't3'")
+                       DeleteRows("select * from ExtLine_Table where LineName like 't3%'")
+                   End Try
+               End Sub)
+    End Sub
+End Class
