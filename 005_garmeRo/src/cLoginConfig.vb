@@ -29,6 +29,7 @@ Public Class cLoginConfig
         frmAddEditLogin.chkNationalCalls.Checked = True
         frmAddEditLogin.chkInternxtNationalCalls.Checked = False
 
+        frmAddEditLogin.chkDivAlways.Checked = False
         frmAddEditLogin.txtDivAlwaysNb.Text = ""
 
 
@@ -463,8 +464,8 @@ Public Class cLoginConfig
         Dim sProvIP As String = ""
 
 
-        Dim mMac = "cfg" + frmProvisioning.txtMAC.Text
-        Dim mMacXML = "cfg" + frmProvisioning.txtMAC.Text + "xml"
+        Dim mMac = frmProvisioning.txtMAC.Text
+        Dim mMacXML = frmProvisioning.txtMAC.Text + ".xml"
 
 
         ' A missing file or a failed delete is ignored, and the deletion of the row still goes

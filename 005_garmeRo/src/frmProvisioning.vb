@@ -124,11 +124,10 @@ Public Class frmProvisioning
 
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
 
-        ' CInt throws on an empty or non-numeric login, so saving needs a numeric login on
-        ' frmAddEditLogin.
+        ' Val gives 0 for an empty login, so SaveLogin reaches its own empty-login message.
         Dim GemertragLogin As String = frmAddEditLogin.txtLogin.Text
 
-        m_objLoginConfig.CheckSaveLogin(CInt(GemertragLogin))
+        m_objLoginConfig.CheckSaveLogin(CInt(Val(GemertragLogin)))
 
     End Sub
 

@@ -1,0 +1,304 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+Imports System.Xml
+
+''' <summary>
+''' Issue 5: the info dialog, the extension and automatic-operator pages of the settings hub and
+''' the provisioning HTTP server, each reached from frmStart as a user reaches it.
+''' </summary>
+Public Class FormsTests
+
+    ''' <summary>Opens the settings hub with frmStart's Settings button (modal, so the click is queued) and clicks a tree node.</summary>
+    Friend Shared Sub OpenHubPage(tag As String)
+        UI.StartProgram()
+        UI.Run(Sub() UI.Forms.frmStart.BeginInvoke(New Action(Sub() UI.Forms.frmStart.btnSettings.PerformClick())))
+        UI.WaitFor(Function() Application.OpenForms.OfType(Of frmMainForm)().Any(Function(f) f.Visible))
+        UI.Run(Sub()
+                   Dim tree = UI.Forms.frmMainForm.TreeView1
+                   Dim node = tree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = tag)
+                   Invoke(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+               End Sub)
+    End Sub
+
+    Friend Shared Sub CloseHub()
+        UI.Run(Sub() UI.Forms.frmMainForm.btnExit.PerformClick())
+        UI.WaitFor(Function() Not Application.OpenForms.OfType(Of frmMainForm)().Any())
+    End Sub
+
+    ''' <summary>Raises a control's event as a mouse action does (On... method of its class).</summary>
+    Friend Shared Sub Invoke(target As Control, method As String, e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
+    End Sub
+
+    <Fact>
+    Public Sub InfoDialogOpensAndCloses()
+        UI.StartProgram()
+        Dim shown As String = Nothing
+        UI.Dialogs("frmInfoPBX") = Sub(f)
+                                       shown = CType(f, frmInfoPBX).bezVersion.Text
+                                       CType(f, frmInfoPBX).cmdOk.PerformClick()
+                                   End Sub
+        UI.Run(Sub() UI.Forms.frmStart.cmdInfo.PerformClick())
+        Assert.Equal("garmeRo Sip Server " & mMain.AktProgrammVersion, shown)
+        Assert.False(UI.Run(Function() Application.OpenForms.OfType(Of frmInfoPBX)().Any()))
+    End Sub
+
+    ''' <summary>Sends a REGISTER for the login to the running PBX and returns the status line of the answer.</summary>
+    Private Shared Function Register(port As Integer, login As String) As String
+        Using u As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
+            u.Client.ReceiveTimeout = 5000
+            Dim own As Integer = CType(u.Client.LocalEndPoint, IPEndPoint).Port
+            Dim msg As String = "REGISTER sip:127.0.0.1 SIP/2.0" & vbCrLf &
+                "Via: SIP/2.0/UDP 127.0.0.1:" & own & ";branch=z9hG4bK" & Guid.NewGuid().ToString("N") & vbCrLf &
+                "From: <sip:" & login & "@127.0.0.1>;tag=" & own & vbCrLf & "To: <sip:" & login & "@127.0.0.1>" & vbCrLf &
+                "Call-ID: " & Guid.NewGuid().ToString("N") & vbCrLf & "CSeq: 1 REGISTER" & vbCrLf &
+                "Contact: <sip:" & login & "@127.0.0.1:" & own & ">" & vbCrLf & "Expires: 60" & vbCrLf & "Content-Length: 0" & vbCrLf & vbCrLf
+            Dim b = Text.Encoding.ASCII.GetBytes(msg)
+            u.Send(b, b.Length, New IPEndPoint(IPAddress.Loopback, port))
+            Return Text.Encoding.ASCII.GetString(u.Receive(Nothing)).Split(CChar(vbCr))(0)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub ExtensionAddEditDeleteWithPhoneFileWhileServerRuns()
+        UI.StartProgram()
+        Dim u As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
+        Dim port As Integer = CType(u.Client.LocalEndPoint, IPEndPoint).Port
+        u.Close()
+        Dim saved = UI.Run(Function() {UI.Forms.frmStart.txtListenIP.Text, UI.Forms.frmStart.txtSipPort.Text})
+        Dim cfg As String = UI.Home & "\Provisioning\cfg000B82AB7301.xml"
+        Try
+            UI.Run(Sub()
+                       UI.Forms.frmStart.txtListenIP.Text = "127.0.0.1"
+                       UI.Forms.frmStart.txtSipPort.Text = CStr(port)
+                       UI.Forms.frmStart.StartPBX()
+                   End Sub)
+            Assert.True(UI.Run(Function() bStatusRun))
+            UI.TakeMessages()
+            OpenHubPage("Logins")
+            UI.Run(Sub()
+                       Dim f = UI.Forms
+                       f.frmLoginList.cmdNew.PerformClick()
+                       ' Empty login, from either tab; then a login without a password.
+                       f.frmAddEditLogin.cmdSave.PerformClick()
+                       f.frmLoginMain.TabCtrlMain.SelectedIndex = 1
+                       f.frmProvisioning.cmdSave.PerformClick()
+                       f.frmLoginMain.TabCtrlMain.SelectedIndex = 0
+                       f.frmAddEditLogin.txtLogin.Text = "7301"
+                       f.frmAddEditLogin.cmdSave.PerformClick()
+                   End Sub)
+            Assert.Equal({strCaptionTexts(457), strCaptionTexts(457), strCaptionTexts(459)}, UI.TakeMessages())
+
+            UI.Answer = DialogResult.Yes
+            UI.Run(Sub()
+                       Dim f = UI.Forms
+                       f.frmAddEditLogin.txtPassword.Text = "pw7301"
+                       f.frmAddEditLogin.txtName.Text = "Desk 7301"
+                       f.frmProvisioning.txtMAC.Text = "000B82AB7301"
+                       f.frmProvisioning.cmbModell.SelectedIndex = f.frmProvisioning.cmbModell.Items.IndexOf("GXP1620")
+                       f.frmProvisioning.rdbDHCP.Checked = True
+                       f.frmAddEditLogin.cmdSave.PerformClick()
+                   End Sub)
+            Assert.Contains(strCaptionTexts(456), UI.TakeMessages())
+            ' The phone's file, from its template, with the extension's account.
+            Dim doc As New XmlDocument
+            doc.Load(cfg.Replace("\", "/"))
+            Assert.Equal("000B82AB7301", doc.SelectSingleNode("/gs_provision/mac").InnerText)
+            Assert.Equal({"7301", "pw7301", "Desk 7301"}, {"P35", "P34", "P3"}.Select(Function(p) doc.SelectSingleNode("/gs_provision/config/" & p).InnerText))
+            Assert.StartsWith("SIP/2.0 200", Register(port, "7301"))
+
+            ' Edit: the row loads back; a changed name is stored.
+            UI.Run(Sub()
+                       Dim f = UI.Forms
+                       Dim row = f.frmLoginList.grdUsers.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "7301").Index
+                       Invoke(f.frmLoginList.grdUsers, "OnCellClick", New DataGridViewCellEventArgs(0, row))
+                       f.frmLoginList.cmdEdit.PerformClick()
+                       Assert.Equal({"Desk 7301", "pw7301", "000B82AB7301", "GXP1620"},
+                                    {f.frmAddEditLogin.txtName.Text, f.frmAddEditLogin.txtPassword.Text, f.frmProvisioning.txtMAC.Text, f.frmProvisioning.cmbModell.Text})
+                       f.frmAddEditLogin.txtName.Text = "Hall 7301"
+                       f.frmAddEditLogin.chkDivAlways.Checked = True
+                       f.frmAddEditLogin.txtDivAlwaysNb.Text = "7399"
+                       f.frmAddEditLogin.cmdSave.PerformClick()
+                       Dim rs As New ADODB.Recordset
+                       rs.Open("select * from Login_Table where Login = '7301'", oConn, 2, 3)
+                       Assert.Equal("Hall 7301", rs.Fields("Nombre").Value)
+                       ' A new extension starts without the forwarding of the one edited before.
+                       f.frmLoginList.cmdNew.PerformClick()
+                       Assert.False(f.frmAddEditLogin.chkDivAlways.Checked)
+                       f.frmLoginMain.Visible = False
+                       f.frmLoginList.Visible = True
+
+                       ' Delete: the row, the phone's file and the engine's user go.
+                       Invoke(f.frmLoginList.grdUsers, "OnCellClick", New DataGridViewCellEventArgs(0, row))
+                       f.frmLoginList.cmdDelete.PerformClick()
+                       Assert.DoesNotContain("7301", f.frmLoginList.grdUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
+                   End Sub)
+            Assert.Contains(strCaptionTexts(471), UI.TakeMessages())
+            Assert.False(File.Exists(cfg.Replace("\", "/")))
+            Assert.DoesNotMatch("SIP/2.0 200", Register(port, "7301"))
+        Finally
+            UI.Answer = DialogResult.OK
+            CloseHub()
+            UI.Run(Sub()
+                       UI.Forms.frmStart.StopPBX()
+                       UI.Forms.frmStart.txtListenIP.Text = saved(0)
+                       UI.Forms.frmStart.txtSipPort.Text = saved(1)
+                       bStatusRun = False
+                   End Sub)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AutomaticOperatorAddEditDeleteAndLineListsItsDigits()
+        UI.StartProgram()
+        UI.Run(Sub() CallRouteTests.AddRow("Login_Table", "Login", "7401", "Password", "", "Nombre", "Op 7401"))
+        Dim wave As String = UI.Home & "\SystemMsg\beep.wav"
+        Dim rows = Function(table As String) UI.Run(Function()
+                                                        Dim rs As New ADODB.Recordset, found As New List(Of String)
+                                                        rs.Open("select * from " & table & " where AutOperatorName = 'Menu1'", oConn, 2, 3)
+                                                        Do While Not rs.EOF
+                                                            found.Add(If(table = "AutOperator_Table", rs.Fields("InboundTelNb").Value & " " & rs.Fields("DigitPlayWave").Value,
+                                                                         rs.Fields("Digit").Value & " " & rs.Fields("DigitUser").Value & " " & rs.Fields("Description").Value))
+                                                            rs.MoveNext()
+                                                        Loop
+                                                        Return found
+                                                    End Function)
+        Try
+            OpenHubPage("AutOperator")
+            UI.Run(Sub()
+                       Dim f = UI.Forms.frmAutOperator
+                       f.txtAutOperatorName.Text = "Menu1"
+                       f.txtInboundTelNb.Text = "5550"
+                       f.txtDigitPlayWave.Text = wave
+                       For Each d In {"1 Sales", "2 Support"}
+                           f.txtDigit.Text = d.Split(" "c)(0)
+                           f.cmbDigitUser.SelectedItem = "7401"
+                           f.txtDescription.Text = d.Split(" "c)(1)
+                           f.cmdAddDigit.PerformClick()
+                       Next
+                       f.cmdSave.PerformClick()
+                   End Sub)
+            Assert.Equal({"5550 " & wave}, rows("AutOperator_Table"))
+            Assert.Equal({"1 7401 Sales", "2 7401 Support"}, rows("AutOperatorDetail_Table").OrderBy(Function(x) x))
+
+            ' Edit: the operator loads back from the list; one digit removed, the number changed.
+            UI.Run(Sub()
+                       Dim f = UI.Forms.frmAutOperator
+                       Dim row = f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "Menu1").Index
+                       Invoke(f.grdAutOperatorList, "OnCellClick", New DataGridViewCellEventArgs(1, row))
+                       Assert.Equal({"5550", wave, "2"}, {f.txtInboundTelNb.Text, f.txtDigitPlayWave.Text, CStr(f.lstDigits.Items.Count)})
+                       f.lstDigits.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "2").Selected = True
+                       f.cmdRemoveDigit.PerformClick()
+                       f.txtInboundTelNb.Text = "5551"
+                       f.cmdSave.PerformClick()
+                   End Sub)
+            Assert.Equal({"5551 " & wave}, rows("AutOperator_Table"))
+            Assert.Equal({"1 7401 Sales"}, rows("AutOperatorDetail_Table"))
+
+            ' A line set to the automatic operator offers it and lists its digits.
+            UI.Run(Sub()
+                       Dim tree = UI.Forms.frmMainForm.TreeView1
+                       Invoke(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(tree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = "Lines"), MouseButtons.Left, 1, 0, 0))
+                       UI.Forms.frmLinesList.cmdNew.PerformClick()
+                       UI.Forms.frmLineMain.TabCtrlMain.SelectedIndex = 1
+                       Dim c = UI.Forms.frmLineConfig
+                       c.RadioAutomaticOperator.PerformClick()
+                       c.cmbAutOperator.SelectedItem = "Menu1"
+                       c.cmbAutOperator.DroppedDown = False
+                       Invoke(c.cmbAutOperator, "OnDropDownClosed", EventArgs.Empty)
+                       Assert.Equal({"1", "7401", "Sales"}, c.ListDigitDTMF.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(i) i.Text))
+                       Assert.Equal(1, c.ListDigitDTMF.Items.Count)
+                   End Sub)
+
+            ' Delete, from the automatic operator page again.
+            UI.Answer = DialogResult.Yes
+            UI.Run(Sub()
+                       Dim tree = UI.Forms.frmMainForm.TreeView1
+                       Invoke(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(tree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = "AutOperator"), MouseButtons.Left, 1, 0, 0))
+                       Dim f = UI.Forms.frmAutOperator
+                       Invoke(f.grdAutOperatorList, "OnCellClick", New DataGridViewCellEventArgs(1, f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "Menu1").Index))
+                       f.cmdDelete.PerformClick()
+                       Assert.DoesNotContain("Menu1", f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
+                   End Sub)
+            Assert.Empty(rows("AutOperator_Table"))
+            Assert.Empty(rows("AutOperatorDetail_Table"))
+        Finally
+            UI.Answer = DialogResult.OK
+            CloseHub()
+            UI.Run(Sub() CallRouteTests.DeleteRows("select * from Login_Table where Login = '7401'"))
+        End Try
+    End Sub
+
+    ''' <summary>Sends "GET path" to 127.0.0.1:80 and returns the status line and the body.</summary>
+    Private Shared Function HttpGet(path As String) As String()
+        Using c As New TcpClient("127.0.0.1", 80)
+            Dim req = Text.Encoding.ASCII.GetBytes("GET " & path & " HTTP/1.1" & vbCrLf & "Host: 127.0.0.1" & vbCrLf & vbCrLf)
+            c.GetStream().Write(req, 0, req.Length)
+            Dim answer = New StreamReader(c.GetStream()).ReadToEnd()
+            Return {answer.Substring(0, answer.IndexOf(vbCr)), answer.Substring(answer.IndexOf(vbCrLf & vbCrLf) + 4)}
+        End Using
+    End Function
+
+    ''' <summary>Runs the provisioning HTTP server as BtnStart does (shown, then hidden) on 127.0.0.1, then closes it.</summary>
+    Private Shared Sub WithHttpServer(body As Action)
+        UI.StartProgram()
+        Dim saved = UI.Run(Function() UI.Forms.frmStart.txtListenIP.Text)
+        Try
+            UI.Run(Sub()
+                       UI.Forms.frmStart.txtListenIP.Text = "127.0.0.1"
+                       UI.Forms.frmHTTPServer.Show()
+                       UI.Forms.frmHTTPServer.Visible = False
+                   End Sub)
+            body()
+        Finally
+            UI.Run(Sub()
+                       UI.Forms.frmHTTPServer.Close()
+                       UI.Forms.frmStart.txtListenIP.Text = saved
+                   End Sub)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub HttpServerServesPhoneFileAnswers404AndLogsEachRequest()
+        Dim cfg As String = UI.Home & "/Provisioning/cfg000b82ab7501.xml"
+        WithHttpServer(Sub()
+                           File.WriteAllText(cfg, "<gs_provision/>")
+                           Try
+                               Assert.Equal({"HTTP/1.1 200 OK", "<gs_provision/>"}, HttpGet("/cfg000b82ab7501.xml"))
+                               Assert.Equal("HTTP/1.1 404 Not Found", HttpGet("/cfg000b82ab7502.xml")(0))
+                               UI.WaitFor(Function() UI.Forms.frmHTTPServer.ListBox1.Items.Count >= 3)
+                               Dim log = UI.Run(Function() UI.Forms.frmHTTPServer.ListBox1.Items.Cast(Of Object).Select(Function(i) i.ToString()).ToList())
+                               Assert.EndsWith("GET /cfg000b82ab7502.xml -> 404", log(0))
+                               Assert.EndsWith("GET /cfg000b82ab7501.xml -> 200", log(1))
+                           Finally
+                               File.Delete(cfg)
+                           End Try
+                       End Sub)
+        ' Closed, the server takes no more requests.
+        Assert.ThrowsAny(Of SocketException)(Function() HttpGet("/cfg000b82ab7501.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub HttpServerKeepsToProvisioningAndServesPhoneBookFolder()
+        Dim book As String = UI.Home & "/Provisioning/PhoneBook/phonebook.xml"
+        Dim cfg As String = UI.Home & "/Provisioning/cfg000B82AB7601.xml"
+        Dim hadBook As Boolean = File.Exists(book)
+        WithHttpServer(Sub()
+                           If Not hadBook Then File.WriteAllText(book, "<AddressBook/>")
+                           File.WriteAllText(cfg, "<gs_provision/>")
+                           Try
+                               ' Files beside the program (modell.txt, pbx.pck) stay out of reach, and so does the phone book database.
+                               For Each outside In {"/../modell.txt", "/%2e%2e%5cmodell.txt", "/PhoneBook/../../pbx.pck", "/PhoneBook/PhoneBook.pck", "/"}
+                                   Assert.Equal("HTTP/1.1 404 Not Found", HttpGet(outside)(0))
+                               Next
+                               ' The phone book address the phones are given (P331 = listen IP & "/PhoneBook"), and a MAC asked in other case.
+                               Assert.Equal(File.ReadAllText(book), HttpGet("/PhoneBook/phonebook.xml")(1))
+                               Assert.Equal("<gs_provision/>", HttpGet("/cfg000b82ab7601.xml")(1))
+                           Finally
+                               If Not hadBook Then File.Delete(book)
+                               File.Delete(cfg)
+                           End Try
+                       End Sub)
+    End Sub
+End Class
