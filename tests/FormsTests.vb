@@ -14,12 +14,28 @@ Public Class FormsTests
         UI.StartProgram()
         UI.Run(Sub() UI.Forms.frmStart.BeginInvoke(New Action(Sub() UI.Forms.frmStart.btnSettings.PerformClick())))
         UI.WaitFor(Function() Application.OpenForms.OfType(Of frmMainForm)().Any(Function(f) f.Visible))
-        UI.Run(Sub()
-                   Dim tree = UI.Forms.frmMainForm.TreeView1
-                   Dim node = tree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = tag)
-                   Invoke(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
-               End Sub)
+        UI.Run(Sub() ClickNode(tag))
     End Sub
+
+    ''' <summary>A click on the hub's tree node of that tag (on the program's thread).</summary>
+    Friend Shared Sub ClickNode(tag As String)
+        Dim tree = UI.Forms.frmMainForm.TreeView1
+        Dim node = tree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = tag)
+        Invoke(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+    End Sub
+
+    ''' <summary>The rows the query gives, one text per row (the fields joined by spaces).</summary>
+    Friend Shared Function Rows(sql As String, ParamArray fields() As String) As List(Of String)
+        Return UI.Run(Function()
+                          Dim rs As New ADODB.Recordset, found As New List(Of String)
+                          rs.Open(sql, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+                          Do While Not rs.EOF
+                              found.Add(String.Join(" ", fields.Select(Function(f) rs.Fields(f).Value.ToString())))
+                              rs.MoveNext()
+                          Loop
+                          Return found
+                      End Function)
+    End Function
 
     Friend Shared Sub CloseHub()
         UI.Run(Sub() UI.Forms.frmMainForm.btnExit.PerformClick())
@@ -120,9 +136,7 @@ Public Class FormsTests
                        f.frmAddEditLogin.chkDivAlways.Checked = True
                        f.frmAddEditLogin.txtDivAlwaysNb.Text = "7399"
                        f.frmAddEditLogin.cmdSave.PerformClick()
-                       Dim rs As New ADODB.Recordset
-                       rs.Open("select * from Login_Table where Login = '7301'", oConn, 2, 3)
-                       Assert.Equal("Hall 7301", rs.Fields("Nombre").Value)
+                       Assert.Equal({"Hall 7301 True 7399"}, Rows("select * from Login_Table where Login = '7301'", "Nombre", "DivAlways", "DivAlwaysNb"))
                        ' A new extension starts without the forwarding of the one edited before.
                        f.frmLoginList.cmdNew.PerformClick()
                        Assert.False(f.frmAddEditLogin.chkDivAlways.Checked)
@@ -145,6 +159,7 @@ Public Class FormsTests
                        UI.Forms.frmStart.txtListenIP.Text = saved(0)
                        UI.Forms.frmStart.txtSipPort.Text = saved(1)
                        bStatusRun = False
+                       CallRouteTests.DeleteRows("select * from Login_Table where Login = '7301'")
                    End Sub)
         End Try
     End Sub
@@ -154,16 +169,7 @@ Public Class FormsTests
         UI.StartProgram()
         UI.Run(Sub() CallRouteTests.AddRow("Login_Table", "Login", "7401", "Password", "", "Nombre", "Op 7401"))
         Dim wave As String = UI.Home & "\SystemMsg\beep.wav"
-        Dim rows = Function(table As String) UI.Run(Function()
-                                                        Dim rs As New ADODB.Recordset, found As New List(Of String)
-                                                        rs.Open("select * from " & table & " where AutOperatorName = 'Menu1'", oConn, 2, 3)
-                                                        Do While Not rs.EOF
-                                                            found.Add(If(table = "AutOperator_Table", rs.Fields("InboundTelNb").Value & " " & rs.Fields("DigitPlayWave").Value,
-                                                                         rs.Fields("Digit").Value & " " & rs.Fields("DigitUser").Value & " " & rs.Fields("Description").Value))
-                                                            rs.MoveNext()
-                                                        Loop
-                                                        Return found
-                                                    End Function)
+        Dim head = "select * from AutOperator_Table where AutOperatorName = 'Menu1'", digits = head.Replace("_Table", "Detail_Table")
         Try
             OpenHubPage("AutOperator")
             UI.Run(Sub()
@@ -179,8 +185,8 @@ Public Class FormsTests
                        Next
                        f.cmdSave.PerformClick()
                    End Sub)
-            Assert.Equal({"5550 " & wave}, rows("AutOperator_Table"))
-            Assert.Equal({"1 7401 Sales", "2 7401 Support"}, rows("AutOperatorDetail_Table").OrderBy(Function(x) x))
+            Assert.Equal({"5550 " & wave}, Rows(head, "InboundTelNb", "DigitPlayWave"))
+            Assert.Equal({"1 7401 Sales", "2 7401 Support"}, Rows(digits, "Digit", "DigitUser", "Description").OrderBy(Function(x) x))
 
             ' Edit: the operator loads back from the list; one digit removed, the number changed.
             UI.Run(Sub()
@@ -193,13 +199,12 @@ Public Class FormsTests
                        f.txtInboundTelNb.Text = "5551"
                        f.cmdSave.PerformClick()
                    End Sub)
-            Assert.Equal({"5551 " & wave}, rows("AutOperator_Table"))
-            Assert.Equal({"1 7401 Sales"}, rows("AutOperatorDetail_Table"))
+            Assert.Equal({"5551 " & wave}, Rows(head, "InboundTelNb", "DigitPlayWave"))
+            Assert.Equal({"1 7401 Sales"}, Rows(digits, "Digit", "DigitUser", "Description"))
 
             ' A line set to the automatic operator offers it and lists its digits.
             UI.Run(Sub()
-                       Dim tree = UI.Forms.frmMainForm.TreeView1
-                       Invoke(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(tree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = "Lines"), MouseButtons.Left, 1, 0, 0))
+                       ClickNode("Lines")
                        UI.Forms.frmLinesList.cmdNew.PerformClick()
                        UI.Forms.frmLineMain.TabCtrlMain.SelectedIndex = 1
                        Dim c = UI.Forms.frmLineConfig
@@ -214,19 +219,22 @@ Public Class FormsTests
             ' Delete, from the automatic operator page again.
             UI.Answer = DialogResult.Yes
             UI.Run(Sub()
-                       Dim tree = UI.Forms.frmMainForm.TreeView1
-                       Invoke(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(tree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = "AutOperator"), MouseButtons.Left, 1, 0, 0))
+                       ClickNode("AutOperator")
                        Dim f = UI.Forms.frmAutOperator
                        Invoke(f.grdAutOperatorList, "OnCellClick", New DataGridViewCellEventArgs(1, f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "Menu1").Index))
                        f.cmdDelete.PerformClick()
                        Assert.DoesNotContain("Menu1", f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
                    End Sub)
-            Assert.Empty(rows("AutOperator_Table"))
-            Assert.Empty(rows("AutOperatorDetail_Table"))
+            Assert.Empty(Rows(head))
+            Assert.Empty(Rows(digits))
         Finally
             UI.Answer = DialogResult.OK
             CloseHub()
-            UI.Run(Sub() CallRouteTests.DeleteRows("select * from Login_Table where Login = '7401'"))
+            UI.Run(Sub()
+                       For Each query In {head, digits, "select * from Login_Table where Login = '7401'"}
+                           CallRouteTests.DeleteRows(query)
+                       Next
+                   End Sub)
         End Try
     End Sub
 
