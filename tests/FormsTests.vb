@@ -301,7 +301,7 @@ Public Class FormsTests
                                    Assert.Equal("HTTP/1.1 404 Not Found", HttpGet(outside)(0))
                                Next
                                ' The phone book address the phones are given (P331 = listen IP & "/PhoneBook"), and a MAC asked in other case.
-                               Assert.Equal(File.ReadAllText(book), HttpGet("/PhoneBook/phonebook.xml")(1))
+                               Assert.Equal(Text.Encoding.UTF8.GetString(File.ReadAllBytes(book)), HttpGet("/PhoneBook/phonebook.xml")(1))
                                Assert.Equal("<gs_provision/>", HttpGet("/cfg000b82ab7601.xml")(1))
                            Finally
                                If Not hadBook Then File.Delete(book)
