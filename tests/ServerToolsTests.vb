@@ -172,4 +172,16 @@ Public Class ServerToolsTests
             File.Delete(Path.Combine(UI.Home, "garmeRo-setup.zip"))
         End Try
     End Sub
+    <Fact>
+    Public Sub WebsiteButtonOpensTheVendorPageInTheBrowser()
+        UI.StartProgram()
+        Dim opened As String = Path.Combine(UI.Home, "opened.txt")
+        Dim browser As String = Path.Combine(UI.Home, "browser.sh")
+        File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x '" & browser & "'").WaitForExit()
+        Environment.SetEnvironmentVariable("BROWSER", browser)
+        UI.Run(Sub() UI.Forms.frmStart.cmdWebsite.PerformClick())
+        UI.WaitFor(Function() File.Exists(opened) AndAlso File.ReadAllText(opened).Length > 0)
+        Assert.Equal("http://www.pbxvendor.example/", File.ReadAllText(opened).Trim())
+    End Sub
 End Class

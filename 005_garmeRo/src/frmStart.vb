@@ -444,7 +444,8 @@ Public Class frmStart
     Private Sub cmdWebsite_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdWebsite.Click
         If My.Computer.Network.IsAvailable Then
             Dim sWebsite As String = "http://www.pbxvendor.example/"
-            Process.Start(sWebsite)
+            ' Mono no longer hands an address to the desktop's opener by itself.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then Process.Start("xdg-open", sWebsite) Else Process.Start(sWebsite)
         Else
             m = strCaptionTexts(53)
             MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(509))
