@@ -1,0 +1,272 @@
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Reflection
+
+''' <summary>
+''' Starts the PBX as frmStart does once the licence has let it (listen IP and SIP port stored in
+''' SipServer_Table and shown in frmStart, then StartPBX on the program's thread) with the rows a
+''' test adds, and on Dispose stops it and takes the rows and settings back.
+''' </summary>
+Friend Class Pbx
+    Implements IDisposable
+    Public ReadOnly Port As Integer
+    Private ReadOnly Rows As New List(Of ADODB.Recordset)
+    Private ReadOnly Phones As New List(Of SipPhone)
+    Private ReadOnly Saved As New Dictionary(Of String, Object)
+
+    Public Sub New()
+        UI.StartProgram()
+        Dim u As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
+        Port = CType(u.Client.LocalEndPoint, IPEndPoint).Port
+        u.Close()
+        Setting("ListenIP", "127.0.0.1")
+        Setting("SipListenPort", CStr(Port))
+    End Sub
+
+    ''' <summary>The program's engine wrapper (frmStart.m_objServerExCOM); on the program's thread only.</summary>
+    Public Shared ReadOnly Property Ex As cServerExCOM
+        Get
+            Return CType(GetType(frmStart).GetField("m_objServerExCOM", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(UI.Forms.frmStart), cServerExCOM)
+        End Get
+    End Property
+
+    ''' <summary>The program's call records (cCallList), read on its thread.</summary>
+    Public Shared Function Calls() As List(Of cCallData)
+        Return UI.Run(Function() Ex.m_objCallsession.m_objCallList.m_objCallList.Values.Cast(Of cCallData).ToList())
+    End Function
+
+    ''' <summary>Column 0 and 3 (call id, state) of grdCalls.</summary>
+    Public Shared Function Grid() As List(Of String)
+        Return UI.Run(Function() UI.Forms.frmStart.grdCalls.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value.ToString() & " " & CStr(r.Cells(3).Value)).ToList())
+    End Function
+
+    ''' <summary>Writes a SipServer_Table (DNu = 1) value, keeping the old one for Dispose.</summary>
+    Public Sub Setting(name As String, value As Object)
+        UI.Run(Sub()
+                   Dim rs As New ADODB.Recordset
+                   rs.Open("select * from SipServer_Table Where DNu = 1", oConn, 2, 3)
+                   If Not Saved.ContainsKey(name) Then Saved(name) = rs.Fields(name).Value
+                   rs.Fields(name).Value = value
+                   rs.Update()
+               End Sub)
+    End Sub
+
+    ''' <summary>Adds a row through a recordset's AddNew/Update, as the settings pages write them.</summary>
+    Public Sub Row(table As String, ParamArray values() As Object)
+        UI.Run(Sub()
+                   Dim rs As New ADODB.Recordset
+                   rs.Open("select * from " & table, oConn, 2, 3)
+                   rs.AddNew()
+                   For i = 0 To values.Length - 1 Step 2
+                       rs.Fields(values(i)).Value = values(i + 1)
+                   Next
+                   rs.Update()
+                   Rows.Add(rs)
+               End Sub)
+    End Sub
+
+    Public Sub Extension(ParamArray logins() As String)
+        For Each l In logins
+            Row("Login_Table", "Login", l, "Password", "pw", "Nombre", "Name " & l, "Alias", "A" & l, "Codec", "324")
+        Next
+    End Sub
+
+    ''' <summary>A line (LineType 'Line') whose proxy is the phone given, routing incoming calls by IncallType/IncallTo.</summary>
+    Public Sub Line(id As Integer, name As String, proxy As SipPhone, incallType As String, incallTo As String, Optional type As String = "Line")
+        Row("ExtLine_Table", "LineID", id, "LineName", name, "UserName", "u" & id, "AuthUser", "u" & id, "Password", "", "Codec", "324",
+            "DisplayName", name, "IncallTo", incallTo, "IncallType", incallType, "Proxy", "127.0.0.1:" & proxy.Port,
+            "DomainRealm", If(type = "Line", "127.0.0.1", "127.0.0.1:" & proxy.Port), "RegOnStartUp", True, "LineType", type)
+    End Sub
+
+    Public Function Phone(user As String) As SipPhone
+        Dim p As New SipPhone(user, Port)
+        Phones.Add(p)
+        Return p
+    End Function
+
+    ''' <summary>A phone registered as the extension user.</summary>
+    Public Function Registered(user As String) As SipPhone
+        Dim p = Phone(user)
+        p.Register()
+        p.Expect("200")
+        Return p
+    End Function
+
+    Public Sub Start()
+        UI.Run(Sub()
+                   PBX_ListenIP = "127.0.0.1"
+                   UI.Forms.frmStart.txtListenIP.Text = "127.0.0.1"
+                   UI.Forms.frmStart.txtSipPort.Text = CStr(Port)
+                   UI.Forms.frmStart.StartPBX()
+               End Sub)
+    End Sub
+
+    Public Sub [Stop]()
+        UI.Run(Sub() UI.Forms.frmStart.StopPBX())
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        [Stop]()
+        For Each p In Phones
+            p.Dispose()
+        Next
+        UI.Run(Sub()
+                   For Each rs In Rows
+                       rs.Delete()
+                   Next
+                   UI.Forms.frmStart.txtListenIP.Text = ""
+                   UI.Forms.frmStart.txtSipPort.Text = ""
+               End Sub)
+        For Each kv In Saved
+            Setting(kv.Key, kv.Value)
+        Next
+    End Sub
+End Class
+
+''' <summary>
+''' The call flows through the SIP engine as phones and lines drive them: SIP over UDP on
+''' 127.0.0.1, seen in the program's own state (users, grids, call records, files) and the replies.
+''' </summary>
+Public Class CallFlowTests
+
+    Private Shared Function GridHas(grid As Func(Of frmStart, DataGridView), col0 As String, Optional state As String = Nothing) As Boolean
+        Return UI.Run(Function() grid(UI.Forms.frmStart).Rows.Cast(Of DataGridViewRow).Any(
+                          Function(r) CStr(r.Cells(0).Value) = col0 AndAlso (state Is Nothing OrElse CStr(r.Cells(2).Value) = state)))
+    End Function
+
+    ''' <summary>G5, G6: the start loads prompts, extensions, lines, gateways and queues; the stop ends it all.</summary>
+    <Fact>
+    Public Sub StartLoadsEverythingAndStopEndsIt()
+        Using p As New Pbx
+            p.Extension("201", "202")
+            Dim provider = p.Phone("provider"), ata = p.Phone("ata")
+            p.Line(7, "Provider", provider, "4", "Sales")
+            p.Line(8, "Ata", ata, "1", "201", "ATA")
+            p.Row("Queue_Table", "QueueName", "Sales", "QueueMusicFile", UI.Home & "\SystemMsg\Hold.wav")
+            p.Row("QueueDetail_Table", "QueueName", "Sales", "Extension", "202")
+            p.Start()
+            Assert.Contains("REGISTER", provider.Expect("REGISTER").Text)
+            UI.WaitFor(Function() GridHas(Function(f) f.grdLines, "7", "Registered") AndAlso GridHas(Function(f) f.grdLines, "8", "Loaded"))
+            UI.Run(Sub()
+                       Assert.True(bStatusRun)
+                       Assert.True(wavThanks_For_CallingID > 0 AndAlso wav32 > 0 AndAlso aktHoldToneID > 100000)
+                       Dim users As New ArrayList
+                       Pbx.Ex.GetUserAll(users)
+                       Assert.Equal({"201", "202", "u8"}, users.Cast(Of String).OrderBy(Function(s) s).ToArray())
+                       Assert.NotNull(Pbx.Ex.m_objQueueList.FindQueue("sales"))
+                   End Sub)
+            Assert.True(UI.Run(Function() Pbx.Ex.KillVaxTeleTick(2001)))   ' the queue tick runs
+            p.Stop()
+            UI.Run(Sub()
+                       Assert.True(UI.Forms.frmStart.BtnStart.Enabled)
+                       Assert.Equal(0, UI.Forms.frmStart.grdLines.RowCount)
+                       Dim users As New ArrayList
+                       Pbx.Ex.GetUserAll(users)
+                       Assert.Empty(users)
+                   End Sub)
+            Dim phone = p.Phone("201")
+            phone.Register()
+            Assert.Throws(Of TimeoutException)(Sub() phone.Expect("200", seconds:=1))
+        End Using
+    End Sub
+
+    ''' <summary>G7: a known extension registers and is listed; an unknown login is refused and not listed.</summary>
+    <Fact>
+    Public Sub ExtensionRegistersUnknownLoginDoesNot()
+        Using p As New Pbx
+            p.Extension("201")
+            p.Start()
+            p.Registered("201")
+            UI.WaitFor(Function() GridHas(Function(f) f.grdUser, "201"))
+            Assert.Equal("1", UI.Run(Function() UI.Forms.frmStart.bezRegisteredUser.Text))
+            Dim stranger = p.Phone("999")
+            stranger.Register()
+            stranger.Expect("404")
+            Assert.False(GridHas(Function(f) f.grdUser, "999"))
+        End Using
+    End Sub
+    ''' <summary>Answers a call the PBX offers the phone and waits for the ACK.</summary>
+    Private Shared Function Answer(phone As SipPhone, Optional ring As Boolean = False) As SipCall
+        Dim inv = phone.Expect("INVITE")
+        If ring Then phone.Reply(inv, 180)
+        Dim c = phone.Reply(inv, 200)
+        phone.Expect("ACK")
+        Return c
+    End Function
+
+    ''' <summary>Waits for the 200 to the phone's INVITE and acknowledges it.</summary>
+    Private Shared Sub Connected(phone As SipPhone, c As SipCall)
+        phone.Expect("200", c)
+        phone.InDialog(c, "ACK")
+    End Sub
+
+    ''' <summary>Both records of the calls bound to each other, connected, in one session.</summary>
+    Private Shared Function Bridged(idA As Integer, idB As Integer) As Boolean
+        Dim a = Pbx.Calls().FirstOrDefault(Function(c) c.m_nCallId = idA), b = Pbx.Calls().FirstOrDefault(Function(c) c.m_nCallId = idB)
+        Return a IsNot Nothing AndAlso b IsNot Nothing AndAlso a.m_objBindCallData Is b AndAlso b.m_objBindCallData Is a AndAlso
+            a.m_bConnected AndAlso b.m_bConnected AndAlso a.m_nSessionId = b.m_nSessionId AndAlso a.m_nSessionId <> -1 AndAlso
+            UI.Run(Function() Pbx.Ex.GetCallSession(idA) = a.m_nSessionId AndAlso Pbx.Ex.GetCallSession(idB) = a.m_nSessionId)
+    End Function
+
+    ''' <summary>G8: ringing reaches the caller, the answer bridges both legs, hold and unhold, hang-up closes both.</summary>
+    <Fact>
+    Public Sub ExtensionCallsExtension()
+        Using p As New Pbx
+            p.Extension("201", "202")
+            p.Start()
+            Dim a = p.Registered("201"), b = p.Registered("202")
+            Dim ca = a.Invite("202")
+            Dim inv = b.Expect("INVITE")
+            b.Reply(inv, 180)
+            a.Expect("180", ca)
+            Dim ids = Pbx.Calls().Select(Function(c) c.m_nCallId).OrderBy(Function(i) i).ToArray()
+            Assert.Equal({ids(0) & " Calling"}, Pbx.Grid())
+            Dim cb = b.Reply(inv, 200)
+            Connected(a, ca)
+            b.Expect("ACK")
+            UI.WaitFor(Function() Bridged(ids(0), ids(1)) AndAlso Pbx.Grid().SequenceEqual({ids(0) & " Connected"}))
+            a.Hold(ca, True)
+            a.Expect("200", ca)
+            UI.WaitFor(Function() Pbx.Grid()(0) = ids(0) & " OnHold" AndAlso Pbx.Ex.GetCallSession(ids(1)) = aktHoldToneID)
+            a.Hold(ca, False)
+            a.Expect("200", ca)
+            UI.WaitFor(Function() Pbx.Grid()(0) = ids(0) & " OffHold" AndAlso Bridged(ids(0), ids(1)))
+            a.InDialog(ca, "BYE")
+            a.Expect("200", ca)
+            b.Expect("BYE", cb)
+            UI.WaitFor(Function() Pbx.Calls().Count = 0 AndAlso Pbx.Grid().Count = 0)
+        End Using
+    End Sub
+
+    ''' <summary>G9: a dial-plan prefix sends the number through its line's proxy; an x-PBX route dials the remote PBX's URI.</summary>
+    <Fact>
+    Public Sub ExtensionDialsOutByPrefix()
+        Using p As New Pbx
+            p.Extension("201")
+            Dim provider = p.Phone("provider"), remote = p.Phone("remote")
+            p.Line(7, "Provider", provider, "1", "201")
+            p.Line(9, "Remote", remote, "1", "201", "x-PBX")
+            p.Row("DialPlan_Table", "Prefijo", "9", "CallPrefix", "", "LineName", "Provider")
+            p.Row("DialPlan_Table", "Prefijo", "8", "CallPrefix", "", "LineName", "Remote")
+            p.Start()
+            provider.Expect("REGISTER")
+            Dim a = p.Registered("201")
+            Dim c1 = a.Invite("95551234")
+            Dim inv = provider.Expect("INVITE")
+            Assert.StartsWith("INVITE sip:5551234@127.0.0.1 ", inv.Text)
+            provider.Reply(inv, 200)
+            Connected(a, c1)
+            a.InDialog(c1, "BYE")
+            provider.Expect("BYE")
+            Dim c2 = a.Invite("8300")
+            inv = remote.Expect("INVITE")
+            Assert.StartsWith("INVITE sip:8300@127.0.0.1:" & remote.Port & " ", inv.Text)
+            Assert.Contains("<sip:201@127.0.0.1>", inv("From"))
+            remote.Reply(inv, 200)
+            Connected(a, c2)
+            a.InDialog(c2, "BYE")
+            remote.Expect("BYE")
+            UI.WaitFor(Function() Pbx.Calls().Count = 0)
+        End Using
+    End Sub
+End Class
