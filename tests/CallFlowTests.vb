@@ -269,4 +269,70 @@ Public Class CallFlowTests
             UI.WaitFor(Function() Pbx.Calls().Count = 0)
         End Using
     End Sub
+
+    ''' <summary>The call record whose user or caller id is the one given.</summary>
+    Private Shared Function Leg(user As String) As cCallData
+        Return Pbx.Calls().First(Function(c) c.m_sUserId = user OrElse c.m_sCallerId = user)
+    End Function
+
+    ''' <summary>G10: a call from a line reaches the user, ring group, queue or automatic operator its line names; reject refuses it.</summary>
+    <Fact>
+    Public Sub LineCallReachesItsTarget()
+        Using p As New Pbx
+            p.Extension("201", "202")
+            Dim toUser = p.Phone("5550001"), toGroup = p.Phone("5550002"), toQueue = p.Phone("5550003"), toMenu = p.Phone("5550004"), refused = p.Phone("5550005")
+            p.Line(11, "L11", toUser, "1", "201")
+            p.Line(12, "L12", toGroup, "2", "Team")
+            p.Line(13, "L13", toQueue, "4", "Sales")
+            p.Line(14, "L14", toMenu, "5", "Menu")
+            p.Line(15, "L15", refused, "0", "")
+            p.Row("RingGroups_Table", "RingGroupName", "Team", "Extension", "201")
+            p.Row("RingGroups_Table", "RingGroupName", "Team", "Extension", "202")
+            p.Row("Queue_Table", "QueueName", "Sales", "QueueMusicFile", UI.Home & "\SystemMsg\Hold.wav")
+            p.Row("QueueDetail_Table", "QueueName", "Sales", "Extension", "202")
+            p.Row("AutOperator_Table", "AutOperatorName", "Menu", "DigitPlayWave", UI.Home & "\SystemMsg\English\ActivateAutAttent.wav")
+            p.Row("AutOperatorDetail_Table", "AutOperatorName", "Menu", "Digit", "1", "DigitUser", "202")
+            p.Start()
+            Dim e201 = p.Registered("201"), e202 = p.Registered("202")
+
+            ' Connect to user: 201 rings with the caller's number behind a 0.
+            Dim c = toUser.Invite("u11")
+            Dim inv = e201.Expect("INVITE")
+            Assert.Contains("<sip:05550001@", inv("From"))
+            e201.Reply(inv, 200)
+            Connected(toUser, c)
+            toUser.InDialog(c, "BYE")
+            e201.Expect("BYE")
+
+            ' Ring group: both members ring, the first to answer gets the call, the other is cancelled.
+            c = toGroup.Invite("u12")
+            Dim ring201 = e201.Expect("INVITE")
+            e202.Reply(e202.Expect("INVITE"), 200)
+            Connected(toGroup, c)
+            e201.Expect("CANCEL")
+            toGroup.InDialog(c, "BYE")
+            e202.Expect("BYE")
+
+            ' Queue: the caller is answered and waits, the agent rings.
+            c = toQueue.Invite("u13")
+            Connected(toQueue, c)
+            e202.Expect("INVITE")
+            toQueue.InDialog(c, "BYE")
+            e202.Expect("CANCEL")
+
+            ' Automatic operator: the caller is answered with the menu; digit 1 rings 202.
+            c = toMenu.Invite("u14")
+            Connected(toMenu, c)
+            toMenu.Digit(c, "1")
+            Answer(e202)
+            UI.WaitFor(Function() Bridged(Leg("05550004").m_nCallId, Leg("202").m_nCallId))
+            toMenu.InDialog(c, "BYE")
+            e202.Expect("BYE")
+
+            ' Reject: refused at once.
+            c = refused.Invite("u15")
+            refused.Expect("486", c)
+            UI.WaitFor(Function() Pbx.Calls().Count = 0 AndAlso Pbx.Grid().Count = 0)
+        End Using
+    End Sub
 End Class

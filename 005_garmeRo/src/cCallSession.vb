@@ -159,6 +159,11 @@ Public Class cCallSession
                 Call SetCallToQueue(nSessionId, sCallerId, sToOrbitID)
                 Exit Sub
 
+            ElseIf nToPeerType = PEER_TYPE_REJECT_CALL Then
+                ' The line rejects its calls: the call is closed unanswered.
+                Call CloseCall(m_objCallList.AddCall(nSessionId))
+                Exit Sub
+
             ElseIf nToPeerType = 3003 Then
                 ' The arguments shift here: sToPeerName arrives as sDialToNo and sToOrbitID as
                 ' sToPeerName. The target URI is therefore "sip:" + peer name + "@" + orbit id.

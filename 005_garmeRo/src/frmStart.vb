@@ -886,7 +886,7 @@ Public Class frmStart
                             Dim nTempPlayWavID As Integer
                             nTempPlayWavID = m_objServerExCOM.PlayWaveLoadFile(sDigitPlayWave)
                             Dim sLoadAutOpName As String = AutOperator.Fields("AutOperatorName").Value
-                            m_objServerExCOM.objAutOpList.LoadAutOperator(sLoadAutOpName, nTempPlayWavID)
+                            ResetAutOperator(sLoadAutOpName, nTempPlayWavID)
                         End If
                     End If
 
@@ -1029,7 +1029,7 @@ Public Class frmStart
                         Dim sTempOperatorWord = Trim(AutOperator.Fields("DigitPlayWave").Value.ToString)
                         Dim nTempOperatorPlayWavID = m_objServerExCOM.PlayWaveLoadFile(sTempOperatorWord)
                         Dim sAutOperatorName As String = AutOperator.Fields("AutOperatorName").Value
-                        m_objServerExCOM.objAutOpList.LoadAutOperator(sAutOperatorName, nTempOperatorPlayWavID)
+                        ResetAutOperator(sAutOperatorName, nTempOperatorPlayWavID)
                     End If
                 End If
 
