@@ -1,6 +1,7 @@
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
+Imports System.Threading
 
 ''' <summary>
 ''' Starts the PBX as frmStart does once the licence has let it (listen IP and SIP port stored in
@@ -176,9 +177,12 @@ Public Class CallFlowTests
         Using p As New Pbx
             p.Extension("201")
             p.Start()
-            p.Registered("201")
-            UI.WaitFor(Function() GridHas(Function(f) f.grdUser, "201"))
-            Assert.Equal("1", UI.Run(Function() UI.Forms.frmStart.bezRegisteredUser.Text))
+            For Each run In {1, 2}   ' the count starts again after a stop
+                p.Registered("201")
+                UI.WaitFor(Function() GridHas(Function(f) f.grdUser, "201"))
+                Assert.Equal("1", UI.Run(Function() UI.Forms.frmStart.bezRegisteredUser.Text))
+                If run = 1 Then p.Stop() : p.Start()
+            Next
             Dim stranger = p.Phone("999")
             stranger.Register()
             stranger.Expect("404")
@@ -335,4 +339,198 @@ Public Class CallFlowTests
             UI.WaitFor(Function() Pbx.Calls().Count = 0 AndAlso Pbx.Grid().Count = 0)
         End Using
     End Sub
+
+    ''' <summary>G11: *11 records the greeting, *10 switches the answer machine on, a line call hears it and
+    ''' leaves a message in AnswerMachine\, *1 plays it and 7 deletes it, *10 switches it off.</summary>
+    <Fact>
+    Public Sub AnswerMachine()
+        Dim greeting = Path.Combine(UI.Home, "SystemMsg/AnswerMachine/answermachine.wav"), message = Path.Combine(UI.Home, "AnswerMachine/0001.wav")
+        Using p As New Pbx
+            p.Extension("201")
+            Dim provider = p.Phone("5550007")
+            p.Line(7, "Provider", provider, "1", "201")
+            p.Row("AnswerMachine_Table", "DayNb", CInt(Now.DayOfWeek + 6) Mod 7 + 1, "AktDay", Now.DayOfWeek.ToString(), "StartHour", "00:00", "EndHour", "23:59")
+            p.Setting("AnswerMachine", False)
+            p.Setting("AnswerMachineMusic", "")
+            p.Setting("RecordMessage", True)
+            p.Start()
+            Dim a = p.Registered("201")
+
+            Dim c = a.Invite("*11")
+            Connected(a, c)
+            UI.WaitFor(Function() File.Exists(greeting))   ' prompt, beep, then the recording starts
+            a.Digit(c, "3")   ' no code: "*" starts the digits afresh, then 5 saves
+            a.Digit(c, "*")
+            a.Digit(c, "5")
+            a.Expect("BYE", c)
+            Assert.Equal(UI.Home & "\SystemMsg\AnswerMachine\answermachine.wav", UI.Run(Function() Setting("AnswerMachineMusic")))
+            Assert.True(New FileInfo(greeting).Length > 44)
+
+            p.Stop()
+            p.Start()
+            a = p.Registered("201")
+            c = a.Invite("*10")
+            Connected(a, c)
+            a.Expect("BYE", c)
+            Assert.True(UI.Run(Function() AnswerMachineAktive AndAlso CBool(Setting("AnswerMachine")) AndAlso
+                                   UI.Forms.frmStart.lstSystemMessages.Items.Cast(Of String).Any(Function(m) m.StartsWith("201 Activate Answermachine"))))
+
+            c = provider.Invite("u7")
+            Connected(provider, c)
+            UI.WaitFor(Function() File.Exists(message))   ' greeting, beep, then the caller's message is recorded
+            provider.InDialog(c, "BYE")
+            UI.WaitFor(Function() Pbx.Calls().Count = 0)
+            Assert.False(a.Has("INVITE"))
+            Assert.True(New FileInfo(message).Length > 44)
+
+            c = a.Invite("*1")
+            Connected(a, c)
+            UI.WaitFor(Function() UI.Forms.frmStart.grdCalls.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells(2).Value) = "Listen Answermachine"), 15)
+            a.Digit(c, "7")
+            a.Expect("BYE", c, 15)
+            Assert.False(File.Exists(message))
+
+            c = a.Invite("*10")
+            Connected(a, c)
+            a.Expect("BYE", c)
+            Assert.False(UI.Run(Function() AnswerMachineAktive OrElse CBool(Setting("AnswerMachine"))))
+        End Using
+        File.Delete(greeting)
+    End Sub
+
+    ''' <summary>G12: a queue caller is answered and waits, the free agent is dialled; a caller who finds the agent
+    ''' busy waits until the queue tick dials the agent again.</summary>
+    <Fact>
+    Public Sub QueueServesCallersInTurn()
+        Using p As New Pbx
+            p.Extension("202")
+            Dim provider = p.Phone("5550003")
+            p.Line(13, "L13", provider, "4", "Sales")
+            p.Row("Queue_Table", "QueueName", "Sales", "QueueMusicFile", UI.Home & "\SystemMsg\Hold.wav")
+            p.Row("QueueDetail_Table", "QueueName", "Sales", "Extension", "202")
+            p.Start()
+            Dim agent = p.Registered("202")
+            Dim first = provider.Invite("u13")
+            Connected(provider, first)
+            Dim a1 = Answer(agent)
+            UI.WaitFor(Function() Bridged(Leg("05550003").m_nCallId, Leg("202").m_nCallId))
+            Dim second = provider.Invite("u13")
+            Connected(provider, second)
+            Dim waiting = UI.Run(Function() Pbx.Ex.m_objQueueList.FindQueue("Sales").m_objQueueCallList)
+            UI.WaitFor(Function() waiting.Count = 1)
+            Thread.Sleep(2500)   ' a tick passes: the agent is busy, the caller keeps waiting
+            Assert.Equal(1, UI.Run(Function() waiting.Count))
+            Assert.False(agent.Has("INVITE"))
+            provider.InDialog(first, "BYE")
+            agent.Expect("BYE", a1)
+            Answer(agent)   ' the next tick dials the agent for the second caller
+            UI.WaitFor(Function() waiting.Count = 0 AndAlso Pbx.Calls().Count = 2 AndAlso Bridged(Pbx.Calls()(0).m_nCallId, Pbx.Calls()(1).m_nCallId))
+            provider.InDialog(second, "BYE")
+            agent.Expect("BYE")
+            UI.WaitFor(Function() Pbx.Calls().Count = 0)
+        End Using
+    End Sub
+
+    ''' <summary>G13: blind transfer (REFER) and attended transfer (REFER with Replaces) leave the other two parties bridged.</summary>
+    <Fact>
+    Public Sub BlindAndAttendedTransfer()
+        Using p As New Pbx
+            p.Extension("201", "202", "203")
+            p.Start()
+            Dim a = p.Registered("201"), b = p.Registered("202"), c = p.Registered("203")
+            ' Blind: 202 sends 201 on to 203.
+            Dim ab = a.Invite("202")
+            Dim ba = Answer(b)
+            Connected(a, ab)
+            b.InDialog(ba, "REFER", "Refer-To: <sip:203@127.0.0.1>" & vbCrLf & "Referred-By: <sip:202@127.0.0.1>" & vbCrLf)
+            b.Expect("202", ba)
+            b.Expect("NOTIFY")
+            b.Expect("BYE", ba)
+            Dim ca = Answer(c)
+            UI.WaitFor(Function() Pbx.Calls().Count = 2 AndAlso Bridged(Leg("201").m_nCallId, Leg("203").m_nCallId))
+            a.InDialog(ab, "BYE")
+            c.Expect("BYE", ca)
+            UI.WaitFor(Function() Pbx.Calls().Count = 0)
+            ' Attended: 201 calls 202, 202 calls 203 and then joins 201 to 203.
+            ab = a.Invite("202")
+            ba = Answer(b)
+            Connected(a, ab)
+            Dim bc = b.Invite("203")
+            ca = Answer(c)
+            Connected(b, bc)
+            UI.WaitFor(Function() Pbx.Calls().Count = 4)
+            b.InDialog(ba, "REFER", "Refer-To: <sip:203@127.0.0.1?Replaces=" & bc.CallId & "%3Bto-tag%3D" & bc.RemoteTag & "%3Bfrom-tag%3D" & bc.LocalTag & ">" & vbCrLf)
+            b.Expect("202", ba)
+            b.Expect("BYE", ba)
+            b.Expect("BYE", bc)
+            UI.WaitFor(Function() Pbx.Calls().Count = 2 AndAlso Bridged(Leg("201").m_nCallId, Leg("203").m_nCallId))
+            c.InDialog(ca, "BYE")
+            a.Expect("BYE", ab)
+            UI.WaitFor(Function() Pbx.Calls().Count = 0 AndAlso Pbx.Grid().Count = 0)
+        End Using
+    End Sub
+
+    ''' <summary>Star codes that carry a number: *13 stores the extension's redirect number and *12 switches the
+    ''' redirect, so calls to the extension go to that number by the dial plan; *15 stores the PBX redirect number.</summary>
+    <Fact>
+    Public Sub RedirectCodesKeepTheirNumber()
+        Using p As New Pbx
+            p.Extension("201", "202")
+            Dim provider = p.Phone("provider")
+            p.Line(7, "Provider", provider, "1", "201")
+            p.Row("DialPlan_Table", "Prefijo", "9", "CallPrefix", "0", "LineName", "Provider")
+            p.Setting("RedirectNb", "")
+            p.Start()
+            Dim a = p.Registered("201"), b = p.Registered("202")
+            For Each code In {"*1395551234", "*12", "*1595550000"}
+                Dim c = a.Invite(code)
+                Connected(a, c)
+                a.Expect("BYE", c)
+            Next
+            Assert.Equal("95550000", UI.Run(Function() Setting("RedirectNb")))
+            Dim ba = b.Invite("201")
+            Dim inv = provider.Expect("INVITE")
+            Assert.StartsWith("INVITE sip:05551234@127.0.0.1 ", inv.Text)
+            provider.Reply(inv, 486)
+            b.Expect("486", ba)
+            Dim off = a.Invite("*12")
+            Connected(a, off)
+            a.Expect("BYE", off)
+            ba = b.Invite("201")
+            a.Reply(a.Expect("INVITE"), 486)
+            b.Expect("486", ba)
+            UI.WaitFor(Function() Pbx.Calls().Count = 0)
+        End Using
+    End Sub
+
+    ''' <summary>Calls that do not connect: busy, unknown extension, no answer in IncommingCallTimeout,
+    ''' and a national number for an extension without national calls (forbidden prompt, then hung up).</summary>
+    <Fact>
+    Public Sub CallsThatDoNotConnectEndOnBothSides()
+        Using p As New Pbx
+            p.Extension("201", "202")
+            p.Setting("IncommingCallTimeout", "1")
+            p.Start()
+            Dim a = p.Registered("201"), b = p.Registered("202")
+            Dim c = a.Invite("202")
+            b.Reply(b.Expect("INVITE"), 486)
+            a.Expect("486", c)
+            c = a.Invite("299")
+            a.Expect("486", c)
+            c = a.Invite("202")
+            b.Expect("INVITE")
+            b.Expect("CANCEL", seconds:=3)
+            Assert.True(a.Expect("486", c, 3).Status >= 400)
+            c = a.Invite("0301234")
+            Connected(a, c)
+            a.Expect("BYE", c)
+            UI.WaitFor(Function() Pbx.Calls().Count = 0 AndAlso Pbx.Grid().Count = 0)
+        End Using
+    End Sub
+
+    Private Shared Function Setting(name As String) As Object
+        Dim rs As New ADODB.Recordset
+        rs.Open("select * from SipServer_Table Where DNu = 1", oConn, 2, 3)
+        Return rs.Fields(name).Value
+    End Function
 End Class

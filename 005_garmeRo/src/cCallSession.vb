@@ -204,11 +204,11 @@ Public Class cCallSession
         frmStart.grdCalls.Refresh()
 
 
-        ' Only *12, *14 and *22 carry trailing digits. For example "*125551234" becomes code "*12"
+        ' Only *12 to *15 and *22 carry trailing digits. For example "*125551234" becomes code "*12"
         ' with sFunction "5551234". For every other code sFunction stays empty and the whole
         ' string must match a Case; "*101" falls to Case Else.
         If sDialNo.Length > 3 Then
-            n = sDialNo.Substring(0, 3) = "*12" Or sDialNo.Substring(0, 3) = "*14" Or sDialNo.Substring(0, 3) = "*22"
+            n = sDialNo.Substring(0, 3) = "*12" Or sDialNo.Substring(0, 3) = "*13" Or sDialNo.Substring(0, 3) = "*14" Or sDialNo.Substring(0, 3) = "*15" Or sDialNo.Substring(0, 3) = "*22"
             If n Then
                 sFunction = sDialNo.Substring(3)
                 sDialNo = sDialNo.Substring(0, 3)

@@ -157,11 +157,11 @@ Public Class cDTMF
             Dim i As Integer
             Dim sCaller As String = ""
 
-            ' Column 0 of the calls grid holds the session id and is compared through Val. Column
+            ' Column 0 of the calls grid holds the call id of the session's call, compared through Val. Column
             ' 1 gives the caller for the log and column 2 receives the status text. Every matching
             ' row is updated.
             For i = 0 To frmStart.grdCalls.RowCount - 1
-                If nSessionId = Val(frmStart.grdCalls.Rows(i).Cells(0).Value) Then
+                If m_objServerExCOM.FindSessionID(nSessionId).m_nCallId = Val(frmStart.grdCalls.Rows(i).Cells(0).Value) Then
                     frmStart.grdCalls.Rows(i).Cells(2).Value = "Activate Answermachine"
                     sCaller = frmStart.grdCalls.Rows(i).Cells(1).Value.ToString
                     ShowSystemMessages(sCaller & " Activate Answermachine " & FormatDateTime(Now, DateFormat.ShortDate) & " " & FormatDateTime(Now, DateFormat.LongTime))

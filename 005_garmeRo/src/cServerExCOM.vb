@@ -366,7 +366,8 @@ Public Class cServerExCOM
     End Sub
 
     Public Overrides Sub OnDigitDetectDTMF(ByVal nSessionId As Integer, ByVal nCallId As Integer, ByVal nDigit As Integer)
-        m_objCallsession.OnDigitDetectDTMF(nSessionId, nCallId, nDigit)
+        ' The engine numbers the keys 0 to 15 (10 is "*", 11 is "#"); the call session compares the key's character.
+        m_objCallsession.OnDigitDetectDTMF(nSessionId, nCallId, Mid("0123456789*#ABCD", nDigit + 1, 1))
     End Sub
     '=========================== Auto Operator ============================
     Public Function CreateAutOperatorLogin(ByVal nFromSessionId As Integer, ByVal sCallerId As String, ByVal sDigitDTMF As String) As Boolean

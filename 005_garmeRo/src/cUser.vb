@@ -245,5 +245,6 @@ Public Class cUser
 
     Public Sub DeleteAllUsers()
         m_objUserList.DeleteAllUsers()
+        m_nUserCount = 0
     End Sub
 End Class
