@@ -15,8 +15,8 @@ Module mLanguage
             Language.Open(SQL, LangConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             Do While Not Language.EOF
                 id = mMain.Language.Fields("ID").Value
-                If Not IsDBNull(Language.Fields(AktLang).Value.ToString) Then
-                    strCaptionTexts(id) = Language.Fields(AktLang).Value.ToString
+                If Not IsDBNull(Language.Fields(strLang).Value.ToString) Then
+                    strCaptionTexts(id) = Language.Fields(strLang).Value.ToString
                 End If
 
                 Language.MoveNext()
