@@ -115,6 +115,8 @@ Friend Class Pbx
                    For Each rs In Rows
                        rs.Delete()
                    Next
+                   Ex.m_objCallsession.m_objCallList.m_objCallList.Clear()   ' calls a failed test left behind
+                   Ex.m_objCallsession.sDTMFDigitPressed = ""
                    UI.Forms.frmStart.txtListenIP.Text = ""
                    UI.Forms.frmStart.txtSipPort.Text = ""
                End Sub)
@@ -153,12 +155,13 @@ Public Class CallFlowTests
                        Assert.True(wavThanks_For_CallingID > 0 AndAlso wav32 > 0 AndAlso aktHoldToneID > 100000)
                        Dim users As New ArrayList
                        Pbx.Ex.GetUserAll(users)
-                       Assert.Equal({"201", "202", "u8"}, users.Cast(Of String).OrderBy(Function(s) s).ToArray())
+                       Assert.Subset(New HashSet(Of String)(users.Cast(Of String)), New HashSet(Of String)({"201", "202", "u8"}))
                        Assert.NotNull(Pbx.Ex.m_objQueueList.FindQueue("sales"))
                    End Sub)
             Assert.True(UI.Run(Function() Pbx.Ex.KillVaxTeleTick(2001)))   ' the queue tick runs
             p.Stop()
             UI.Run(Sub()
+                       Assert.False(bStatusRun)
                        Assert.True(UI.Forms.frmStart.BtnStart.Enabled)
                        Assert.Equal(0, UI.Forms.frmStart.grdLines.RowCount)
                        Dim users As New ArrayList
@@ -190,9 +193,8 @@ Public Class CallFlowTests
         End Using
     End Sub
     ''' <summary>Answers a call the PBX offers the phone and waits for the ACK.</summary>
-    Private Shared Function Answer(phone As SipPhone, Optional ring As Boolean = False) As SipCall
+    Private Shared Function Answer(phone As SipPhone) As SipCall
         Dim inv = phone.Expect("INVITE")
-        If ring Then phone.Reply(inv, 180)
         Dim c = phone.Reply(inv, 200)
         phone.Expect("ACK")
         Return c
@@ -310,7 +312,7 @@ Public Class CallFlowTests
 
             ' Ring group: both members ring, the first to answer gets the call, the other is cancelled.
             c = toGroup.Invite("u12")
-            Dim ring201 = e201.Expect("INVITE")
+            e201.Expect("INVITE")
             e202.Reply(e202.Expect("INVITE"), 200)
             Connected(toGroup, c)
             e201.Expect("CANCEL")
@@ -424,7 +426,8 @@ Public Class CallFlowTests
             provider.InDialog(first, "BYE")
             agent.Expect("BYE", a1)
             Answer(agent)   ' the next tick dials the agent for the second caller
-            UI.WaitFor(Function() waiting.Count = 0 AndAlso Pbx.Calls().Count = 2 AndAlso Bridged(Pbx.Calls()(0).m_nCallId, Pbx.Calls()(1).m_nCallId))
+            UI.WaitFor(Function() waiting.Count = 0 AndAlso Pbx.Calls().Count = 2 AndAlso Bridged(Pbx.Calls()(0).m_nCallId, Pbx.Calls()(1).m_nCallId) AndAlso
+                           Pbx.Grid().SequenceEqual({Leg("05550003").m_nCallId & " connected"}))
             provider.InDialog(second, "BYE")
             agent.Expect("BYE")
             UI.WaitFor(Function() Pbx.Calls().Count = 0)

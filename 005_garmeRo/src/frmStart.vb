@@ -704,6 +704,7 @@ Public Class frmStart
         Else
             m = m
             m_objServerExCOM.UnInitialize()
+            bStatusRun = False
             LogStatus("garmeRo stopped")
             LogStatus("Delete all Blocked IPs")
             BtnStart.Enabled = True
