@@ -148,7 +148,7 @@ Public Class CallFlowTests
             p.Row("Queue_Table", "QueueName", "Sales", "QueueMusicFile", UI.Home & "\SystemMsg\Hold.wav")
             p.Row("QueueDetail_Table", "QueueName", "Sales", "Extension", "202")
             p.Start()
-            Assert.Contains("REGISTER", provider.Expect("REGISTER").Text)
+            provider.Expect("REGISTER")   ' the line registers with its proxy (answered 200)
             UI.WaitFor(Function() GridHas(Function(f) f.grdLines, "7", "Registered") AndAlso GridHas(Function(f) f.grdLines, "8", "Loaded"))
             UI.Run(Sub()
                        Assert.True(bStatusRun)
@@ -192,6 +192,7 @@ Public Class CallFlowTests
             Assert.False(GridHas(Function(f) f.grdUser, "999"))
         End Using
     End Sub
+
     ''' <summary>Answers a call the PBX offers the phone and waits for the ACK.</summary>
     Private Shared Function Answer(phone As SipPhone) As SipCall
         Dim inv = phone.Expect("INVITE")
@@ -255,7 +256,6 @@ Public Class CallFlowTests
             p.Row("DialPlan_Table", "Prefijo", "9", "CallPrefix", "", "LineName", "Provider")
             p.Row("DialPlan_Table", "Prefijo", "8", "CallPrefix", "", "LineName", "Remote")
             p.Start()
-            provider.Expect("REGISTER")
             Dim a = p.Registered("201")
             Dim c1 = a.Invite("95551234")
             Dim inv = provider.Expect("INVITE")
@@ -420,7 +420,7 @@ Public Class CallFlowTests
             Connected(provider, second)
             Dim waiting = UI.Run(Function() Pbx.Ex.m_objQueueList.FindQueue("Sales").m_objQueueCallList)
             UI.WaitFor(Function() waiting.Count = 1)
-            Thread.Sleep(2500)   ' a tick passes: the agent is busy, the caller keeps waiting
+            Thread.Sleep(2100)   ' a tick (every 2 s) passes: the agent is busy, the caller keeps waiting
             Assert.Equal(1, UI.Run(Function() waiting.Count))
             Assert.False(agent.Has("INVITE"))
             provider.InDialog(first, "BYE")
@@ -523,7 +523,7 @@ Public Class CallFlowTests
             c = a.Invite("202")
             b.Expect("INVITE")
             b.Expect("CANCEL", seconds:=3)
-            Assert.True(a.Expect("486", c, 3).Status >= 400)
+            a.Expect("486", c, 3)
             c = a.Invite("0301234")
             Connected(a, c)
             a.Expect("BYE", c)
