@@ -1,8 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Reflection
-Imports System.Threading
-
 ''' <summary>
 ''' Starts the PBX as frmStart does once the licence has let it (listen IP and SIP port stored in
 ''' SipServer_Table and shown in frmStart, then StartPBX on the program's thread) with the rows a

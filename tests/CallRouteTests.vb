@@ -1,5 +1,3 @@
-Imports garmeRo.cDefine
-
 ''' <summary>
 ''' Issue 3: the routes cCallSessionRoute gives back are the ones cCallSession.OnIncomingCall
 ''' branches on. Rows are written as the configuration pages store them.

@@ -1,8 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Reflection
-Imports System.Xml
-
 ''' <summary>
 ''' Issue 5: the info dialog, the extension and automatic-operator pages of the settings hub and
 ''' the provisioning HTTP server, each reached from frmStart as a user reaches it.

@@ -1,8 +1,4 @@
-Imports System.Reflection
-Imports System.Threading
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
-
 ''' <summary>
 ''' Runs the program's code as the program runs it: on one Windows Forms thread with a message
 ''' loop (the default form instances and the SIP engine's events belong to that thread), in a

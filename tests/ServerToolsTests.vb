@@ -1,7 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Reflection
-
 ''' <summary>
 ''' frmStart's own tools: the Telnet configuration server on TCP 4332 (G16), the system log and the
 ''' clear buttons (G17), and the update check against a loopback HTTP server (G19).

@@ -1,8 +1,3 @@
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-Imports System.Threading
-
 ''' <summary>A SIP message as received: first line, headers (first of each name) and body.</summary>
 Public Class SipMessage
     Public ReadOnly Text, Method, Body As String
