@@ -55,36 +55,13 @@ Public Class FormsTests
         Assert.False(UI.Run(Function() Application.OpenForms.OfType(Of frmInfoPBX)().Any()))
     End Sub
 
-    ''' <summary>Sends a REGISTER for the login to the running PBX and returns the status line of the answer.</summary>
-    Private Shared Function Register(port As Integer, login As String) As String
-        Using u As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
-            u.Client.ReceiveTimeout = 5000
-            Dim own As Integer = CType(u.Client.LocalEndPoint, IPEndPoint).Port
-            Dim msg As String = "REGISTER sip:127.0.0.1 SIP/2.0" & vbCrLf &
-                "Via: SIP/2.0/UDP 127.0.0.1:" & own & ";branch=z9hG4bK" & Guid.NewGuid().ToString("N") & vbCrLf &
-                "From: <sip:" & login & "@127.0.0.1>;tag=" & own & vbCrLf & "To: <sip:" & login & "@127.0.0.1>" & vbCrLf &
-                "Call-ID: " & Guid.NewGuid().ToString("N") & vbCrLf & "CSeq: 1 REGISTER" & vbCrLf &
-                "Contact: <sip:" & login & "@127.0.0.1:" & own & ">" & vbCrLf & "Expires: 60" & vbCrLf & "Content-Length: 0" & vbCrLf & vbCrLf
-            Dim b = Text.Encoding.ASCII.GetBytes(msg)
-            u.Send(b, b.Length, New IPEndPoint(IPAddress.Loopback, port))
-            Return Text.Encoding.ASCII.GetString(u.Receive(Nothing)).Split(CChar(vbCr))(0)
-        End Using
-    End Function
-
     <Fact>
     Public Sub ExtensionAddEditDeleteWithPhoneFileWhileServerRuns()
-        UI.StartProgram()
-        Dim u As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
-        Dim port As Integer = CType(u.Client.LocalEndPoint, IPEndPoint).Port
-        u.Close()
-        Dim saved = UI.Run(Function() {UI.Forms.frmStart.txtListenIP.Text, UI.Forms.frmStart.txtSipPort.Text})
+        Dim pbx As New Pbx()
+        Dim phone As SipPhone = pbx.Phone("7301")
         Dim cfg As String = UI.Home & "\Provisioning\cfg000B82AB7301.xml"
         Try
-            UI.Run(Sub()
-                       UI.Forms.frmStart.txtListenIP.Text = "127.0.0.1"
-                       UI.Forms.frmStart.txtSipPort.Text = CStr(port)
-                       UI.Forms.frmStart.StartPBX()
-                   End Sub)
+            pbx.Start()
             Assert.True(UI.Run(Function() bStatusRun))
             UI.TakeMessages()
             OpenHubPage("Logins")
@@ -117,7 +94,8 @@ Public Class FormsTests
             doc.Load(cfg.Replace("\", "/"))
             Assert.Equal("000B82AB7301", doc.SelectSingleNode("/gs_provision/mac").InnerText)
             Assert.Equal({"7301", "pw7301", "Desk 7301"}, {"P35", "P34", "P3"}.Select(Function(p) doc.SelectSingleNode("/gs_provision/config/" & p).InnerText))
-            Assert.StartsWith("SIP/2.0 200", Register(port, "7301"))
+            phone.Register()
+            phone.Expect("200")
 
             ' Edit: the row loads back; a changed name is stored.
             UI.Run(Sub()
@@ -145,17 +123,13 @@ Public Class FormsTests
                    End Sub)
             Assert.Contains(strCaptionTexts(471), UI.TakeMessages())
             Assert.False(File.Exists(cfg.Replace("\", "/")))
-            Assert.DoesNotMatch("SIP/2.0 200", Register(port, "7301"))
+            phone.Register()
+            phone.Expect("404")
         Finally
             UI.Answer = DialogResult.OK
             CloseHub()
-            UI.Run(Sub()
-                       UI.Forms.frmStart.StopPBX()
-                       UI.Forms.frmStart.txtListenIP.Text = saved(0)
-                       UI.Forms.frmStart.txtSipPort.Text = saved(1)
-                       bStatusRun = False
-                       CallRouteTests.DeleteRows("select * from Login_Table where Login = '7301'")
-                   End Sub)
+            pbx.Dispose()
+            UI.Run(Sub() CallRouteTests.DeleteRows("select * from Login_Table where Login = '7301'"))
         End Try
     End Sub
 
