@@ -29,7 +29,7 @@ Public NotInheritable Class UI
         If Directory.Exists(Home) Then Directory.Delete(Home, True)
         For Each f In Directory.GetFiles(bin, "*", SearchOption.AllDirectories)
             Dim rel As String = f.Substring(bin.Length + 1)
-            If rel.EndsWith(".pck") OrElse rel.StartsWith("SystemMsg") OrElse rel.StartsWith("Templates") OrElse rel = "modell.txt" Then
+            If rel.EndsWith(".pck") OrElse rel.StartsWith("SystemMsg") OrElse rel.StartsWith("Templates") OrElse rel = "modell.txt" OrElse rel = "forbiddenCounties.txt" Then
                 If rel = "pbx.pck" Then Continue For
                 Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(Home, rel)))
                 File.Copy(f, Path.Combine(Home, rel))

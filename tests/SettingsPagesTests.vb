@@ -340,6 +340,7 @@ Public Class SettingsPagesTests
     Public Sub SecurityPageForbidsACountryAndItsDialogAddsAndDeletesCountries()
         UI.StartProgram()
         Dim list = Path.Combine(UI.Home, "forbiddenCounties.txt")
+        Dim shipped = File.ReadAllLines(list)
         Dim main As frmMainForm = Nothing
         Try
             UI.Run(Sub()
@@ -360,13 +361,13 @@ Public Class SettingsPagesTests
                        Assert.Equal({strCaptionTexts(809)}, Said())
                        dlg.cmbContinent.SelectedItem = "Zeta"
                        Assert.Equal(2, dlg.grdCountry.Rows.Count)
-                       dlg.txtCountry.Text = "Gammaland" : dlg.txtPrefix.Text = "993" : dlg.chkAllowCalls.Checked = True
+                       dlg.txtCountry.Text = "Gammaland" : dlg.txtPrefix.Text = "999" : dlg.chkAllowCalls.Checked = True
                        dlg.btnAddCountries.PerformClick()
                        Assert.Equal({strCaptionTexts(816)}, Said())
                        Assert.True(CBool(Q("select * from ForbiddenCountries_Table Where Country = ?", "Gammaland").Fields("CallsAllowed").Value))
                        ClickRow(dlg.grdCountry, 1, "Gammaland")
                        Yes(AddressOf dlg.btnDelete.PerformClick)
-                       Assert.Equal({strCaptionTexts(817) & vbCrLf & "Zeta" & vbCrLf & "Gammaland 993"}, Said())
+                       Assert.Equal({strCaptionTexts(817) & vbCrLf & "Zeta" & vbCrLf & "Gammaland 999"}, Said())
                        Assert.True(Q("select * from ForbiddenCountries_Table Where Country = ?", "Gammaland").EOF)
                        Assert.Equal(2, dlg.grdCountry.Rows.Count)
                        dlg.btnExit.PerformClick()
@@ -375,7 +376,7 @@ Public Class SettingsPagesTests
         Finally
             UI.Run(Sub()
                        Remove("select * from ForbiddenCountries_Table Where Continent = ?", "Zeta")
-                       File.Delete(list)
+                       File.WriteAllLines(list, shipped)
                        If main IsNot Nothing Then main.btnExit.PerformClick()
                    End Sub)
         End Try

@@ -101,10 +101,21 @@ Public Class StartTests
             Assert.Equal(4, Db.Count("select * from WeekDays_Table"))
             Assert.Equal(File.ReadAllLines(Path.Combine(UI.Home, "modell.txt")).Length, Db.Count("select * from TelModell_Table"))
             Assert.Equal("gxp2100", Db.Value("select * from TelModell_Table Where Modell = 'GXP2100'", "Type"))
+            ' The country list beside the exe: a row a line, every country forbidden, offered by continent.
+            Dim countries = File.ReadAllLines(Path.Combine(UI.Home, "forbiddenCounties.txt"))
+            Assert.Equal(countries.Length, Db.Count("select * from ForbiddenCountries_Table"))
+            Assert.Equal(0, Db.Count("select * from ForbiddenCountries_Table Where CallsAllowed = True"))
+            Assert.Equal("49", Db.Value("select * from ForbiddenCountries_Table Where Country = 'Germany'", "Prefix"))
+            Using d As New frmAddCountry
+                d.Show()
+                Assert.Equal({strCaptionTexts(809)}.Concat(countries.Select(Function(l) l.Split(","c)(0)).Distinct().OrderBy(Function(c) c, StringComparer.Ordinal)),
+                             d.cmbContinent.Items.Cast(Of Object).Select(Function(x) x.ToString()))
+            End Using
         End Sub)
         Assert.Equal({"English"}, listed)
         Dim shown = UI.TakeMessages()
         Assert.Equal(strCaptionTexts(701), shown(0))
+        Assert.Contains(strCaptionTexts(711), shown)
         Assert.Contains("Tel Modells updatet", shown)
     End Sub
 
