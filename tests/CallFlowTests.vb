@@ -126,6 +126,7 @@ End Class
 ''' 127.0.0.1, seen in the program's own state (users, grids, call records, files) and the replies.
 ''' </summary>
 Public Class CallFlowTests
+    Inherits SettingsHub
 
     Private Shared Function GridHas(grid As Func(Of frmStart, DataGridView), col0 As String, Optional state As String = Nothing) As Boolean
         Return UI.Run(Function() grid(UI.Forms.frmStart).Rows.Cast(Of DataGridViewRow).Any(
@@ -334,6 +335,51 @@ Public Class CallFlowTests
             c = refused.Invite("u15")
             refused.Expect("486", c)
             UI.WaitFor(Function() Pbx.Calls().Count = 0 AndAlso Pbx.Grid().Count = 0)
+        End Using
+    End Sub
+
+    ''' <summary>A line switched on the Lines page, while the server runs, to an operator not loaded at start
+    ''' hands the operator on: its greeting is loaded for the call and a digit rings its extension.
+    ''' A gateway saved with that operator afterwards replaces it.</summary>
+    <Fact>
+    Public Sub LineSwitchedWhileRunningReachesANewAutomaticOperator()
+        Using p As New Pbx
+            p.Extension("203")
+            Dim provider = p.Phone("5550006")
+            p.Line(16, "L16", provider, "1", "203")
+            p.Row("AutOperator_Table", "AutOperatorName", "Menu3", "DigitPlayWave", UI.Home & "\SystemMsg\beep.wav")
+            p.Row("AutOperatorDetail_Table", "AutOperatorName", "Menu3", "Digit", "2", "DigitUser", "203")
+            p.Start()
+            Dim e203 = p.Registered("203")
+            UI.Run(Sub()
+                       Dim main = Open("Lines")
+                       ClickRow(UI.Forms.frmLinesList.grdLines, 2, "L16")
+                       UI.Forms.frmLinesList.cmdEdit.PerformClick()
+                       UI.Forms.frmAddEditLine.txtPassword.Text = "pw"
+                       UI.Forms.frmAddEditLine.txtDomainRealm.Text = "127.0.0.1:" & provider.Port
+                       UI.Forms.frmLineMain.TabCtrlMain.SelectedIndex = 1
+                       UI.Forms.frmLineConfig.RadioAutomaticOperator.PerformClick()
+                       UI.Forms.frmLineConfig.cmbAutOperator.SelectedItem = "Menu3"
+                       Yes(AddressOf UI.Forms.frmLineConfig.cmdSave.PerformClick)
+                       ' A gateway saved with the operator now loaded replaces it rather than adding it twice.
+                       Open("Gateways")
+                       UI.Forms.frmGatewayList.cmdNew.PerformClick()
+                       Dim g = UI.Forms.frmAddEditGateway
+                       g.txtGatewayName.Text = "GW Menu3" : g.txtAuthUser.Text = "gw3" : g.txtPassword.Text = "pw" : g.txtGatewayIP.Text = "127.0.0.7"
+                       UI.Forms.frmGatewayConfig.RadioAutomaticOperator.PerformClick()
+                       UI.Forms.frmGatewayConfig.cmbAutOperator.SelectedItem = "Menu3"
+                       Yes(AddressOf g.cmdSave.PerformClick)
+                       Remove("select * from ExtLine_Table Where LineName = ?", "GW Menu3")
+                       main.btnExit.PerformClick()
+                   End Sub)
+            Dim c = provider.Invite("u16")
+            Connected(provider, c)
+            Assert.True(UI.Run(Function() Pbx.Ex.objAutOpList.FindAutOp("Menu3").m_nAutOpPlayWaveID > 0))
+            provider.Digit(c, "2")
+            Answer(e203)
+            UI.WaitFor(Function() Bridged(Leg("05550006").m_nCallId, Leg("203").m_nCallId))
+            provider.InDialog(c, "BYE")
+            e203.Expect("BYE")
         End Using
     End Sub
 

@@ -236,6 +236,7 @@ Public Class cLineConfig
                     Dim sOperatorDigitFile = Trim(AutOperator.Fields("DigitPlayWave").Value.ToString)
                     'Load AutOperator Wav File             
                     wavAktAutOperatorMusicID = frmStart.LoadWaveFile(sOperatorDigitFile)
+                    Call frmStart.ResetAutOperator(frmLineConfig.cmbAutOperator.Text, wavAktAutOperatorMusicID)
                 End If
             End If
         End If

@@ -1267,7 +1267,7 @@ Public Class frmStart
                 Dim sTempOperatorWord = Trim(AutOperator.Fields("DigitPlayWave").Value.ToString)
                 Dim nTempOperatorPlayWavID = m_objServerExCOM.PlayWaveLoadFile(sTempOperatorWord)
                 Dim sAutOperatorName As String = AutOperator.Fields("AutOperatorName").Value
-                m_objServerExCOM.objAutOpList.LoadAutOperator(sAutOperatorName, nTempOperatorPlayWavID)
+                ResetAutOperator(sAutOperatorName, nTempOperatorPlayWavID)
             End If
         End If
 
