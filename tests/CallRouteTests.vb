@@ -1,6 +1,6 @@
 ''' <summary>
-''' Issue 3: the routes cCallSessionRoute gives back are the ones cCallSession.OnIncomingCall
-''' branches on. Rows are written as the configuration pages store them.
+''' The routes cCallSessionRoute gives back for the cases no call-flow test reaches, as
+''' cCallSession.OnIncomingCall branches on them. Rows are written as the configuration pages store them.
 ''' </summary>
 Public Class CallRouteTests
 
@@ -24,35 +24,22 @@ Public Class CallRouteTests
         Loop
     End Sub
 
+    ''' <summary>A line stored as direct dial (IncallType 3) hands its call to the number it names, as a user call.</summary>
     <Fact>
-    Public Sub LineCallGoesWhereItsStoredIncallTypeSays()
+    Public Sub DirectDialLineGoesToItsStoredNumber()
         UI.StartProgram()
         UI.Run(Sub()
-                   Dim targets = {"", "7201", "Sales", "7202", "Support", "Menu"}
-                   For t = 0 To 5
-                       AddRow("ExtLine_Table", "LineID", 9100 + t, "LineName", "t3line" & t, "IncallType", CStr(t), "IncallTo", targets(t), "LineType", "Line")
-                   Next
+                   AddRow("ExtLine_Table", "LineID", 9103, "LineName", "t3direct", "IncallType", "3", "IncallTo", "7202", "LineType", "Line")
                    Try
-                       ' Expected: the PEER_TYPE_* branch of OnIncomingCall, and the argument it reads the target from.
-                       Dim expect = {Tuple.Create(PEER_TYPE_REJECT_CALL, ""),
-                                     Tuple.Create(PEER_TYPE_LINE_USER, "peer:7201"),
-                                     Tuple.Create(PEER_TYPE_RING_GROUP, "orbit:Sales"),
-                                     Tuple.Create(PEER_TYPE_USER, "peer:7202"),
-                                     Tuple.Create(PEER_TYPE_QUEUE, "orbit:Support"),
-                                     Tuple.Create(PEER_TYPE_AUTOPERATOR, "orbit:Menu")}
-                       For t = 0 To 5
-                           Dim nToPeerType As Integer = 0, sToOrbitID As String = "", sToPeerName As String = ""
-                           Dim blnAutOperatorFile As Boolean = False
-                           ' The call as cCallSession.vb:127 makes it.
-                           Call New cCallSessionRoute().OnCallFromLine(9100 + t, nToPeerType, sToOrbitID, blnAutOperatorFile, sToPeerName)
-                           Assert.Equal(expect(t).Item1, nToPeerType)
-                           Dim target = expect(t).Item2
-                           If target.StartsWith("peer:") Then Assert.Equal(target.Substring(5), sToPeerName)
-                           If target.StartsWith("orbit:") Then Assert.Equal(target.Substring(6), sToOrbitID)
-                           Assert.Equal(t = 0, blnAutOperatorFile)
-                       Next
+                       Dim nToPeerType As Integer = 0, sToOrbitID As String = "", sToPeerName As String = ""
+                       Dim blnAutOperatorFile As Boolean = False
+                       ' The call as cCallSession.vb:127 makes it; OnIncomingCall dials sToPeerName for PEER_TYPE_USER.
+                       Call New cCallSessionRoute().OnCallFromLine(9103, nToPeerType, sToOrbitID, blnAutOperatorFile, sToPeerName)
+                       Assert.Equal(PEER_TYPE_USER, nToPeerType)
+                       Assert.Equal("7202", sToPeerName)
+                       Assert.False(blnAutOperatorFile)
                    Finally
-                       DeleteRows("select * from ExtLine_Table where LineName like 't3line%'")
+                       DeleteRows("select * from ExtLine_Table where LineName = 't3direct'")
                    End Try
                End Sub)
     End Sub

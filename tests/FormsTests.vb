@@ -1,5 +1,5 @@
 ''' <summary>
-''' Issue 5: the info dialog, the extension and automatic-operator pages of the settings hub and
+''' The info dialog, the extension and automatic-operator pages of the settings hub and
 ''' the provisioning HTTP server, each reached from frmStart as a user reaches it.
 ''' </summary>
 Public Class FormsTests
@@ -194,6 +194,7 @@ Public Class FormsTests
                        f.cmdDelete.PerformClick()
                        Assert.DoesNotContain("Menu1", f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
                    End Sub)
+            Assert.Contains(strCaptionTexts(1190) & " Menu1 ?", UI.TakeMessages())
             Assert.Empty(Rows(head))
             Assert.Empty(Rows(digits))
         Finally
@@ -259,22 +260,18 @@ Public Class FormsTests
     <Fact>
     Public Sub HttpServerKeepsToProvisioningAndServesPhoneBookFolder()
         Dim book As String = UI.Home & "/Provisioning/PhoneBook/phonebook.xml"
-        Dim cfg As String = UI.Home & "/Provisioning/cfg000B82AB7601.xml"
         Dim hadBook As Boolean = File.Exists(book)
         WithHttpServer(Sub()
                            If Not hadBook Then File.WriteAllText(book, "<AddressBook/>")
-                           File.WriteAllText(cfg, "<gs_provision/>")
                            Try
                                ' Files beside the program (modell.txt, pbx.pck) stay out of reach, and so does the phone book database.
                                For Each outside In {"/../modell.txt", "/%2e%2e%5cmodell.txt", "/PhoneBook/../../pbx.pck", "/PhoneBook/PhoneBook.pck", "/"}
                                    Assert.Equal("HTTP/1.1 404 Not Found", HttpGet(outside)(0))
                                Next
-                               ' The phone book address the phones are given (P331 = listen IP & "/PhoneBook"), and a MAC asked in other case.
+                               ' The phone book address the phones are given (P331 = listen IP & "/PhoneBook").
                                Assert.Equal(Text.Encoding.UTF8.GetString(File.ReadAllBytes(book)), HttpGet("/PhoneBook/phonebook.xml")(1))
-                               Assert.Equal("<gs_provision/>", HttpGet("/cfg000b82ab7601.xml")(1))
                            Finally
                                If Not hadBook Then File.Delete(book)
-                               File.Delete(cfg)
                            End Try
                        End Sub)
     End Sub

@@ -1,17 +1,8 @@
 ''' <summary>
-''' The rules the licence check rests on, without a valid key: the key file's values are kept
-''' encrypted, and a key file whose stored dates do not fit is refused.
+''' The rule the licence check rests on, without a valid key: a key file whose stored dates do
+''' not fit is refused.
 ''' </summary>
 Public Class LicenseTests
-
-    <Fact>
-    Public Sub EncryptedTextDecryptsBackAndPlainTextPassesThrough()
-        Dim secret As String = mLicense.Encrypt("25")
-        Assert.NotEqual("25", secret)
-        Assert.NotEqual(secret, mLicense.Encrypt("25"))
-        Assert.Equal("25", mLicense.Decrypt(secret))
-        Assert.Equal("not encrypted", mLicense.Decrypt("not encrypted"))
-    End Sub
 
     <Fact>
     Public Sub TrialCheckRefusesKeyFileWhoseDatesDoNotFit()

@@ -1,6 +1,6 @@
 ''' <summary>
-''' frmStart's own tools: the Telnet configuration server on TCP 4332 (G16), the system log and the
-''' clear buttons (G17), and the update check against a loopback HTTP server (G19).
+''' frmStart's own tools: the Telnet configuration server on TCP 4332, the system log and the
+''' clear buttons, the update check against a loopback HTTP server, and the website button.
 ''' </summary>
 Public Class ServerToolsTests
     Inherits SettingsHub
@@ -168,16 +168,22 @@ Public Class ServerToolsTests
             File.Delete(Path.Combine(UI.Home, "garmeRo-setup.zip"))
         End Try
     End Sub
+
+    ''' <summary>The website button hands the vendor's address to the desktop's opener (an xdg-open on PATH here).</summary>
     <Fact>
-    Public Sub WebsiteButtonOpensTheVendorPageInTheBrowser()
+    Public Sub WebsiteButtonHandsTheVendorAddressToTheOpener()
         UI.StartProgram()
-        Dim opened As String = Path.Combine(UI.Home, "opened.txt")
-        Dim browser As String = Path.Combine(UI.Home, "browser.sh")
-        File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & opened & "'" & vbLf)
-        Process.Start("chmod", "+x '" & browser & "'").WaitForExit()
-        Environment.SetEnvironmentVariable("BROWSER", browser)
-        UI.Run(Sub() UI.Forms.frmStart.cmdWebsite.PerformClick())
-        UI.WaitFor(Function() File.Exists(opened) AndAlso File.ReadAllText(opened).Length > 0)
+        Dim opened As String = Path.Combine(UI.Home, "opened.txt"), opener As String = Path.Combine(UI.Home, "xdg-open")
+        File.WriteAllText(opener, "#!/bin/sh" & vbLf & "echo ""$1"" > '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x '" & opener & "'").WaitForExit()
+        Dim searchPath = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", UI.Home & ":" & searchPath)
+        Try
+            UI.Run(Sub() UI.Forms.frmStart.cmdWebsite.PerformClick())
+            UI.WaitFor(Function() File.Exists(opened) AndAlso File.ReadAllText(opened).Length > 0)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", searchPath)
+        End Try
         Assert.Equal("http://www.pbxvendor.example/", File.ReadAllText(opened).Trim())
     End Sub
 End Class

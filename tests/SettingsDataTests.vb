@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Settings pages reached from frmMainForm's tree that write the databases: the phone book
-''' (G14m, PhoneBook.pck and its XML files) and the admin users (G14l) read back by the Telnet login.
+''' (PhoneBook.pck and its XML files) and the admin users read back by the Telnet login.
 ''' </summary>
 Public Class SettingsDataTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' The settings pages of frmMainForm's tree (G14 a, c–h, j, k, n), worked through their own
+''' The settings pages of frmMainForm's tree, worked through their own
 ''' controls as a user does; each test removes the rows it made.
 ''' </summary>
 Public Class SettingsPagesTests

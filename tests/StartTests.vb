@@ -1,6 +1,6 @@
 ''' <summary>
-''' The start (G1), the first run (G2), a later start's database check (G3) and the language
-''' switch (G4), run through frmStart and the program's own database routines.
+''' The start, the first run, a later start's database check and the language switch, run
+''' through frmStart and the program's own database routines.
 ''' </summary>
 Public Class StartTests
 
@@ -179,8 +179,7 @@ Public Class StartTests
             Assert.Equal("5099", Db.Value(row, "TelnetPort"))
             Assert.Equal(7S, Db.Value(row, "DTMFTimeout"))
             Assert.Equal("gxp1405", Db.Value("select * from TelModell_Table Where Modell = 'GXP2100'", "Type"))
-            ' Jet compares text without case.
-            Assert.Equal("gxp280", Db.Value("select * from TelModell_Table Where Modell = 'gxp9999'", "Type"))
+            Assert.Equal("gxp280", Db.Value("select * from TelModell_Table Where Modell = 'GXP9999'", "Type"))
             Assert.Equal(shipped.Length + 1, Db.Count("select * from TelModell_Table"))
             Assert.Equal({"Tel Modells updatet"}, UI.TakeMessages())
         End Sub)

@@ -436,6 +436,19 @@ INSERT INTO Language_Table VALUES
 (1179, 'Delete queue'),
 (1180, 'The queue could not be saved.');
 
+-- Automatic operator (frmAutOperator; the overwrite question is the queue's 1169)
+INSERT INTO Language_Table VALUES
+(1181, 'Please enter the digit the caller presses.'),
+(1182, 'Only the keys 0-9, * and # are allowed.'),
+(1183, 'Please choose the extension for this digit.'),
+(1184, 'Please enter the automatic operator name.'),
+(1185, 'The automatic operator already exists'),
+(1186, 'Please choose the wave file that is played to the caller.'),
+(1187, 'The wave file does not exist:'),
+(1188, 'Please add at least one digit.'),
+(1189, 'The automatic operator could not be saved.'),
+(1190, 'Do you want to delete the automatic operator');
+
 -- License page (frmLicense, frmMainForm)
 INSERT INTO Language_Table VALUES
 (1251, 'License'),

@@ -231,7 +231,7 @@ Public Class cCallSessionRoute
         ElseIf nIncallType = eIncallType.eDirectdial Then
             nToPeerType = eToPeerType.eDirectdial
             sToPeerName = ""
-            ' sDialToNo is set only for direct dial. The other branches leave the caller's value.
+            ' sDialToNo is set here and in the user branch. The other branches leave the caller's value.
             sDialToNo = sIncallto
             Return True
 

@@ -35,7 +35,7 @@ Public Class cLine
         Dim linen As String = ""
         Dim lRow As Integer
         Dim Monitor As String
-        ' Creates the COM class by CLSID and casts it to an ADODB Recordset for the query below.
+        ' monClass is the Recordset class's CLSID; the recordset for the query below is created with New.
         Dim monClass As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
         ExtLine = New ADODB.Recordset

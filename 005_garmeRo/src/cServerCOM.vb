@@ -246,8 +246,7 @@ Public Class cServerCOM
     End Sub
 
     ''' <summary>
-    ''' One of the few events bound by a Handles clause in this class. cServerExCOM overrides it to
-    ''' update its line list.
+    ''' cServerExCOM overrides it to update its line list.
     ''' </summary>
     Public Overridable Sub OnLineUnRegisterSuccess(ByVal sLineName As String) Handles m_objServerSIP.OnLineUnRegisterSuccess
 

@@ -88,21 +88,21 @@ Public Class frmAutOperator
         ' The digit is compared with the DTMF string the caller keys in, so it may hold only keypad
         ' characters.
         If sDigit.Length = 0 Then
-            m = "Enter the digit the caller presses"
+            m = mLanguage.strCaptionTexts(1181)
             MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtDigit.Focus()
             Exit Sub
         End If
         For i = 0 To sDigit.Length - 1
             If "0123456789*#".IndexOf(sDigit.Chars(i)) = -1 Then
-                m = "Only the keys 0-9, * and # are allowed"
+                m = mLanguage.strCaptionTexts(1182)
                 MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 txtDigit.Focus()
                 Exit Sub
             End If
         Next
         If cmbDigitUser.Text.Length = 0 Then
-            m = "Choose the extension for this digit"
+            m = mLanguage.strCaptionTexts(1183)
             MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             cmbDigitUser.Focus()
             Exit Sub
@@ -138,7 +138,7 @@ Public Class frmAutOperator
         Dim objAutOp As cAutOpData
 
         If sAutOpName.Length = 0 Then
-            m = "Enter a name for the automatic operator"
+            m = mLanguage.strCaptionTexts(1184)
             MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtAutOperatorName.Focus()
             Exit Sub
@@ -147,8 +147,8 @@ Public Class frmAutOperator
         If mAutOpFindFlag = False Then
             AutOperator = OpenAutOpTable("AutOperator_Table", sAutOpName)
             If AutOperator.EOF = False Then
-                m = "The automatic operator already exists -> " & sAutOpName & vbNewLine
-                m = m & "Overwrite it?"
+                m = mLanguage.strCaptionTexts(1185) & " -> " & sAutOpName & vbNewLine
+                m = m & mLanguage.strCaptionTexts(1169)
                 jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
                 ' 6 is the Yes result of MsgBox.
                 If jn = 6 Then
@@ -160,14 +160,14 @@ Public Class frmAutOperator
         End If
 
         If txtDigitPlayWave.Text.Length = 0 Then
-            m = "Choose the wave file that is played to the caller"
+            m = mLanguage.strCaptionTexts(1186)
             MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtDigitPlayWave.Focus()
             Exit Sub
         End If
 
         If System.IO.File.Exists(txtDigitPlayWave.Text) = False Then
-            m = "The wave file does not exist" & vbNewLine
+            m = mLanguage.strCaptionTexts(1187) & vbNewLine
             m = m & txtDigitPlayWave.Text
             MsgBox(m, MsgBoxStyle.OkOnly, mLanguage.strCaptionTexts(505))
             txtDigitPlayWave.Focus()
@@ -175,7 +175,7 @@ Public Class frmAutOperator
         End If
 
         If lstDigits.Items.Count = 0 Then
-            m = "Add at least one digit"
+            m = mLanguage.strCaptionTexts(1188)
             MessageBox.Show(m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtDigit.Focus()
             Exit Sub
@@ -248,7 +248,7 @@ Public Class frmAutOperator
                 AutOperatorDetail.Update()
             Next Y
         Catch ex As Exception
-            m = "The automatic operator could not be saved" & vbNewLine & ex.Message
+            m = mLanguage.strCaptionTexts(1189) & vbNewLine & ex.Message
             MsgBox(m, MsgBoxStyle.OkOnly, mLanguage.strCaptionTexts(505))
             Return False
         End Try
@@ -265,7 +265,7 @@ Public Class frmAutOperator
 
         If sAutOpName.Length = 0 Then Exit Sub
 
-        m = "Delete the automatic operator -> " & sAutOpName & " ?"
+        m = mLanguage.strCaptionTexts(1190) & " " & sAutOpName & " ?"
         jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
 
         If jn = 6 Then

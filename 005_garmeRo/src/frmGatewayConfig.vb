@@ -191,7 +191,7 @@ Public Class frmGatewayConfig
     Private Sub FindRingGroupMember(ByVal sGroupName As String)
         lstMembers.Items.Clear()
 
-        ' A new object is created from this CLSID on every call, replacing whatever the shared
+        ' A new recordset is created on every call, replacing whatever the shared
         ' variable held before.
         Dim iRsType As Type
         Dim iRsGUID As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
