@@ -224,13 +224,7 @@ Public Class frmAutOperator
             AutOperator.Fields("DigitPlayWave").Value = txtDigitPlayWave.Text
             AutOperator.Update()
 
-            ' Delete the current row first, then move. The loop stops at EOF, so every digit row
-            ' of this operator is removed.
-            AutOperatorDetail = OpenAutOpTable("AutOperatorDetail_Table", sAutOpName)
-            Do While AutOperatorDetail.EOF = False
-                AutOperatorDetail.Delete(ADODB.AffectEnum.adAffectCurrent)
-                AutOperatorDetail.MoveNext()
-            Loop
+            DeleteAutOpRows("AutOperatorDetail_Table", sAutOpName)
 
             ' The whole table is opened only to get an updatable recordset for AddNew.
             AutOperatorDetail = New ADODB.Recordset
@@ -269,17 +263,8 @@ Public Class frmAutOperator
         jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
 
         If jn = 6 Then
-            AutOperator = OpenAutOpTable("AutOperator_Table", sAutOpName)
-            Do While AutOperator.EOF = False
-                AutOperator.Delete(ADODB.AffectEnum.adAffectCurrent)
-                AutOperator.MoveNext()
-            Loop
-
-            AutOperatorDetail = OpenAutOpTable("AutOperatorDetail_Table", sAutOpName)
-            Do While AutOperatorDetail.EOF = False
-                AutOperatorDetail.Delete(ADODB.AffectEnum.adAffectCurrent)
-                AutOperatorDetail.MoveNext()
-            Loop
+            DeleteAutOpRows("AutOperator_Table", sAutOpName)
+            DeleteAutOpRows("AutOperatorDetail_Table", sAutOpName)
 
             LogStatus("AutOperator " & sAutOpName & " deleted")
             NewAutOperator()
@@ -347,6 +332,18 @@ Public Class frmAutOperator
 
         Return rsAutOp
     End Function
+
+    ''' <summary>
+    ''' Deletes every row of one operator in that table. The current row is deleted first, then the
+    ''' recordset moves on, so the loop stops at EOF with all of them removed.
+    ''' </summary>
+    Private Sub DeleteAutOpRows(ByVal sTable As String, ByVal sAutOpName As String)
+        Dim rsAutOp As ADODB.Recordset = OpenAutOpTable(sTable, sAutOpName)
+        Do While rsAutOp.EOF = False
+            rsAutOp.Delete(ADODB.AffectEnum.adAffectCurrent)
+            rsAutOp.MoveNext()
+        Loop
+    End Sub
 
     ''' <summary>
     ''' Rebuilds the grid from AutOperator_Table, sorted by name. Columns are ID, name and inbound

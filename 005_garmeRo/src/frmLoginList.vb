@@ -44,17 +44,12 @@ Public Class frmLoginList
             MsgBox(m, vbOKOnly, mLanguage.strCaptionTexts(505))
             Exit Sub
         End If
-        ' The list is hidden and the embedded host is shown in its place in the same panel.
-        Me.Visible = False
-        frmLoginMain.Visible = True
         AddEditLogin(mLogin)
 
     End Sub
 
     Private Sub cmdNew_Click(sender As System.Object, e As System.EventArgs) Handles cmdNew.Click
 
-        Me.Visible = False
-        frmLoginMain.Visible = True
         mLogin = ""
         AddEditLogin(mLogin)
 
@@ -70,8 +65,6 @@ Public Class frmLoginList
 
         ' DeleteLogin takes the MAC from frmProvisioning and switches back to this list itself, so
         ' the extension is opened in the edit host first. After "No" it stays open there.
-        Me.Visible = False
-        frmLoginMain.Visible = True
         AddEditLogin(mLogin)
 
         m_objLoginConfig.DeleteLogin(CInt(Val(mLogin)), frmAddEditLogin.txtName.Text)
@@ -90,13 +83,15 @@ Public Class frmLoginList
         If e.RowIndex < 0 Then Exit Sub
         mLogin = grdUsers.Rows(e.RowIndex).Cells(0).Value.ToString
 
-        Me.Visible = False
-        frmLoginMain.Visible = True
         AddEditLogin(mLogin)
 
     End Sub
 
     Private Sub AddEditLogin(ByVal sLogin As String)
+        ' The list is hidden and the embedded host is shown in its place in the same panel.
+        Me.Visible = False
+        frmLoginMain.Visible = True
+
         ' An existing login is read back into both pages of the edit host. An empty login clears
         ' them for a new extension.
         If sLogin <> "" Then
