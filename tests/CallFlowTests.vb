@@ -360,6 +360,7 @@ Public Class CallFlowTests
                        UI.Forms.frmLineConfig.RadioAutomaticOperator.PerformClick()
                        UI.Forms.frmLineConfig.cmbAutOperator.SelectedItem = "Menu3"
                        Yes(AddressOf UI.Forms.frmLineConfig.cmdSave.PerformClick)
+                       Assert.Equal({strCaptionTexts(508), strCaptionTexts(990)}, Said())
                        ' A gateway saved with the operator now loaded replaces it rather than adding it twice.
                        Open("Gateways")
                        UI.Forms.frmGatewayList.cmdNew.PerformClick()
@@ -368,6 +369,7 @@ Public Class CallFlowTests
                        UI.Forms.frmGatewayConfig.RadioAutomaticOperator.PerformClick()
                        UI.Forms.frmGatewayConfig.cmbAutOperator.SelectedItem = "Menu3"
                        Yes(AddressOf g.cmdSave.PerformClick)
+                       Assert.Equal({strCaptionTexts(1451), strCaptionTexts(1512)}, Said())
                        Remove("select * from ExtLine_Table Where LineName = ?", "GW Menu3")
                        main.btnExit.PerformClick()
                    End Sub)

@@ -3,9 +3,10 @@
 ''' cCallSession.OnIncomingCall branches on them. Rows are written as the configuration pages store them.
 ''' </summary>
 Public Class CallRouteTests
+    Inherits SettingsHub
 
     ''' <summary>Adds one row (field, value, field, value, ...) as the program's pages do.</summary>
-    Friend Shared Sub AddRow(table As String, ParamArray fieldsAndValues() As Object)
+    Private Shared Sub AddRow(table As String, ParamArray fieldsAndValues() As Object)
         Dim rs As New ADODB.Recordset
         rs.Open("select * from " & table, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         rs.AddNew()
@@ -13,15 +14,6 @@ Public Class CallRouteTests
             rs.Fields(CStr(fieldsAndValues(i))).Value = fieldsAndValues(i + 1)
         Next
         rs.Update()
-    End Sub
-
-    Friend Shared Sub DeleteRows(sql As String)
-        Dim rs As New ADODB.Recordset
-        rs.Open(sql, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
-        Do While Not rs.EOF
-            rs.Delete(ADODB.AffectEnum.adAffectCurrent)
-            rs.MoveNext()
-        Loop
     End Sub
 
     ''' <summary>A line stored as direct dial (IncallType 3) hands its call to the number it names, as a user call.</summary>
@@ -39,7 +31,7 @@ Public Class CallRouteTests
                        Assert.Equal("7202", sToPeerName)
                        Assert.False(blnAutOperatorFile)
                    Finally
-                       DeleteRows("select * from ExtLine_Table where LineName = 't3direct'")
+                       Remove("select * from ExtLine_Table where LineName = 't3direct'")
                    End Try
                End Sub)
     End Sub
@@ -71,9 +63,9 @@ Public Class CallRouteTests
                            If c.Item2 <> PEER_TYPE_USER Then Assert.Equal(c.Item4, sToOrbitID)
                        Next
                    Finally
-                       DeleteRows("select * from Login_Table where Login = '7209'")
-                       DeleteRows("select * from DialPlan_Table where Description = 't3'")
-                       DeleteRows("select * from ExtLine_Table where LineName like 't3%'")
+                       Remove("select * from Login_Table where Login = '7209'")
+                       Remove("select * from DialPlan_Table where Description = 't3'")
+                       Remove("select * from ExtLine_Table where LineName like 't3%'")
                    End Try
                End Sub)
     End Sub

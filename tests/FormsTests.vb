@@ -3,24 +3,18 @@
 ''' the provisioning HTTP server, each reached from frmStart as a user reaches it.
 ''' </summary>
 Public Class FormsTests
+    Inherits SettingsHub
 
     ''' <summary>Opens the settings hub with frmStart's Settings button (modal, so the click is queued) and clicks a tree node.</summary>
-    Friend Shared Sub OpenHubPage(tag As String)
+    Private Shared Sub OpenHubPage(tag As String)
         UI.StartProgram()
         UI.Run(Sub() UI.Forms.frmStart.BeginInvoke(New Action(Sub() UI.Forms.frmStart.btnSettings.PerformClick())))
         UI.WaitFor(Function() Application.OpenForms.OfType(Of frmMainForm)().Any(Function(f) f.Visible))
-        UI.Run(Sub() ClickNode(tag))
-    End Sub
-
-    ''' <summary>A click on the hub's tree node of that tag (on the program's thread).</summary>
-    Friend Shared Sub ClickNode(tag As String)
-        Dim tree = UI.Forms.frmMainForm.TreeView1
-        Dim node = tree.Nodes.Cast(Of TreeNode).First(Function(n) CStr(n.Tag) = tag)
-        Invoke(tree, "OnNodeMouseClick", New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0))
+        UI.Run(Sub() Open(tag))
     End Sub
 
     ''' <summary>The rows the query gives, one text per row (the fields joined by spaces).</summary>
-    Friend Shared Function Rows(sql As String, ParamArray fields() As String) As List(Of String)
+    Private Shared Function Rows(sql As String, ParamArray fields() As String) As List(Of String)
         Return UI.Run(Function()
                           Dim rs As New ADODB.Recordset, found As New List(Of String)
                           rs.Open(sql, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -32,14 +26,9 @@ Public Class FormsTests
                       End Function)
     End Function
 
-    Friend Shared Sub CloseHub()
+    Private Shared Sub CloseHub()
         UI.Run(Sub() UI.Forms.frmMainForm.btnExit.PerformClick())
         UI.WaitFor(Function() Not Application.OpenForms.OfType(Of frmMainForm)().Any())
-    End Sub
-
-    ''' <summary>Raises a control's event as a mouse action does (On... method of its class).</summary>
-    Friend Shared Sub Invoke(target As Control, method As String, e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
     End Sub
 
     <Fact>
@@ -101,7 +90,7 @@ Public Class FormsTests
             UI.Run(Sub()
                        Dim f = UI.Forms
                        Dim row = f.frmLoginList.grdUsers.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "7301").Index
-                       Invoke(f.frmLoginList.grdUsers, "OnCellClick", New DataGridViewCellEventArgs(0, row))
+                       Raise(f.frmLoginList.grdUsers, "OnCellClick", New DataGridViewCellEventArgs(0, row))
                        f.frmLoginList.cmdEdit.PerformClick()
                        Assert.Equal({"Desk 7301", "pw7301", "000B82AB7301", "GXP1620"},
                                     {f.frmAddEditLogin.txtName.Text, f.frmAddEditLogin.txtPassword.Text, f.frmProvisioning.txtMAC.Text, f.frmProvisioning.cmbModell.Text})
@@ -117,7 +106,7 @@ Public Class FormsTests
                        f.frmLoginList.Visible = True
 
                        ' Delete: the row, the phone's file and the engine's user go.
-                       Invoke(f.frmLoginList.grdUsers, "OnCellClick", New DataGridViewCellEventArgs(0, row))
+                       Raise(f.frmLoginList.grdUsers, "OnCellClick", New DataGridViewCellEventArgs(0, row))
                        f.frmLoginList.cmdDelete.PerformClick()
                        Assert.DoesNotContain("7301", f.frmLoginList.grdUsers.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value)))
                    End Sub)
@@ -129,14 +118,14 @@ Public Class FormsTests
             UI.Answer = DialogResult.OK
             CloseHub()
             pbx.Dispose()
-            UI.Run(Sub() CallRouteTests.DeleteRows("select * from Login_Table where Login = '7301'"))
+            UI.Run(Sub() Remove("select * from Login_Table where Login = '7301'"))
         End Try
     End Sub
 
     <Fact>
     Public Sub AutomaticOperatorAddEditDeleteAndLineListsItsDigits()
         UI.StartProgram()
-        UI.Run(Sub() CallRouteTests.AddRow("Login_Table", "Login", "7401", "Password", "", "Nombre", "Op 7401"))
+        UI.Run(Sub() AddExtensions("7401"))
         Dim wave As String = UI.Home & "\SystemMsg\beep.wav"
         Dim head = "select * from AutOperator_Table where AutOperatorName = 'Menu1'", digits = head.Replace("_Table", "Detail_Table")
         Try
@@ -161,7 +150,7 @@ Public Class FormsTests
             UI.Run(Sub()
                        Dim f = UI.Forms.frmAutOperator
                        Dim row = f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "Menu1").Index
-                       Invoke(f.grdAutOperatorList, "OnCellClick", New DataGridViewCellEventArgs(1, row))
+                       Raise(f.grdAutOperatorList, "OnCellClick", New DataGridViewCellEventArgs(1, row))
                        Assert.Equal({"5550", wave, "2"}, {f.txtInboundTelNb.Text, f.txtDigitPlayWave.Text, CStr(f.lstDigits.Items.Count)})
                        f.lstDigits.Items.Cast(Of ListViewItem).First(Function(i) i.Text = "2").Selected = True
                        f.cmdRemoveDigit.PerformClick()
@@ -173,14 +162,14 @@ Public Class FormsTests
 
             ' A line set to the automatic operator offers it and lists its digits.
             UI.Run(Sub()
-                       ClickNode("Lines")
+                       Open("Lines")
                        UI.Forms.frmLinesList.cmdNew.PerformClick()
                        UI.Forms.frmLineMain.TabCtrlMain.SelectedIndex = 1
                        Dim c = UI.Forms.frmLineConfig
                        c.RadioAutomaticOperator.PerformClick()
                        c.cmbAutOperator.SelectedItem = "Menu1"
                        c.cmbAutOperator.DroppedDown = False
-                       Invoke(c.cmbAutOperator, "OnDropDownClosed", EventArgs.Empty)
+                       Raise(c.cmbAutOperator, "OnDropDownClosed", EventArgs.Empty)
                        Assert.Equal({"1", "7401", "Sales"}, c.ListDigitDTMF.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(i) i.Text))
                        Assert.Equal(1, c.ListDigitDTMF.Items.Count)
                    End Sub)
@@ -188,9 +177,9 @@ Public Class FormsTests
             ' Delete, from the automatic operator page again.
             UI.Answer = DialogResult.Yes
             UI.Run(Sub()
-                       ClickNode("AutOperator")
+                       Open("AutOperator")
                        Dim f = UI.Forms.frmAutOperator
-                       Invoke(f.grdAutOperatorList, "OnCellClick", New DataGridViewCellEventArgs(1, f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "Menu1").Index))
+                       Raise(f.grdAutOperatorList, "OnCellClick", New DataGridViewCellEventArgs(1, f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = "Menu1").Index))
                        f.cmdDelete.PerformClick()
                        Assert.DoesNotContain("Menu1", f.grdAutOperatorList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
                    End Sub)
@@ -202,7 +191,7 @@ Public Class FormsTests
             CloseHub()
             UI.Run(Sub()
                        For Each query In {head, digits, "select * from Login_Table where Login = '7401'"}
-                           CallRouteTests.DeleteRows(query)
+                           Remove(query)
                        Next
                    End Sub)
         End Try

@@ -3,12 +3,13 @@
 ''' (PhoneBook.pck and its XML files) and the admin users read back by the Telnet login.
 ''' </summary>
 Public Class SettingsDataTests
+    Inherits SettingsHub
 
     <Fact>
     Public Sub PhoneBookAddsEditsDeletesContactsAndWritesBothXmlFiles()
         UI.StartProgram()
         UI.Run(Sub()
-            Dim main = Page.Open("PhoneBook")
+            Dim main = Open("PhoneBook")
             Try
                 Dim p = UI.Forms.frmPhoneBook
                 Dim grid = p.dg_PhoneBook
@@ -23,7 +24,7 @@ Public Class SettingsDataTests
                 Assert.Contains("<LastName>Zeta Test</LastName><FirstName>Zoe</FirstName><Phone><phonenumber>0049301234</phonenumber>", xml)
                 Assert.Equal(File.ReadAllText(xmlFile), File.ReadAllText(Path.Combine(UI.Home, "Provisioning", "PhoneBook", "gs_phonebook.xml")))
 
-                Page.ClickRow(grid, "Zeta Test")
+                ClickRow(grid, 1, "Zeta Test")
                 Assert.Equal("0049301234", p.txtPhoneNb.Text)
                 p.txtPhoneNb.Text = "0049309999"
                 p.cmdSave.PerformClick()
@@ -32,7 +33,7 @@ Public Class SettingsDataTests
                 Assert.Contains("<phonenumber>0049309999</phonenumber>", xml)
                 Assert.DoesNotContain("0049301234", xml)
 
-                Page.ClickRow(grid, "Zeta Test")
+                ClickRow(grid, 1, "Zeta Test")
                 UI.Answer = DialogResult.Yes
                 p.cmdDelete.PerformClick()
                 UI.Answer = DialogResult.OK
@@ -49,7 +50,7 @@ Public Class SettingsDataTests
     Public Sub AdminAddedAndEditedOnAdminPageIsWhatTelnetLoginAccepts()
         UI.StartProgram()
         UI.Run(Sub()
-            Dim main = Page.Open("Admin")
+            Dim main = Open("Admin")
             Dim login = cTelnetServer.m_objTelnetServer
             Try
                 Dim a = UI.Forms.frmAdmin
@@ -67,14 +68,14 @@ Public Class SettingsDataTests
                 a.cmdSave.PerformClick()
                 Assert.Equal({strCaptionTexts(125), strCaptionTexts(125), "ALICE " & strCaptionTexts(126)}, UI.TakeMessages())
 
-                Page.ClickRow(a.grdAdmin, "alice")
+                ClickRow(a.grdAdmin, 1, "alice")
                 Assert.Equal("Secret9", a.txtPassword.Text)
                 a.txtPassword.Text = "Other7"
                 a.cmdSave.PerformClick()
                 Assert.True(login.IsAuth("alice", "Other7"))
                 Assert.False(login.IsAuth("alice", "Secret9"))
 
-                Page.ClickRow(a.grdAdmin, "alice")
+                ClickRow(a.grdAdmin, 1, "alice")
                 a.cmdDelete.PerformClick()
                 Assert.False(login.IsAuth("alice", "Other7"))
                 Assert.True(login.IsAuth("admin", "1234"))
@@ -86,23 +87,3 @@ Public Class SettingsDataTests
         End Sub)
     End Sub
 End Class
-
-''' <summary>Opens a settings page as a click on its tree node does, and picks grid rows as a click does.</summary>
-Friend Module Page
-    Function Open(tag As String) As frmMainForm
-        Dim main = UI.Forms.frmMainForm
-        main.Show()
-        Dim node = main.TreeView1.Nodes.Cast(Of TreeNode).First(Function(n) n.Tag = tag)
-        GetType(TreeView).GetMethod("OnNodeMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(
-            main.TreeView1, {New TreeNodeMouseClickEventArgs(node, MouseButtons.Left, 1, 0, 0)})
-        Return main
-    End Function
-
-    Sub ClickRow(grid As DataGridView, text As String)
-        Dim row = grid.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(1).Value) = text)
-        grid.CurrentCell = row.Cells(1)
-        row.Selected = True
-        GetType(DataGridView).GetMethod("OnCellClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(
-            grid, {New DataGridViewCellEventArgs(1, row.Index)})
-    End Sub
-End Module
