@@ -9,8 +9,8 @@ using Mono.Data.Sqlite;
 
 namespace ADODB
 {
-    public enum CursorTypeEnum { adOpenDynamic = 2 }
-    public enum LockTypeEnum { adLockOptimistic = 3 }
+    public enum CursorTypeEnum { adOpenForwardOnly = 0, adOpenDynamic = 2, adOpenStatic = 3 }
+    public enum LockTypeEnum { adLockReadOnly = 1, adLockOptimistic = 3 }
     public enum ObjectStateEnum { adStateClosed = 0, adStateOpen = 1 }
     public enum AffectEnum { adAffectCurrent = 1 }
     public enum DataTypeEnum { adVarWChar = 202 }
@@ -88,6 +88,8 @@ namespace ADODB
         public Field this[object Index] { get { return Fields[Index]; } }
 
         public bool EOF { get { return !adding && (rows == null || pos >= rows.Count); } }
+
+        public int State { get { return rows != null ? 1 : 0; } }
 
         public void Open(object Source, Connection ActiveConnection = null,
             CursorTypeEnum CursorType = CursorTypeEnum.adOpenDynamic, LockTypeEnum LockType = LockTypeEnum.adLockOptimistic)
@@ -220,8 +222,10 @@ namespace ADODB
             lock (conn) Jet.Exec(conn.Handle(), "DELETE FROM \"" + table + "\" WHERE rowid = ?", new object[] { rowids[pos] });
         }
 
+        // As in ADODB, closing a recordset that is not open is an error.
         public void Close()
         {
+            if (rows == null) throw new InvalidOperationException("Operation is not allowed when the object is closed.");
             rows = null;
             names = null;
             adding = false;
