@@ -102,6 +102,10 @@ Public Class frmSearch
             cmdStop.Enabled = WaveExCtrl1.Record(recFile)
             cmdRecord.Enabled = Not cmdStop.Enabled
             cmdPlay.Enabled = Not cmdStop.Enabled
+            If Not cmdStop.Enabled Then
+                cmdStartRecord.Text = "Start"
+                bezStatus.Text = ""
+            End If
         ElseIf cmdStartRecord.Text = "Stop" Then
             cmdStartRecord.Text = "Start"
             ' The one button stops whichever mode is active, so both stops are called.
@@ -132,10 +136,11 @@ Public Class frmSearch
         'Check Extension
         Dim f As FileInfo = New FileInfo(recFile)
 
-        If Not (recFile.EndsWith(".wav")) Then
+        If Not (recFile.EndsWith(".wav", System.StringComparison.OrdinalIgnoreCase)) Then
             txtRecFile.Text = txtRecFile.Text & ".wav"
             txtRecFile.Refresh()
             recFile = txtRecFile.Text
+            f = New FileInfo(recFile)
         End If
 
         If (File.Exists(recFile)) Then
@@ -151,7 +156,7 @@ Public Class frmSearch
             If Not System.IO.Directory.Exists(directoryName) Then
                 ' GetDirectoryName of a bare name such as "take.wav" gives "", which does not
                 ' exist as a folder. The name then becomes StartupPath & "\SoundFiles\take.wav".
-                recFile = LocalPath & "\SoundFiles\" & txtRecFile.Text
+                recFile = LocalPath & "\SoundFiles\" & System.IO.Path.GetFileName(recFile)
                 txtRecFile.Text = recFile
             End If
         End If
@@ -165,6 +170,7 @@ Public Class frmSearch
     End Sub
 
     Private Sub cmdStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStop.Click
+        cmdStartRecord.Text = "Start"
         WaveExCtrl1.RecordStop()
         WaveExCtrl1.PlayStop()
         VolumeView.Clear()
@@ -211,6 +217,7 @@ Public Class frmSearch
     ''' Playback finishing resets the same state as cmdStop_Click.
     ''' </summary>
     Private Sub WaveExCtrl1_OnPlayDone(ByVal sender As Object, ByVal e As System.EventArgs) Handles WaveExCtrl1.OnPlayDone
+        cmdStartRecord.Text = "Start"
         cmdStop.Enabled = False
         cmdRecord.Enabled = Not cmdStop.Enabled
         cmdPlay.Enabled = Not cmdStop.Enabled
