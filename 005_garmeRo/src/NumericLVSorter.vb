@@ -12,8 +12,7 @@ Class NumericLVSorter
           Implements IComparer.Compare
         Dim itemX As ListViewItem = DirectCast(x, ListViewItem)
         Dim itemY As ListViewItem = DirectCast(y, ListViewItem)
-        ' Both texts must parse as numbers; the difference is rounded to Integer, so 2.4 against 2
-        ' compares equal.
-        Return CDbl(itemX.SubItems(0).Text) - CDbl(itemY.SubItems(0).Text)
+        ' Both texts must parse as numbers; they are compared by value, so 2.4 sorts after 2.
+        Return CDbl(itemX.SubItems(0).Text).CompareTo(CDbl(itemY.SubItems(0).Text))
     End Function
 End Class
