@@ -25,8 +25,8 @@ Public Class cAutOpList
         objAktAutOp.m_nAutOpPlayWaveID = wavAktAutOperatorMusicID
         objAktAutOp.m_sAutOpName = sAutOpName
         objAktAutOp.m_unAutOpId = ChooseAutOpId()
-        m_objAutOpListINT.Add(objAktAutOp.m_unAutOpId, objAktAutOp)
         m_objAutOpListTEXT.Add(sAutOpName.ToLower, objAktAutOp)
+        m_objAutOpListINT.Add(objAktAutOp.m_unAutOpId, objAktAutOp)
     End Sub
 
     Public Function FindAutOp(ByVal sAutOpName As String) As cAutOpData
