@@ -30,6 +30,7 @@ Public Class cCallSessionDetails
             nLineID = ExtLine.Fields("LineID").Value
 
         End If
+        ExtLine.Close()
         Return nLineID
     End Function
     ''' <summary>
@@ -70,6 +71,7 @@ Public Class cCallSessionDetails
                     ' 06:00, never matches.
                     If time < span And time2 > span Then
                         If AktAnswerMachineMusicID <> -1 Then
+                            AnswerMachine.Close()
                             Return True
                         End If
 
@@ -77,6 +79,7 @@ Public Class cCallSessionDetails
                     AnswerMachine.MoveNext()
                 Loop Until AnswerMachine.EOF = True
             End If
+            AnswerMachine.Close()
 
         End If
 
