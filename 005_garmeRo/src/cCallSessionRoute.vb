@@ -40,9 +40,11 @@ Public Class cCallSessionRoute
                 sToPeerName = DialPlan.Fields("LineName").Value.ToString
                 nToPeerType = eToPeerType.eline
                 ShowSystemMessages("dial to " & sDialNo & " via " & sToPeerName)
+                DialPlan.Close()
                 Exit Do
 
             End If
+            DialPlan.Close()
             LenPrefix = LenPrefix - 1
             Prefix = sUserDialedNo.Substring(0, LenPrefix)
         Loop Until LenPrefix = 0
@@ -145,8 +147,8 @@ Public Class cCallSessionRoute
 
                 End If
                 LenPrefix = LenPrefix - 1
-                Prefix = sUserDialedNo.Substring(0, LenPrefix)
-            Loop Until LenPrefix = 0
+                Prefix = sUserDialedNo.Substring(0, Math.Max(LenPrefix, 0))
+            Loop Until LenPrefix <= 0
 
             '----------------------------------------------------------------------
             'Look for extline
@@ -223,6 +225,7 @@ Public Class cCallSessionRoute
             nIncallType = ExtLine.Fields("IncallType").Value
             sIncallto = ExtLine.Fields("IncallTo").Value
         End If
+        ExtLine.Close()
 
         If nIncallType = eIncallType.eReject Then
             bRejected = True
