@@ -193,6 +193,7 @@ Public Class cDTMF
             Select Case sDigitDTMF
                 Case ""
                     m_objServerExCOM.PlayWaveStartToSession(wavRedirectNbNotSavedID, nSessionId, False)
+                    Exit Sub
 
             End Select
 
@@ -258,6 +259,7 @@ Public Class cDTMF
         Select Case sDivToNb
             Case ""
                 m_objServerExCOM.PlayWaveStartToSession(wavRedirectNbNotSavedID, nSessionId, False)
+                Exit Sub
             Case Else
 
         End Select
