@@ -13,13 +13,17 @@ Public Class cDTMFState
 
         ' Only the row with DNu = 1 holds the server settings.
         SipServer.Open(SQL, oConn, 2, 3)
-        If SipServer.EOF = False Then
-            If SipServer("AnswerMachine").Value = True Then
+        Try
+            If SipServer.EOF = False Then
+                If SipServer("AnswerMachine").Value = True Then
 
-                Return True
+                    Return True
 
+                End If
             End If
-        End If
+        Finally
+            SipServer.Close()
+        End Try
 
         Return False
 
@@ -33,13 +37,17 @@ Public Class cDTMFState
         SQL = SQL & " Order By Login"
 
         Login.Open(SQL, oConn, 2, 3)
-        If Login.EOF = False Then
-            If Login("DivAlways").Value = True Then
+        Try
+            If Login.EOF = False Then
+                If Login("DivAlways").Value = True Then
 
-                Return True
+                    Return True
 
+                End If
             End If
-        End If
+        Finally
+            Login.Close()
+        End Try
 
         Return False
 
@@ -55,14 +63,18 @@ Public Class cDTMFState
         SQL = SQL & " Where val(DNu) = '" & 1 & "'"
 
         SipServer.Open(SQL, oConn, 2, 3)
-        If SipServer.EOF = False Then
-            If SipServer("RedirectPBX").Value = True Then
+        Try
+            If SipServer.EOF = False Then
+                If SipServer("RedirectPBX").Value = True Then
 
-                Return True
+                    Return True
+
+                End If
 
             End If
-
-        End If
+        Finally
+            SipServer.Close()
+        End Try
 
         Return False
 
