@@ -83,7 +83,8 @@ Public Class cDTMF_Answermachine
 
     ''' <summary>
     ''' Announces how many messages are waiting and resets playback to the first file. The first
-    ''' message is played from AnswerMachinePlayWaveDone once the count prompt ends. A missing
+    ''' message is played from AnswerMachinePlayWaveDone once the count prompt ends; above six
+    ''' messages it starts at once. A missing
     ''' folder makes GetFiles raise an exception to the caller.
     ''' </summary>
     Public Sub ListenAnswerMachine(ByVal nSessionId As Integer)
@@ -108,6 +109,7 @@ Public Class cDTMF_Answermachine
 
         nFileCounter = 0
         nFileCounterNb = 0
+        sAnswerMachineDeleteFilePath = ""
 
         If files.Count > 0 Then
             NewMesage = files(nFileCounterNb).ToString
@@ -119,7 +121,7 @@ Public Class cDTMF_Answermachine
 
 
         ' With no files, the no-messages prompt plays and its end closes the call. Counts 1 to 6
-        ' each have their own prompt; above 6 no prompt starts.
+        ' each have their own prompt; above 6 the first message starts without a count prompt.
         If ctr = 0 Then
             m_objServerExCOM.PlayWaveStartToSession(wavNoNewMessagesID, nSessionId, False)
         ElseIf ctr = 1 Then
@@ -144,6 +146,9 @@ Public Class cDTMF_Answermachine
             End If
             If ctr = 6 Then
                 m_objServerExCOM.PlayWaveStartToSession(wav6ID, nSessionId, False)
+            End If
+            If ctr > 6 Then
+                ListenAnswerMachineRecords(nSessionId)
             End If
         End If
 
@@ -221,17 +226,17 @@ Public Class cDTMF_Answermachine
         End If
     End Sub
     ''' <summary>
-    ''' Steps the counters back first so the next listing's index lands on the file that took the
+    ''' Steps the counters back after a delete so the next listing's index lands on the file that took the
     ''' deleted one's place. A file already gone plays the invalid-tone prompt. A failed delete
     ''' plays the cannot-delete prompt, whose end closes the call.
     ''' </summary>
     Private Sub DeleteAnswerMachineMessage(ByVal nSessionId As Integer, ByVal sDigitDTMF As String)
-        nFileCounterNb -= 1
-        nFileCounter -= 1
         Try
 
             If System.IO.File.Exists(sAnswerMachineDeleteFilePath) Then
                 Kill(sAnswerMachineDeleteFilePath)
+                nFileCounterNb -= 1
+                nFileCounter -= 1
             Else
                 m_objServerExCOM.PlayWaveStartToSession(wavNoValidToneDetectedID, nSessionId, False)
             End If
