@@ -38,7 +38,7 @@ Public Class cGatewayConfig
             frmGatewayConfig.Visible = False
         Else
             frmGatewayConfig.cmbConnectToUser.SelectedIndex = 0
-            frmGatewayConfig.cmbAutOperator.SelectedIndex = -1
+            frmGatewayConfig.cmbAutOperator.SelectedIndex = If(frmGatewayConfig.cmbAutOperator.Items.Count > 0, 0, -1)
             frmAddEditGateway.ListBoxEnableCodec.Items.Clear()
             frmAddEditGateway.ListBoxDisableCodec.Items.Clear()
 
@@ -316,11 +316,13 @@ Public Class cGatewayConfig
         SQL = SQL & " Where Cdbl(LineID) = '" & Val(frmAddEditGateway.txtGatewayID.Text) & "'"
 
         ExtLine.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        Dim bNewGateway As Boolean = ExtLine.EOF
+        ExtLine.Close()
 
         With frmAddEditGateway
             ' No matching row means insert, after a yes to the add prompt. A match means
             ' overwrite, after a yes to the overwrite prompt. Answering No returns False.
-            If ExtLine.EOF = True Then
+            If bNewGateway = True Then
                 m = strCaptionTexts(1451)
                 jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
                 If jn = vbYes Then SaveNewLine = False Else Return False
@@ -348,6 +350,7 @@ Public Class cGatewayConfig
                         SaveGatewayDatos(sUpdateDB)
 
                         ExtLine.Update()
+                        ExtLine.Close()
 
                         ' The list is reloaded only after a successful write, so it reflects the
                         ' stored rows.
@@ -378,6 +381,7 @@ Public Class cGatewayConfig
                         SaveGatewayDatos(sUpdateDB)
 
                         ExtLine.Update()
+                        ExtLine.Close()
 
                         frmGatewayList.ReadGateways()
 
