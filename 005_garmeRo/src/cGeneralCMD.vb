@@ -19,13 +19,14 @@ Public Class cGeneralCMD
     Sub GetLanguage(ByRef objTelnetClient As cTelnetClient)
         Dim arrParam As ArrayList = New ArrayList()
 
-        SipServer = New ADODB.Recordset
+        Dim SipServer As New ADODB.Recordset
         SQL = "select * from SipServer_Table Where DNu = 1"
         SipServer.Open(SQL, oConn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If SipServer.EOF = False Then
             arrParam.Add("MainForm," & SipServer.Fields("Language").Value.ToString)
             objTelnetClient.SendCommand("GetLanguage", arrParam)
         End If
+        SipServer.Close()
 
 
     End Sub
@@ -34,7 +35,7 @@ Public Class cGeneralCMD
     Private Sub GetServerConfig(ByRef objTelnetClient As cTelnetClient)
         Dim arrParam As ArrayList = New ArrayList()
 
-        SipServer = New ADODB.Recordset
+        Dim SipServer As New ADODB.Recordset
         SQL = "select * from SipServer_Table Where DNu = 1"
         SipServer.Open(SQL, oConn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If SipServer.EOF = False Then
@@ -67,6 +68,7 @@ Public Class cGeneralCMD
             arrParam.Add("GeneralForm," & sListenIP & "," & sMask & "," & sSubnetMask & "," & sGateway & "," & sDNS & "," & sSIPPort & "," & sTelPort & "," & sRTPStartPort & "," & sRTPEndPort & "," & sCodec & "," & sHoldMusic & "," & sDialtMusicString & "," & sFbdMusicString & "," & sBtMusicString & "," & sRegOnStartup & "," & sStartHTTPServer & "," & sDTMFTimeout & "," & sRedirExtTimeout & "," & sRecordAllCalls & "," & sCountryPrefix & "," & sRedirectPBX & "," & sRedirectPBXNb & "," & sTransferBlindTimeout & "," & sIncommingCallTimeout & "," & sLang)
             objTelnetClient.SendCommand("GetServerConfig", arrParam)
         End If
+        SipServer.Close()
 
 
     End Sub
@@ -80,7 +82,7 @@ Public Class cGeneralCMD
         sCommand = sTemp(0)
         If sTemp.Length < 26 Then Exit Sub
 
-        SipServer = New ADODB.Recordset
+        Dim SipServer As New ADODB.Recordset
         SQL = "select * from SipServer_Table Where DNu = 1"
         SipServer.Open(SQL, oConn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         If SipServer.EOF = False Then
@@ -114,5 +116,6 @@ Public Class cGeneralCMD
             SipServer.Fields("Language").Value = sTemp(25)
             SipServer.Update()
         End If
+        SipServer.Close()
     End Sub
 End Class
