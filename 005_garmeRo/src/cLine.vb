@@ -38,7 +38,7 @@ Public Class cLine
         ' monClass is the Recordset class's CLSID; the recordset for the query below is created with New.
         Dim monClass As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
-        ExtLine = New ADODB.Recordset
+        Dim ExtLine As New ADODB.Recordset
 
         SQL = "select LineID, LineName, DisplayName"
         SQL = SQL & " FROM ExtLine_Table"
@@ -48,9 +48,13 @@ Public Class cLine
 
         ' If the ID has no row in ExtLine_Table, the event leaves the grid unchanged and shows no
         ' message.
-        If ExtLine.EOF = True Then Exit Sub
+        If ExtLine.EOF = True Then
+            ExtLine.Close()
+            Exit Sub
+        End If
 
         linen = ExtLine.Fields("LineName").Value.ToString
+        ExtLine.Close()
 
         '------------------------------------------------------------------------------
         lRow = 0
