@@ -157,6 +157,22 @@ Public Class cLineConfig
         Dim sExtensionsBlinking As String = ""
         Dim codecObj As New cCodec
 
+        ' The stored name is read before saving, so an edited line can be found by its old name.
+        Dim sOldLineName As String = frmAddEditLine.txtLineName.Text
+        If mLineID > 0 Then
+            Dim rsOldLine As New Recordset
+            Dim cmdOldLine As New Command
+            cmdOldLine.ActiveConnection = oConn
+            cmdOldLine.CommandText = "select LineName from ExtLine_Table Where Val(LineID) = ?"
+            cmdOldLine.Parameters.Append(cmdOldLine.CreateParameter("LineID", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, CStr(mLineID)))
+            rsOldLine.Open(cmdOldLine, , CursorTypeEnum.adOpenForwardOnly,
+            LockTypeEnum.adLockReadOnly)
+            If Not rsOldLine.EOF Then
+                sOldLineName = rsOldLine.Fields("LineName").Value.ToString
+            End If
+            rsOldLine.Close()
+        End If
+
         ' Nothing is pushed to the running exchange unless the record was validated and saved.
         bOK = SaveLine(mLineID)
 
@@ -179,9 +195,9 @@ Public Class cLineConfig
             ' A positive ID means an existing line is being edited. Its old registration and grid
             ' row are dropped before it is added again.
             If mLineID > 0 Then
-                frmStart.RemoveLine(l, sLineName)
+                frmStart.RemoveLine(mLineID, sOldLineName)
                 For i = 0 To frmStart.grdLines.RowCount - 1
-                    If sLineName = frmStart.grdLines.Rows(i).Cells(1).Value.ToString Then
+                    If sOldLineName = frmStart.grdLines.Rows(i).Cells(1).Value.ToString Then
                         ' Exit right after RemoveAt because removing a row shifts the later
                         ' indices.
                         frmStart.grdLines.Rows.RemoveAt(i)
@@ -339,12 +355,14 @@ Public Class cLineConfig
         Next
         'Erst mal prüfen ob der Eintrag schon existiert ?
         Dim RecordExist = False
-        ' A line with the same name already existing selects the overwrite path. Otherwise a new
-        ' row is added.
+        ' A stored row with this line ID selects the overwrite path, also when the line was
+        ' renamed. Otherwise a new row is added.
         Login = New Recordset
-        SQL = "select * from ExtLine_Table"
-        SQL = SQL & " Where LineName = '" & Replace(frmAddEditLine.txtLineName.Text, "'", "''") & "'"
-        Login.Open(SQL, oConn, CursorTypeEnum.adOpenDynamic,
+        Dim cmdLine As New Command
+        cmdLine.ActiveConnection = oConn
+        cmdLine.CommandText = "select * from ExtLine_Table Where Val(LineID) = ?"
+        cmdLine.Parameters.Append(cmdLine.CreateParameter("LineID", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, CStr(mLineID)))
+        Login.Open(cmdLine, , CursorTypeEnum.adOpenDynamic,
         LockTypeEnum.adLockOptimistic)
         If Not Login.EOF Then
             RecordExist = True
@@ -426,7 +444,7 @@ Public Class cLineConfig
             End Try
         End If
 
-        SaveLine = True
+        SaveLine = False
 
     End Function
 
