@@ -17,6 +17,12 @@ Public Class cQueue
 
     End Sub
 
+    Private Sub CloseRecordset(ByVal rs As ADODB.Recordset)
+        If rs IsNot Nothing AndAlso rs.State <> ObjectStateEnum.adStateClosed Then
+            rs.Close()
+        End If
+    End Sub
+
     ''' <summary>
     ''' Checks run in this order: overwrite prompt, empty name, empty music path, music file exists,
     ''' at least one member. Any exit before SaveQueue writes nothing, but a confirmed overwrite
@@ -47,9 +53,11 @@ Public Class cQueue
                 If jn = 6 Then
                     mQueueFindFlag = True
                 Else
+                    Queue.Close()
                     Exit Sub
                 End If
             End If
+            Queue.Close()
 
             ' This runs after the lookup above, so an empty name is still queried once before it
             ' is rejected.
@@ -142,6 +150,7 @@ Public Class cQueue
                             Queue.MoveNext()
                         Loop Until Queue.EOF = True
                     End If
+                    Queue.Close()
 
                     'DB Open Queue
                     QueueDetail = New ADODB.Recordset
@@ -155,6 +164,7 @@ Public Class cQueue
                             QueueDetail.MoveNext()
                         Loop Until QueueDetail.EOF = True
                     End If
+                    QueueDetail.Close()
                 End If
 
                 'Save new queue.
@@ -174,6 +184,7 @@ Public Class cQueue
                 Queue.Fields("QueueMusicFile").Value = .txtQueueMusic.Text
 
                 Queue.Update()
+                Queue.Close()
 
                 'DB Open QueueDetail
                 QueueDetail = New ADODB.Recordset
@@ -188,8 +199,8 @@ Public Class cQueue
 
                     ' Text holds the extension and SubItems(1) the agent, the two columns set up
                     ' in NewQueue.
-                    XS_Q1_0 = .lstMembers.SelectedItems(0).Text
-                    XS_Q1_1 = .lstMembers.SelectedItems(0).SubItems(1).Text
+                    XS_Q1_0 = .lstMembers.Items(Y).Text
+                    XS_Q1_1 = .lstMembers.Items(Y).SubItems(1).Text
                     XL_Q1_5 = Y
                     XS_Q1_7 = .cmbProcessMode.SelectedIndex
 
@@ -201,7 +212,10 @@ Public Class cQueue
 
                     QueueDetail.Update()
                 Next Y
+                QueueDetail.Close()
             Catch ex As Exception
+                CloseRecordset(Queue)
+                CloseRecordset(QueueDetail)
                 m = strCaptionTexts(1180)
 
                 MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(505))
@@ -280,6 +294,7 @@ Public Class cQueue
                     Login.MoveNext()
                 Loop Until Login.EOF = True
             End If
+            Login.Close()
 
             .lstAllAvailable.Refresh()
         End With
@@ -310,6 +325,7 @@ Public Class cQueue
                         Queue.MoveNext()
                     Loop Until Queue.EOF = True
                 End If
+                Queue.Close()
 
                 'Delete all entries with this ID
                 'DB Open QueuDetail
@@ -324,6 +340,7 @@ Public Class cQueue
                         QueueDetail.MoveNext()
                     Loop Until QueueDetail.EOF = True
                 End If
+                QueueDetail.Close()
 
                 NewQueue()
             End If
@@ -370,5 +387,6 @@ Public Class cQueue
 
             frmQueue.grdQueueList.Refresh()
         End If
+        Queue.Close()
     End Sub
 End Class
