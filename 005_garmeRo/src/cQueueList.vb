@@ -115,10 +115,10 @@ Public Class cQueueList
         objQueueData.m_unQueueId = ChooseQueueId()
         objQueueData.m_nQueuePlayWaveId = objQueueReg.m_nQueuePlayWaveID
 
-        ' A queue name already loaded, in any letter case, makes the second Add throw
+        ' A queue name already loaded, in any letter case, makes the first Add throw
         ' ArgumentException.
-        m_objQueueListINT.Add(objQueueData.m_unQueueId, objQueueData)
         m_objQueueListTEXT.Add(objQueueReg.m_sQueueName.ToLower, objQueueData)
+        m_objQueueListINT.Add(objQueueData.m_unQueueId, objQueueData)
 
     End Sub
 
