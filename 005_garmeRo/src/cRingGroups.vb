@@ -19,9 +19,11 @@ Public Class cRingGroups
         ' Single quotes are doubled so a name containing one cannot end the SQL literal early.
         SQL += " Where RingGroupName = '" & Replace(ff.txtRingGroupName.Text, "'", "''") & "'"
         RingGroups.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        Dim NameExists As Boolean = Not RingGroups.EOF
+        RingGroups.Close()
         ' An existing name asks whether to overwrite; Yes sets the flag that makes SaveRingGroup
         ' replace the old rows instead of adding to them.
-        If Not RingGroups.EOF Then
+        If NameExists Then
             m = strCaptionTexts(1114) & " " & ff.txtRingGroupName.Text & vbCrLf
             m += strCaptionTexts(1115)
             jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
@@ -46,10 +48,11 @@ Public Class cRingGroups
         ' directly.
         ff = Nothing
         '
+        Dim SavedGroupName As String = frmRingGroups.txtRingGroupName.Text
         SaveOK = Me.SaveRingGroup()
         If SaveOK Then
-            LogStatus("Ring Group " & frmRingGroups.txtRingGroupName.Text & " updated")
-            ShowSystemMessages("Ring Group " & frmRingGroups.txtRingGroupName.Text & " updated")
+            LogStatus("Ring Group " & SavedGroupName & " updated")
+            ShowSystemMessages("Ring Group " & SavedGroupName & " updated")
             If bStatusRun Then
                 ReadRingGroups()
                 NewRingGroup()
@@ -100,6 +103,7 @@ Public Class cRingGroups
                     RingGroups.Fields("ProcessMode").Value = ProcessMode
                     RingGroups.Update()
                 Next
+                RingGroups.Close()
                 If ProcessMode = "0" Then
                     ProcessMode = strCaptionTexts(1112)
                 End If
@@ -133,6 +137,7 @@ Public Class cRingGroups
                         RingGroups.MoveNext()
                     Loop While Not RingGroups.EOF
                 End If
+                RingGroups.Close()
                 RingGroups = New ADODB.Recordset
                 SQL = "select RingGroupName, Extension, Name, Priority,  ProcessMode from RingGroups_Table"
                 RingGroups.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -151,6 +156,7 @@ Public Class cRingGroups
                     RingGroups.Fields("ProcessMode").Value = ProcessMode
                     RingGroups.Update()
                 Next
+                RingGroups.Close()
                 If ProcessMode = "0" Then
                     ProcessMode = strCaptionTexts(1112)
                 End If
@@ -214,6 +220,7 @@ Public Class cRingGroups
                 Login.MoveNext()
             Loop While Not Login.EOF
         End If
+        Login.Close()
         ff = Nothing
     End Sub
 
@@ -230,9 +237,12 @@ Public Class cRingGroups
                     RingGroups.Delete()
                     RingGroups.MoveNext()
                 Loop While Not RingGroups.EOF
+                RingGroups.Close()
                 ' The grid and form are refreshed only when rows were actually deleted.
                 ReadRingGroups()
                 NewRingGroup()
+            Else
+                RingGroups.Close()
             End If
         End If
     End Sub
@@ -271,6 +281,7 @@ Public Class cRingGroups
                 RingGroups.MoveNext()
             Loop While Not RingGroups.EOF
         End If
+        RingGroups.Close()
     End Sub
 
 End Class
