@@ -78,6 +78,7 @@ Public Class cServerExCOM
                 Case Else 'Handle other Formats Here
             End Select
         End If
+        ExtLine.Close()
     End Sub
 
     ''' <summary>
@@ -390,7 +391,7 @@ Public Class cServerExCOM
     Public Sub OnRedirectExtTimedEvent(ByVal source As Object, ByVal e As ElapsedEventArgs)
         ' System.Timers.Timer repeats by default. Disabling it on the first Elapsed makes it
         ' one-shot. The handler runs on a thread-pool thread, not the UI thread.
-        aDTMFTimer.Enabled = False
+        CType(source, Timers.Timer).Enabled = False
         m_objCallsession.SetDetectingDTMF(nNewSessionID)
     End Sub
 
@@ -400,7 +401,15 @@ Public Class cServerExCOM
 
         aDTMFTimer.Interval = nTimeOut
         aDTMFTimer.Enabled = True
-        AddHandler aDTMFTimer.Elapsed, AddressOf GetRecordTimedEvent
+        AddHandler aDTMFTimer.Elapsed, Sub(s As Object, ev As ElapsedEventArgs) CloseRecordSession(s, nSessionId)
+    End Sub
+
+    Private Sub CloseRecordSession(ByVal source As Object, ByVal nSessionId As Integer)
+        CType(source, Timers.Timer).Enabled = False
+        Dim objFind As cCallData = FindSessionID(nSessionId)
+        If Not objFind Is Nothing Then
+            m_objCallsession.CloseCall(objFind)
+        End If
     End Sub
 
 
