@@ -131,7 +131,7 @@ Public Class cTelnetClient
 
             If m_nAuthStep <> AUTH_DONE Then
                 OnAuthrization(sRequest)
-                Exit While
+                Continue While
             End If
 
             Dim sCommand As String = ""
