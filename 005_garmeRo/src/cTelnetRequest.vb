@@ -11,7 +11,7 @@ Public Class cTelnetRequest
             If AscW(sRecvBuffer(nPos)) = 8 Then
 
 
-                If m_sRecvBuffer.Length = 0 Then Exit Sub
+                If m_sRecvBuffer.Length = 0 Then Continue For
 
 
                 Dim btSend(1) As Byte
