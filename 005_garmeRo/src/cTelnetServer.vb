@@ -23,17 +23,20 @@ Public Class cTelnetServer
 
             If m_objSocket Is Nothing Then Exit Sub
 
-            oClientTelnet = New cTelnetClient()
+            Try
+                oClientTelnet = New cTelnetClient()
 
-            ' Accept the client connection
-            oClientTelnet.m_objSocket = m_objSocket.EndAccept(ar)
+                ' Accept the client connection
+                oClientTelnet.m_objSocket = m_objSocket.EndAccept(ar)
 
-            ' Set the m_nClientListIndex 
-            oClientTelnet.m_nClientListIndex = m_objClientList.Add(oClientTelnet)
+                ' Set the m_nClientListIndex 
+                oClientTelnet.m_nClientListIndex = m_objClientList.Add(oClientTelnet)
 
 
-            ' Notify the client object that it's connected
-            oClientTelnet.OnConnected()
+                ' Notify the client object that it's connected
+                oClientTelnet.OnConnected()
+            Catch ex As Exception
+            End Try
 
             ' Reset the listening socket (allow another connection)
             m_objSocket.BeginAccept(AddressOf OnServerAccept, m_objSocket)
@@ -55,12 +58,16 @@ Public Class cTelnetServer
 
         m_objSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
         Try
-            Dim oEndPoint As New IPEndPoint(IPAddress.Any, sPort)
+            Dim oAddr As IPAddress = IPAddress.Any
+            If sIPAdd.Trim() <> "" Then oAddr = IPAddress.Parse(sIPAdd.Trim())
+            Dim oEndPoint As New IPEndPoint(oAddr, sPort)
             m_objSocket.Bind(oEndPoint)
             m_objSocket.Listen(100)
             m_objSocket.BeginAccept(AddressOf OnServerAccept, m_objSocket)
 
         Catch ex As SocketException
+            Return False
+        Catch ex As FormatException
             Return False
         End Try
 
@@ -77,11 +84,15 @@ Public Class cTelnetServer
         SQL = "select * from Admin_Table"
         SQL = SQL & " Where AdminName = '" & Replace(sLogin, "'", "''") & "'"
         Admin.Open(SQL, oConn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
-        If Admin.EOF = False Then
-            strSettings = Trim(Admin.Fields("Password").Value.ToString)
-            strPassword = Decrypt(strSettings)
-            sName = Trim(Admin.Fields("AdminName").Value.ToString)
-        End If
+        Try
+            If Admin.EOF = False Then
+                strSettings = Trim(Admin.Fields("Password").Value.ToString)
+                strPassword = Decrypt(strSettings)
+                sName = Trim(Admin.Fields("AdminName").Value.ToString)
+            End If
+        Finally
+            Admin.Close()
+        End Try
         If sName = sLogin And strPassword = sPassword Then Return True Else Return False
     End Function
 
@@ -121,7 +132,9 @@ Public Class cTelnetServer
     Public Sub OnClientDisconnect(ByRef objTelnetClient As cTelnetClient)
 
         ' Remove the client object from the list
-        m_objClientList.Remove(objTelnetClient)
+        SyncLock Me
+            m_objClientList.Remove(objTelnetClient)
+        End SyncLock
 
     End Sub
 
@@ -129,9 +142,14 @@ Public Class cTelnetServer
 
         ' Call SendCommand() on all connected client objects
         Dim oClient As cTelnetClient
+        Dim oClients() As Object
 
-        For i As Integer = 0 To m_objClientList.Count - 1
-            oClient = DirectCast(m_objClientList.Item(i), cTelnetClient)
+        SyncLock Me
+            oClients = m_objClientList.ToArray()
+        End SyncLock
+
+        For i As Integer = 0 To oClients.Length - 1
+            oClient = DirectCast(oClients(i), cTelnetClient)
             oClient.SendCommand(sCommand, objParamList)
         Next
 
