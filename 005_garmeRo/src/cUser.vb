@@ -91,6 +91,8 @@ Public Class cUser
 
             ' This message is shown even when no line matched and no row was added.
             ShowSystemMessages(sUserLogin & " Registered to garmeRo " & FormatDateTime(Now, vbShortDate) & " - " & FormatDateTime(Now, vbLongTime))
+            ExtLine.Close()
+            Login.Close()
             Exit Sub
         End If
 
@@ -130,6 +132,7 @@ Public Class cUser
                 frmStart.grdUser.Refresh()
             End If
         End If
+        Login.Close()
 
 
     End Sub
