@@ -56,7 +56,7 @@ Public Class frmAddCountry
 
     Private Sub txtPrefix_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPrefix.KeyPress
         ' Only keystrokes whose character counts as numeric reach the prefix box.
-        If Not IsNumeric(e.KeyChar) Then
+        If Not IsNumeric(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
             e.Handled = True
         End If
     End Sub
@@ -85,6 +85,7 @@ Public Class frmAddCountry
         grdCountry.Columns.Clear()
         Call LoadgrdCountryColumns()
 
+        CloseForbiddenCountries()
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select ID, Continent, Country, Prefix, CallsAllowed from ForbiddenCountries_Table"
         ' Quotes are doubled so that a continent name containing an apostrophe does not end the
@@ -114,10 +115,11 @@ Public Class frmAddCountry
 
         ' Indices 0 to 3 follow the column order; the hidden ID column still takes index 0. The ID
         ' is kept in the hidden label for DeleteCountry.
-        bezID.Text = grdCountry.SelectedCells(0).Value
-        txtCountry.Text = grdCountry.SelectedCells(1).Value
-        txtPrefix.Text = grdCountry.SelectedCells(2).Value
-        chkAllowCalls.Checked = grdCountry.SelectedCells(3).Value
+        If e.RowIndex < 0 Then Exit Sub
+        bezID.Text = grdCountry.Rows(e.RowIndex).Cells(0).Value
+        txtCountry.Text = grdCountry.Rows(e.RowIndex).Cells(1).Value
+        txtPrefix.Text = grdCountry.Rows(e.RowIndex).Cells(2).Value
+        chkAllowCalls.Checked = grdCountry.Rows(e.RowIndex).Cells(3).Value
 
     End Sub
 
@@ -130,6 +132,7 @@ Public Class frmAddCountry
         ' compares against the same caption.
         cmbContinent.Items.Add(strCaptionTexts(809))
 
+        CloseForbiddenCountries()
         ForbiddenCountries = New ADODB.Recordset
         ' Group By lists each continent once. Only continents that already have rows can be
         ' picked.
@@ -183,6 +186,7 @@ Public Class frmAddCountry
             Exit Sub
         End If
 
+        CloseForbiddenCountries()
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select Continent, Country, Prefix from ForbiddenCountries_Table"
         ' Prefixes are compared by numeric value, so typing 0049 finds a stored 49, since both
@@ -210,6 +214,7 @@ Public Class frmAddCountry
 
         ' The query is repeated with ID and CallsAllowed so that the matched row itself is edited.
         ' If several rows share the prefix value, only the first is changed.
+        CloseForbiddenCountries()
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select ID, Continent, Country, Prefix, CallsAllowed from ForbiddenCountries_Table"
         SQL = SQL & " Where Val(Prefix) = '" & Val(txtPrefix.Text) & "'"
@@ -253,6 +258,7 @@ Public Class frmAddCountry
         Dim Prefix As Integer = 0
         Dim CallsAllowed As Boolean = False
 
+        CloseForbiddenCountries()
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select ID, Continent, Country, Prefix, CallsAllowed from ForbiddenCountries_Table"
         ' Until a row is clicked, the label still holds its designer text. Val of that text is 0,
@@ -289,6 +295,7 @@ Public Class frmAddCountry
         grdCountry.Columns.Clear()
         Call LoadgrdCountryColumns()
 
+        CloseForbiddenCountries()
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select ID, Continent, Country, Prefix, CallsAllowed from ForbiddenCountries_Table"
         SQL = SQL & " Where Continent = '" & Replace(cmbContinent.Text, "'", "''") & "'"
@@ -307,6 +314,12 @@ Public Class frmAddCountry
             Loop Until ForbiddenCountries.EOF = True
         End If
 
+    End Sub
+
+    Private Sub CloseForbiddenCountries()
+        If ForbiddenCountries IsNot Nothing AndAlso ForbiddenCountries.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            ForbiddenCountries.Close()
+        End If
     End Sub
 
     ''' <summary>
@@ -345,7 +358,7 @@ Public Class frmAddCountry
 
     ''' <summary>
     ''' The order in which the columns are added fixes the positions used by Rows.Add and by
-    ''' SelectedCells in grdCountry_CellClick.
+    ''' the clicked row's cells in grdCountry_CellClick.
     ''' </summary>
     Public Sub LoadgrdCountryColumns()
 
