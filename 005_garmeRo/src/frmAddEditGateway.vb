@@ -183,6 +183,7 @@ Public Class frmAddEditGateway
             If ExtLine.EOF = True Then
                 ' With no ATA rows yet, numbering starts at 701.
                 nGatewayID = 701
+                ExtLine.Close()
                 ' Setting the text raises txtGatewayID_TextChanged, which looks this new ID up. It
                 ' finds no row, so the fields stay as typed.
                 txtGatewayID.Text = nGatewayID
@@ -192,8 +193,13 @@ Public Class frmAddEditGateway
                 ' For ATA rows with LineIDs 701, 702 and 710, the proposal is 711.
                 nGatewayID = ExtLine.Fields("LineID").Value
                 nGatewayID = nGatewayID + 1
+                ExtLine.Close()
                 txtGatewayID.Text = nGatewayID
             End If
+
+        Else
+
+            ExtLine.Close()
 
         End If
 
@@ -291,6 +297,8 @@ Public Class frmAddEditGateway
 
 
         End If
+
+        ExtLine.Close()
 
     End Sub
 
