@@ -77,7 +77,7 @@ Public Class frmAddEditLine
 
     Private Sub txtTelNb_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtTelNb.KeyPress
 
-        If Not IsNumeric(e.KeyChar) Then
+        If Not IsNumeric(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
 
@@ -127,6 +127,7 @@ Public Class frmAddEditLine
         Dim mLineName As String = txtLineName.Text
         Dim mLineID As Integer = 0
 
+        If mMain.ExtLine IsNot Nothing AndAlso mMain.ExtLine.State = ADODB.ObjectStateEnum.adStateOpen Then mMain.ExtLine.Close()
         mMain.ExtLine = New ADODB.Recordset
 
         SQL = "select * from ExtLine_Table"
@@ -145,7 +146,7 @@ Public Class frmAddEditLine
             mMain.ExtLine = New ADODB.Recordset
             SQL = "select LineID from ExtLine_Table"
 
-            SQL = SQL & " Where LineType = 'Line'"
+            SQL = SQL & " Where LineType = 'Line' Order By Val(LineID)"
             mMain.ExtLine.Open(SQL, mMain.oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
             If mMain.ExtLine.EOF = False Then
@@ -153,14 +154,17 @@ Public Class frmAddEditLine
                 ' The new ID is the LineID of the last row returned plus one. For example, a last
                 ' LineID of 104 gives 105.
                 mLineID = mMain.ExtLine.Fields("LineID").Value + 1 'letzter Eintrag
+                mMain.ExtLine.Close()
                 ' Setting the text fires txtLineID_TextChanged, which loads details for this new
                 ' ID, because it is above zero.
                 txtLineID.Text = mLineID
             Else
                 ' With no rows of type 'Line' yet, numbering starts at 100.
+                mMain.ExtLine.Close()
                 txtLineID.Text = "100"
             End If
         Else
+            mMain.ExtLine.Close()
             Exit Sub
         End If
 
@@ -170,6 +174,7 @@ Public Class frmAddEditLine
 
         Dim mCodec As String = ""
 
+        If mMain.ExtLine IsNot Nothing AndAlso mMain.ExtLine.State = ADODB.ObjectStateEnum.adStateOpen Then mMain.ExtLine.Close()
         mMain.ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
         SQL = SQL & " Where Val(LineID) = '" & mLineID & "'"
