@@ -4,7 +4,12 @@ Public Class frmAdmin
     Private AktAdminFindFlag As Integer = 0
 
     Private Sub frmAdmin_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        CloseAdmin()
         Me.Dispose()
+    End Sub
+
+    Private Sub CloseAdmin()
+        If Admin IsNot Nothing AndAlso Admin.State = ADODB.ObjectStateEnum.adStateOpen Then Admin.Close()
     End Sub
 
     Private Sub frmAdmin_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -46,7 +51,9 @@ Public Class frmAdmin
     Private Sub grdAdmin_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdAdmin.CellClick
         Dim l As String
 
-        bezDNu.Text = grdAdmin.SelectedCells.Item(0).Value
+        If e.RowIndex < 0 Then Exit Sub
+        bezDNu.Text = grdAdmin.Rows(e.RowIndex).Cells(0).Value
+        CloseAdmin()
         Admin = New ADODB.Recordset
         SQL = "select * from Admin_Table"
         SQL += " Where Cdbl(DNu) = '" & CDbl(bezDNu.Text) & "'"
@@ -75,6 +82,7 @@ Public Class frmAdmin
         txtPassword.Text = ""
         grdAdmin.Rows.Clear()
 
+        CloseAdmin()
         Admin = New ADODB.Recordset
         SQL = "select * from Admin_Table"
         SQL += " Order By AdminName"
@@ -110,6 +118,7 @@ Public Class frmAdmin
             m = mLanguage.strCaptionTexts(125)
             jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
             If jn = 6 Then
+                CloseAdmin()
                 Admin = New ADODB.Recordset
                 SQL = "select * from Admin_Table"
                 SQL += " Where AdminName = '" & Replace(txtAdminName.Text, "'", "''") & "'"
@@ -138,6 +147,7 @@ Public Class frmAdmin
             m = mLanguage.strCaptionTexts(508)
             jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
             If jn = 6 Then
+                CloseAdmin()
                 Admin = New ADODB.Recordset
                 SQL = "select * from Admin_Table"
                 SQL += " Where Cdbl(DNu) = '" & CDbl(bezDNu.Text) & "'"
@@ -167,6 +177,7 @@ Public Class frmAdmin
             Exit Sub
         End If
 
+        CloseAdmin()
         Admin = New ADODB.Recordset
         SQL = "select * from Admin_Table"
         SQL += " Where Cdbl(DNu) = '" & CDbl(bezDNu.Text) & "'"
