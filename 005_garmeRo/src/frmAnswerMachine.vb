@@ -187,9 +187,9 @@ Public Class frmAnswerMachine
                     ' The column gets the raw text, while the in-memory value goes through Val, so
                     ' "" becomes 0 and "45" becomes 45.
                     mMain.SipServer.Fields.Item("AnswerMachineRecordTimeout").Value = txtAnswermachineTimeout.Text
-                    mMain.nRecordMessageTimeOut = CInt(Val(txtAnswermachineTimeout.Text))
 
                     mMain.SipServer.Update()
+                    mMain.nRecordMessageTimeOut = CInt(Val(txtAnswermachineTimeout.Text))
 
                     ' The mMain flags are set only after the second Update has succeeded, so a
                     ' database error leaves the running settings unchanged.
@@ -307,6 +307,7 @@ Public Class frmAnswerMachine
                 mMain.AnswerMachine.Delete(ADODB.AffectEnum.adAffectCurrent)
                 GetAnswerMachineList()
                 mMain.m = mLanguage.strCaptionTexts(174)
+                MsgBox(mMain.m, , mLanguage.strCaptionTexts(505))
                 AnswerMachineFindFlag = 0
             Else
                 mMain.m = mLanguage.strCaptionTexts(175)
@@ -412,7 +413,7 @@ Public Class frmAnswerMachine
                 End If
                 ' The checks use strict comparisons, so slots that only touch are allowed. For
                 ' example, 08:00 to 12:00 and then 12:00 to 14:00 both pass.
-                If myStartTime > dbStartTime And myStartTime < dbEndTime Then
+                If (myStartTime > dbStartTime And myStartTime < dbEndTime) Or (myStartTime <= dbStartTime And myEndTime >= dbEndTime) Then
                     mMain.m = mLanguage.strCaptionTexts(168)
                     mMain.m = mMain.m & mLanguage.strCaptionTexts(169) & " " & AktDayString & " " & dbStartTime & " - " & dbEndTime
                     MsgBox(mMain.m, , mLanguage.strCaptionTexts(505))
