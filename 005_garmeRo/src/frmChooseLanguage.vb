@@ -23,6 +23,7 @@ Public Class frmChooseLanguage
                 If rsx.EOF Then Exit Do
             Loop
         End If
+        rsx.Close()
     End Sub
 
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
