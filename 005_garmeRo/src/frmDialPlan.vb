@@ -129,9 +129,11 @@ Public Class frmDialPlan
             DireccionHostCopia = mLanguage.strCaptionTexts(309)
             mMain.m = RecuperarCadena & " " & txtUserPrefix.Text & " " & DireccionHostCopia
             MessageBox.Show(mMain.m, "garmeRo", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            mMain.DialPlan.Close()
             txtUserPrefix.Focus()
             Exit Sub
         End If
+        mMain.DialPlan.Close()
 
         If ComboLine.SelectedIndex = -1 Then
             mMain.m = mLanguage.strCaptionTexts(310)
@@ -139,12 +141,6 @@ Public Class frmDialPlan
             ComboLine.Focus()
             Exit Sub
         End If
-
-        ' The new row is shown in the list before the database insert runs.
-        With ListDialPlan.Items.Add(Microsoft.VisualBasic.Trim(txtUserPrefix.Text))
-            .SubItems.Add(Microsoft.VisualBasic.Trim(ComboLine.Text))
-            .SubItems.Add(Microsoft.VisualBasic.Trim(txtCallPrefix.Text))
-        End With
 
         Try
             mMain.DialPlan = New ADODB.Recordset
@@ -157,6 +153,11 @@ Public Class frmDialPlan
             mMain.DialPlan.Fields("CallPrefix").Value = Microsoft.VisualBasic.Trim(txtCallPrefix.Text)
             mMain.DialPlan.Fields("Description").Value = ""
             mMain.DialPlan.Update()
+            ' The new row is shown in the list after the database insert has run.
+            With ListDialPlan.Items.Add(Microsoft.VisualBasic.Trim(txtUserPrefix.Text))
+                .SubItems.Add(Microsoft.VisualBasic.Trim(ComboLine.Text))
+                .SubItems.Add(Microsoft.VisualBasic.Trim(txtCallPrefix.Text))
+            End With
             ClearDialPlan()
             mMain.m = mLanguage.strCaptionTexts(319)
             MsgBox(mMain.m, MsgBoxStyle.OkOnly, mLanguage.strCaptionTexts(509))
@@ -172,6 +173,7 @@ Public Class frmDialPlan
 
         If ListDialPlan.SelectedItems.Count > 0 Then
             Prefijo = ListDialPlan.SelectedItems(0).Text
+            DialPlanDNu = ListDialPlan.SelectedItems(0).Index
             mMain.m = mLanguage.strCaptionTexts(313) & " " & Prefijo & " ?"
             mMain.jn = MsgBox(mMain.m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
             If mMain.jn = vbYes Then
@@ -184,8 +186,8 @@ Public Class frmDialPlan
                     mMain.DialPlan.Delete(ADODB.AffectEnum.adAffectCurrent)
                     mMain.m = mLanguage.strCaptionTexts(314)
                     MsgBox(mMain.m, MsgBoxStyle.OkOnly, mLanguage.strCaptionTexts(509))
-                    ' DialPlanDNu is the row index stored by the last mouse click in the list, not
-                    ' read from the current selection.
+                    ' DialPlanDNu is the row index read from the current selection at the start of
+                    ' the delete.
                     ListDialPlan.Items.RemoveAt(DialPlanDNu)
                     ClearDialPlan()
                 End If
