@@ -5,6 +5,7 @@ Public Class frmDirectPBX
     ''' Set only by a grid click. Delete acts on this ID, not on the ID text box.
     ''' </summary>
     Dim nPBX_ID As Integer = 0
+    Dim bSavedRemotePBX As Boolean = False
 
     Private Sub frmDirectPBX_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
 
@@ -31,7 +32,7 @@ Public Class frmDirectPBX
 
     Private Sub cmdSave_Click(sender As System.Object, e As System.EventArgs) Handles cmdSave.Click
         Dim nLineID As Integer
-        nLineID = Val(frmAddEditLine.txtLineID.Text)
+        nLineID = Val(txtRemotePBX_ID.Text)
         CheckSaveRemotePBX(nLineID)
     End Sub
     Private Sub cmdNew_Click(sender As System.Object, e As System.EventArgs) Handles cmdNew.Click
@@ -52,10 +53,11 @@ Public Class frmDirectPBX
     End Sub
 
     Private Sub grdPBX_List_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdPBX_List.CellClick
-        nPBX_ID = grdPBX_List.SelectedCells.Item(0).Value
+        nPBX_ID = grdPBX_List.CurrentRow.Cells(0).Value
 
         Dim PassWord As String
 
+        CloseExtLine()
         ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
         SQL = SQL & " Where Cdbl(LineID) = '" & nPBX_ID & "'"
@@ -91,6 +93,7 @@ Public Class frmDirectPBX
 
         Dim nLineID As Integer = 0
 
+        CloseExtLine()
         ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
         SQL = SQL & " Order by Cdbl(LineID)"
@@ -112,11 +115,11 @@ Public Class frmDirectPBX
 
     Private Sub CheckSaveRemotePBX(ByVal nLineID As Integer)
 
+        Dim strLineName As String = txtPbxName.Text
         SaveRemotePBX()
-        Dim strLineName As String = frmAddEditLine.txtLineName.Text
 
         ' The dial plan list and the running line set are touched only while bStatusRun is set.
-        If bStatusRun = True Then
+        If bStatusRun = True And bSavedRemotePBX = True Then
             ' Remove before Add keeps a re-saved name from appearing twice. Remove does nothing
             ' when the name is absent.
             frmDialPlan.ComboLine.Items.Remove(strLineName)
@@ -137,6 +140,7 @@ Public Class frmDirectPBX
         Dim Password_Encrypted As String
         Dim Modusvar As Boolean
         Modusvar = False
+        bSavedRemotePBX = False
 
         '*************************************************************************
         ' Kontrollieren ob Felder ausgefüllt sind
@@ -172,6 +176,7 @@ Public Class frmDirectPBX
         ' -------------------------------------------------------
 
         Dim nLineID As Integer = 0
+        CloseExtLine()
         ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
         ' Val on both sides matches IDs by number, so "007" and "7" find the same row.
@@ -203,6 +208,7 @@ Public Class frmDirectPBX
         ' ------------------------
         If Modusvar = False Then
 
+            CloseExtLine()
             ExtLine = New ADODB.Recordset
             SQL = "select * from ExtLine_Table"
 
@@ -235,6 +241,7 @@ Public Class frmDirectPBX
             ExtLine.Fields("LineType").Value = "x-PBX"
 
             ExtLine.Update()
+            bSavedRemotePBX = True
 
             ' The proposed ID is recomputed after the save so it moves past the new row.
             ClearFields()
@@ -243,6 +250,7 @@ Public Class frmDirectPBX
         End If
 
         If Modusvar = True Then
+            CloseExtLine()
             ExtLine = New ADODB.Recordset
             SQL = "select * from ExtLine_Table"
             SQL = SQL & " Where Val(LineID) = '" & nLineID & "'"
@@ -270,6 +278,7 @@ Public Class frmDirectPBX
             ExtLine.Fields("RegOnStartUp").Value = CheckBoxRegRemotePBX.Checked
             ExtLine.Fields("LineType").Value = "x-PBX"
             ExtLine.Update()
+            bSavedRemotePBX = True
 
             ClearFields()
             ReadRemotePBX()
@@ -285,6 +294,7 @@ Public Class frmDirectPBX
         jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
         If jn = vbYes Then
             'aus ExtLine_Table den Datensatz mit der ausgewählten LineID löschen
+            CloseExtLine()
             ExtLine = New ADODB.Recordset
 
             SQL = "select LineID, LineName from ExtLine_Table"
@@ -297,6 +307,12 @@ Public Class frmDirectPBX
                 ClearFields()
                 ReadRemotePBX()
             End If
+        End If
+    End Sub
+
+    Private Sub CloseExtLine()
+        If ExtLine IsNot Nothing AndAlso ExtLine.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            ExtLine.Close()
         End If
     End Sub
 
@@ -314,6 +330,7 @@ Public Class frmDirectPBX
 
         grdPBX_List.Rows.Clear()
 
+        CloseExtLine()
         ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
 
