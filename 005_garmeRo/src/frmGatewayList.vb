@@ -67,6 +67,9 @@ Public Class frmGatewayList
 
     Private Sub cmdDelete_Click(sender As Object, e As EventArgs) Handles cmdDelete.Click
         Dim mGatewayName As String
+        If grdGatewayList.SelectedCells.Count < 3 Then
+            Exit Sub
+        End If
         mGatewayName = grdGatewayList.SelectedCells(2).Value
         m_objGatewayConfig.DeleteGateway(mGatewayID, mGatewayName)
 	End Sub
