@@ -38,8 +38,8 @@ Public Class frmHTTPServer
         m_objHTTPServer = Me
         mThreadAborted = 0
         Try
-            ' A bad address text or a busy port 80 ends up here; only the stack trace is logged
-            ' and the status is left unchanged.
+            ' A bad address text or a busy port 80 ends up here; the message and stack trace are
+            ' logged and the status is shown as failed.
             Dim ipAd As IPAddress = IPAddress.Parse(frmStart.txtListenIP.Text)
 
             ' currently port is set to 80
@@ -60,6 +60,10 @@ Public Class frmHTTPServer
 
             ListBox1.Items.Add("Server started")
         Catch ex As Exception
+            frmStart.bezHTTPStatus.Text = "Provisioning failed"
+            frmStart.bezHTTPStatus.BackColor = Color.Red
+            frmStart.bezHTTPStatus.ForeColor = Color.White
+            ListBox1.Items.Add(ex.Message.ToString())
             ListBox1.Items.Add(ex.StackTrace.ToString())
         End Try
 
@@ -90,7 +94,7 @@ Public Class frmHTTPServer
                 End Try
             End If
         Catch ex As Exception
-            ListBox1.Items.Insert(0, ex.Message.ToString())
+            mMain.SaveErrorLog("Modul HTTP Server " + ex.Message.ToString())
         End Try
     End Sub
 
