@@ -91,7 +91,7 @@ Partial Class frmLineConfig
         Me.lstMembers.MultiSelect = False
         Me.lstMembers.Name = "lstMembers"
         Me.lstMembers.Size = New System.Drawing.Size(180, 222)
-        Me.lstMembers.Sorting = System.Windows.Forms.SortOrder.Ascending
+        Me.lstMembers.Sorting = System.Windows.Forms.SortOrder.None
         Me.lstMembers.TabIndex = 124
         Me.lstMembers.UseCompatibleStateImageBehavior = False
         Me.lstMembers.View = System.Windows.Forms.View.Details
