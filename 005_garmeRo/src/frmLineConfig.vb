@@ -205,6 +205,7 @@ Public Class frmLineConfig
                 RingGroups.MoveNext()
             Loop
         End If
+        RingGroups.Close()
         lstMembers.Refresh()
     End Sub
 
@@ -233,6 +234,7 @@ Public Class frmLineConfig
                 AutOperatorDetail.MoveNext()
             Loop
         End If
+        AutOperatorDetail.Close()
     End Sub
 
     Private Sub FindQueueMember(ByVal sQueueName)
@@ -259,6 +261,7 @@ Public Class frmLineConfig
                 QueueDetail.MoveNext()
             Loop
         End If
+        QueueDetail.Close()
         lstMembers.Refresh()
     End Sub
 #End Region
