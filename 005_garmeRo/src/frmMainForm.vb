@@ -33,6 +33,7 @@ Public Class frmMainForm
             ' A failed open shows the provider's message and closes the main window.
             MsgBox(ex.Message)
             Me.Close()
+            Exit Sub
         End Try
 
         '**** Erstes Fenster anzeigen
@@ -236,12 +237,12 @@ Public Class frmMainForm
     End Sub
 
     ''' <summary>
-    ''' The layout is kept in code rather than by anchors. The split area is kept 10 pixels smaller
-    ''' than the form in both directions, and the menu bar spans the full form width.
+    ''' The layout is kept in code rather than by anchors. The split area fills the client area from
+    ''' its position to the right and bottom edges, and the menu bar spans the full form width.
     ''' </summary>
     Private Sub frmMainForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
-        SplitContainer1.Width = Me.Width - 10
-        SplitContainer1.Height = Me.Height - 10
+        SplitContainer1.Width = Me.ClientSize.Width - SplitContainer1.Left
+        SplitContainer1.Height = Me.ClientSize.Height - SplitContainer1.Top
         pnlMenue.Width = Me.Width
 
         TreeView1.Width = SplitContainer1.Panel1.Width
