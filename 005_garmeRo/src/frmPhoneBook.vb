@@ -48,7 +48,7 @@ Public Class frmPhoneBook
     End Sub
 
     Private Sub txtPhoneNb_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPhoneNb.KeyPress
-        If Not IsNumeric(e.KeyChar) Then 'return only digits
+        If Not IsNumeric(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back Then 'return only digits
             e.Handled = True
         End If
     End Sub
@@ -57,15 +57,15 @@ Public Class frmPhoneBook
         ' Cell indexes 0 to 8 assume the column order built in LoadDG_PhoneBookColumns and filled
         ' by ReadPhonebookDB: ID, Name, Contact, PhoneNb, EMail, Address, Zip, Town, Country.
         ' Reordering columns there means changing these indexes too.
-        aktID = dg_PhoneBook.SelectedCells(0).Value
-        txtName.Text = dg_PhoneBook.SelectedCells(1).Value.ToString
-        txtContact.Text = dg_PhoneBook.SelectedCells(2).Value.ToString
-        txtPhoneNb.Text = dg_PhoneBook.SelectedCells(3).Value.ToString
-        txtEMail.Text = dg_PhoneBook.SelectedCells(4).Value.ToString
-        txtAddress.Text = dg_PhoneBook.SelectedCells(5).Value.ToString
-        txtZip.Text = dg_PhoneBook.SelectedCells(6).Value.ToString
-        txtTown.Text = dg_PhoneBook.SelectedCells(7).Value.ToString
-        txtCountry.Text = dg_PhoneBook.SelectedCells(8).Value.ToString
+        aktID = dg_PhoneBook.CurrentRow.Cells(0).Value
+        txtName.Text = dg_PhoneBook.CurrentRow.Cells(1).Value.ToString
+        txtContact.Text = dg_PhoneBook.CurrentRow.Cells(2).Value.ToString
+        txtPhoneNb.Text = dg_PhoneBook.CurrentRow.Cells(3).Value.ToString
+        txtEMail.Text = dg_PhoneBook.CurrentRow.Cells(4).Value.ToString
+        txtAddress.Text = dg_PhoneBook.CurrentRow.Cells(5).Value.ToString
+        txtZip.Text = dg_PhoneBook.CurrentRow.Cells(6).Value.ToString
+        txtTown.Text = dg_PhoneBook.CurrentRow.Cells(7).Value.ToString
+        txtCountry.Text = dg_PhoneBook.CurrentRow.Cells(8).Value.ToString
     End Sub
 
     Private Sub ClearFields()
@@ -129,15 +129,15 @@ Public Class frmPhoneBook
     ''' inserts a new one, then regenerates the XML files from the whole table.
     ''' </summary>
     Private Sub SavePhoneBook()
-        ' Trim("") is just an empty string, so only a completely empty name is rejected here.
-        If txtName.Text = Trim("") Then
+        ' A name made only of spaces counts as empty and is rejected here.
+        If Trim(txtName.Text) = "" Then
             m = strCaptionTexts(480)
             MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(505))
             txtName.Focus()
             Exit Sub
         End If
 
-        If txtPhoneNb.Text = Trim("") Then
+        If Trim(txtPhoneNb.Text) = "" Then
             m = strCaptionTexts(481)
             MsgBox(m, MsgBoxStyle.OkOnly, strCaptionTexts(505))
             txtPhoneNb.Focus()
@@ -206,11 +206,11 @@ Public Class frmPhoneBook
         Dim xmlT As XmlText
 
         xmld = New XmlDocument()
-        ' Resets phonebook.xml to an empty AddressBook root before contacts are added. With an
-        ' empty table it stays that way, while gs_phonebook.xml is written only inside the loop
-        ' and so keeps its earlier content.
+        ' Resets both files to an empty AddressBook root before contacts are added. With an
+        ' empty table they stay that way, so deleting the last contact empties both.
         xmld.LoadXml("<?xml version=""1.0"" encoding=""UTF-8""?><AddressBook/>")
         xmld.Save(path)
+        xmld.Save(gspath)
         xmld.Load(path)
 
         PhoneBook = New ADODB.Recordset
@@ -288,10 +288,11 @@ Public Class frmPhoneBook
             SQL = SQL + " Where Val(ID) = " & "'" & aktID & "'"
             PhoneBook.Open(SQL, PhoneBookConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If PhoneBook.EOF <> True Then
-                ' The XML files are rewritten only by SaveDB, which this path does not call. A
-                ' deleted entry therefore stays in them until the next save.
+                ' The XML files are rewritten by SaveDB, which this path calls after the grid
+                ' is reloaded.
                 PhoneBook.Delete()
                 Call ReadPhonebookDB()
+                SaveDB()
                 ClearFields()
             End If
         End If
