@@ -213,6 +213,7 @@ Public Class frmProvisioning
             Me.bezLanguageID.Text = "auto"
             Me.cmbLanguage.Enabled = True
 
+            If mMain.TelModell IsNot Nothing AndAlso mMain.TelModell.State = ADODB.ObjectStateEnum.adStateOpen Then mMain.TelModell.Close()
             mMain.TelModell = New ADODB.Recordset
             SQL = "select Modell, Type from TelModell_Table"
             SQL = SQL & " Where Modell = ?"
@@ -248,13 +249,13 @@ Public Class frmProvisioning
 
             cmbExtenRingTone.SelectedIndex = 0
             Me.bezExtToneIndex.Text = cmbExtenRingTone.SelectedIndex
-            Me.cmbExtenRingTone.Enabled = True
+            Me.cmbExtenRingTone.Enabled = False
             cmbInternRingTone.SelectedIndex = 0
             Me.bezInternToneIndex.Text = cmbInternRingTone.SelectedIndex
-            Me.cmbInternRingTone.Enabled = True
+            Me.cmbInternRingTone.Enabled = False
             Me.cmbLanguage.SelectedIndex = 0
             Me.bezLanguageID.Text = "auto"
-            Me.cmbLanguage.Enabled = True
+            Me.cmbLanguage.Enabled = False
         End If
 
     End Sub
@@ -332,6 +333,7 @@ Public Class frmProvisioning
             ' enables it later.
             Me.cmbModell.Enabled = False
         End If
+        mMain.TelModell.Close()
 
     End Sub
 
