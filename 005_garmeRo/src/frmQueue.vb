@@ -73,11 +73,13 @@ Public Class frmQueue
         txtQueueMusic.Text = Me.OpenFileDialog1.FileName
     End Sub
     Private Sub grdQueueList_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdQueueList.CellClick
-        ' The grid allows a single full-row selection, and the name is read from the cell at index
-        ' 1. That index matches the "Queue Group" column added second in Load_QueueListCols.
-        Dim ProcessMode As String = "", QueueName As String = grdQueueList.SelectedCells(1).Value, Login As String, AgentUserName As String = "", n As Integer
+        ' The grid allows a single full-row selection, and the name is read from the clicked row's
+        ' cell at index 1. That index matches the "Queue Group" column added second in Load_QueueListCols.
+        Dim ProcessMode As String = "", QueueName As String = "", Login As String, AgentUserName As String = "", n As Integer
         Dim blnFound As Boolean = False, TxData As String = ""
         Dim SafeQueueName As String
+        If e.RowIndex < 0 Then Exit Sub
+        QueueName = grdQueueList.Rows(e.RowIndex).Cells(1).Value
         Login = ""
         n = 0
         ' Clear removes the columns as well as the items, so the two columns are added again
@@ -107,6 +109,7 @@ Public Class frmQueue
                 txtInboundTelNb.Text = mMain.Queue.Fields("InboundTelNb").Value.ToString
                 txtQueueMusic.Text = mMain.Queue.Fields("QueueMusicFile").Value.ToString
                 ProcessMode = mMain.Queue.Fields("ProcessMode").Value.ToString
+                If ProcessMode = "" Then ProcessMode = "-1"
                 ' ProcessMode is a string that VB converts for each numeric comparison. The stored
                 ' mode is used directly as the combo index, and any value outside 0 to 5 keeps the
                 ' previous selection.
@@ -131,6 +134,7 @@ Public Class frmQueue
                 mMain.Queue.MoveNext()
             Loop
         End If
+        mMain.Queue.Close()
 
         mMain.QueueDetail = New ADODB.Recordset
         SQL = "select ID, QueueName, Extension, QueueAgent, Priority from QueueDetail_Table"
@@ -149,6 +153,7 @@ Public Class frmQueue
                 mMain.QueueDetail.MoveNext()
             Loop
         End If
+        mMain.QueueDetail.Close()
 
         lstMembers.Refresh()
         ' The available list is rebuilt from Login_Table on every click, minus the current
@@ -196,6 +201,7 @@ Public Class frmQueue
                 mMain.Login.MoveNext()
             Loop
         End If
+        mMain.Login.Close()
 
     End Sub
     Private Sub cmdAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAdd.Click
