@@ -17,6 +17,7 @@ Public Class frmRecord
     Private LocalPath As String = Application.StartupPath
 
     Private Sub frmRecord_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        mciSendString("close capture", Nothing, 0, 0)
         Dispose()
     End Sub
 
@@ -61,6 +62,7 @@ Public Class frmRecord
 
     Private Sub cmdPlay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPlay.Click
         ' Background mode returns at once, so the form stays responsive while the file plays.
+        If txtSoundFile.Text = "" Then Exit Sub
         My.Computer.Audio.Play(txtSoundFile.Text, AudioPlayMode.Background)
     End Sub
 
@@ -113,12 +115,14 @@ Public Class frmRecord
                 ' argument.
                 Dim sSaveFile As String = "save capture  """ & SaveFileDialog1.FileName & """"
 
-                mciSendString(sSaveFile, Nothing, 0, 0)
-                ' Close only runs after a save; if the dialog is cancelled, the paused device
-                ' stays open under the alias.
+                If mciSendString(sSaveFile, Nothing, 0, 0) <> 0 Then StopRecord = False
+                ' Close runs after the save attempt; if the dialog is cancelled, the Else branch
+                ' closes the paused device.
                 mciSendString("close capture", Nothing, 0, 0)
-                Label1.Text = strCaptionTexts(367)
+                If StopRecord Then Label1.Text = strCaptionTexts(367)
 
+            Else
+                mciSendString("close capture", Nothing, 0, 0)
             End If
         Catch exError As Exception
             Console.WriteLine(exError.Message)
