@@ -127,6 +127,8 @@ Public Class frmRingGroups
             Loop While RingGroups.EOF <> True
         End If
 
+        RingGroups.Close()
+
         lstMembers.Refresh()
 
         ' The available list is rebuilt on every click as all logins minus the current members.
@@ -183,6 +185,7 @@ Public Class frmRingGroups
 
             Loop Until Login.EOF = True
         End If
+        Login.Close()
     End Sub
     Private Sub cmdAdd_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmdAdd.Click
         Dim itm As Integer
@@ -326,6 +329,7 @@ Public Class frmRingGroups
 
             Loop Until Login.EOF = True
         End If
+        Login.Close()
 
     End Sub
 
