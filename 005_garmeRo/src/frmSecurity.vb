@@ -78,6 +78,7 @@ Public Class frmSecurity
 
 
         End If
+        ForbiddenCountries.Close()
 
     End Sub
     Public Function FindInTreeview(ByVal strSearch As String, ByVal Nodes As TreeNodeCollection) As TreeNode
@@ -133,10 +134,12 @@ Public Class frmSecurity
 
     Private Sub TreeView1_AfterCheck(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeView1.AfterCheck
         Dim sName As String = ""
+        Dim bAnyChecked As Boolean = False
 
         If e.Node.Parent Is Nothing = False Then
             For Each tn As TreeNode In e.Node.Parent.Nodes
                 If tn.Checked Then
+                    bAnyChecked = True
                     FindRootNode(tn)
                     tn.Parent.Checked = True
 
@@ -150,10 +153,11 @@ Public Class frmSecurity
                         ForbiddenCountries.Fields("CallsAllowed").Value = True
                         ForbiddenCountries.Update()
                     End If
+                    ForbiddenCountries.Close()
 
                 Else
                     FindRootNode(tn)
-                    tn.Parent.Checked = False
+                    If Not bAnyChecked Then tn.Parent.Checked = False
                     sName = tn.Name
                     ForbiddenCountries = New ADODB.Recordset
                     SQL = "select * from ForbiddenCountries_Table"
@@ -164,6 +168,7 @@ Public Class frmSecurity
                         ForbiddenCountries.Fields("CallsAllowed").Value = False
                         ForbiddenCountries.Update()
                     End If
+                    ForbiddenCountries.Close()
                 End If
             Next
         End If
