@@ -77,6 +77,8 @@ Public Class frmStart
                     If oConn.State = ConnectionState.Closed Then oConn.Open("")
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    Application.Exit()
+                    Exit Sub
                 End Try
             Else
                 m = strCaptionTexts(36) & vbCrLf
@@ -675,6 +677,7 @@ Public Class frmStart
             LogStatus("")
             LogStatus("Loading Lines")
             AddLines()
+            If BtnStop.Enabled = False Then Exit Sub
 
             'Load Gateway Lines
             LogStatus("Loading Gateways / ATA's")
@@ -837,6 +840,7 @@ Public Class frmStart
         If ExtLine.EOF = False Then
             ExtLine.MoveFirst()
             Do While ExtLine.EOF = False
+                nIncallTo = -1
                 nID = ExtLine.Fields("LineID").Value
                 sLineName = Trim(ExtLine.Fields("LineName").Value.ToString)
                 sUserName = Trim(ExtLine.Fields("UserName").Value.ToString)
@@ -969,6 +973,7 @@ Public Class frmStart
         ExtLine.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If ExtLine.EOF = False Then
             Do While ExtLine.EOF = False
+                nIncallTo = -1
                 nGatewayID = ExtLine.Fields("LineID").Value.ToString
                 sGateway = ExtLine.Fields("LineName").Value.ToString
                 sDomainRealm = ExtLine.Fields("DomainRealm").Value.ToString
@@ -1175,7 +1180,16 @@ Public Class frmStart
             End If
             nCounter = nCounter + 1
         Loop
-        m_objServerExCOM.RemoveUser(CStr(nGatewayID))
+        Dim sGatewayUser As String = CStr(nGatewayID)
+        Dim rsGateway As New ADODB.Recordset
+        Dim cmdGateway As New ADODB.Command
+        cmdGateway.ActiveConnection = oConn
+        cmdGateway.CommandText = "select AuthUser from ExtLine_Table Where Val(LineID) = ?"
+        cmdGateway.Parameters.Append(cmdGateway.CreateParameter("LineID", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, CStr(nGatewayID)))
+        rsGateway.Open(cmdGateway, , ADODB.CursorTypeEnum.adOpenStatic, ADODB.LockTypeEnum.adLockReadOnly)
+        If rsGateway.EOF = False Then sGatewayUser = Trim(rsGateway.Fields("AuthUser").Value.ToString)
+        rsGateway.Close()
+        m_objServerExCOM.RemoveUser(sGatewayUser)
 
         nCounter = 0
         Do While nCounter <= grdUser.RowCount - 1
