@@ -388,9 +388,10 @@ Module mAddRecords
 
 
         Catch ex As Exception
-            ' The error text is kept only in m, and no message box appears on this path. oConn is
+            ' The error text is shown in a message box. oConn is
             ' closed, so later use needs a reopened connection, as AddWeekDays does.
             m = ex.ToString
+            MsgBox(m, , "Info")
             oConn.Close()
             Check_TelModell_Table("True")
             Exit Sub
