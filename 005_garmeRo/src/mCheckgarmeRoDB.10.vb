@@ -50,6 +50,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         conn = cat.ActiveConnection
         NewPass = "1234"
@@ -85,6 +86,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table AntiHackingPr.Name=AntiHacking_Table
@@ -108,6 +110,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("ID", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         conn = cat.ActiveConnection
         ' The four values fill ID, Requests, Interval and Duration in append order. They are
@@ -138,6 +141,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         conn = cat.ActiveConnection
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
@@ -166,6 +170,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         conn = cat.ActiveConnection
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
@@ -193,6 +198,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("ID", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table ConfRoomPr.Name=ConfRoom_Table
@@ -217,6 +223,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
@@ -242,6 +249,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table ExtLinePr.Name=ExtLine_Table
@@ -278,6 +286,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table ForbiddenCountriesPr.Name=ForbiddenCountries_Table
@@ -303,6 +312,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("ID", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table LoginPr.Name=Login_Table
@@ -358,6 +368,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table ProxyPr.Name=Proxy_Table
@@ -391,6 +402,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table QueuePr.Name=Queue_Table
@@ -418,6 +430,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("ID", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table QueueDetailPr.Name=QueueDetail_Table
@@ -444,6 +457,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("ID", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table RecordAllCallsPr.Name=RecordAllCalls_Table
@@ -472,6 +486,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table RingGroupsPr.Name=RingGroups_Table
@@ -499,6 +514,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("ID", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table SipServerPr.Name=SipServer_Table
@@ -559,6 +575,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table TelModellPr.Name=TelModell_Table
@@ -582,6 +599,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         '@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@@
         'Create Table WeekDaysPr.Name=WeekDays_Table
@@ -611,6 +629,7 @@ Partial Module mCheckgarmeRoDB
         'in order to define and use the primary key you must name the correct field to be the PK column 
         TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
         TableKey.Type = KeyTypeEnum.adKeyPrimary
+        objTable.Keys.Append(TableKey)
         cat.Tables.Append(objTable)
         ' This closes the connection opened by cat.Create. From here on, every write goes through
         ' oConn.
