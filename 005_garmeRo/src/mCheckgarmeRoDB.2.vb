@@ -46,6 +46,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperator_Table")
+                oConn.Close()
                 ' The table is gone now, so this call reaches the Else branch and rebuilds it
                 ' empty. Any rows it held are lost. The call opens a new catalog and connection
                 ' into the shared module fields, which is why this call must return straight away
@@ -64,6 +65,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperator_Table")
+                oConn.Close()
                 Check_AutOperator_Table()
                 Exit Sub
             End If
@@ -77,6 +79,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperator_Table")
+                oConn.Close()
                 Check_AutOperator_Table()
                 Exit Sub
             End If
@@ -90,6 +93,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperator_Table")
+                oConn.Close()
                 Check_AutOperator_Table()
                 Exit Sub
             End If
@@ -118,12 +122,14 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", adVarWChar)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             ' Appending to the catalog's Tables is what creates the table in the database file.
             ' Everything built above exists only in memory until this point.
             cat.Tables.Append(objTable)
 
         End If
+        oConn.Close()
     End Sub
     Private Sub Check_AutOperatorDetail_Table()
 
@@ -253,6 +259,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", adVarWChar)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             cat.Tables.Append(objTable)
 
@@ -295,6 +302,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("BlockedIP_Table")
+                oConn.Close()
                 ' The call finds no table and recreates it with ID, IP, Date and Time. Blocked
                 ' addresses stored before are dropped.
                 Check_BlockedIP_Table()
@@ -310,6 +318,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("BlockedIP_Table")
+                oConn.Close()
                 Check_BlockedIP_Table()
                 Exit Sub
             End If
@@ -323,6 +332,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("BlockedIP_Table")
+                oConn.Close()
                 Check_BlockedIP_Table()
                 Exit Sub
             End If
@@ -336,6 +346,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("BlockedIP_Table")
+                oConn.Close()
                 Check_BlockedIP_Table()
                 Exit Sub
             End If
@@ -365,6 +376,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("ID", adVarWChar)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             cat.Tables.Append(objTable)
 
