@@ -59,6 +59,7 @@ Partial Module mCheckgarmeRoDB
                 ' and rebuilds it empty, so the recursion goes only one level deep. Exit Sub stops
                 ' any further checks on the dropped table.
                 cat.Tables.Delete("ConfRoom_Table")
+                oConn.Close()
                 Call Check_ConfRoom_Table()
                 Exit Sub
             Else
@@ -74,6 +75,7 @@ Partial Module mCheckgarmeRoDB
 
             If FoundField = False Then
                 cat.Tables.Delete("ConfRoom_Table")
+                oConn.Close()
                 Call Check_ConfRoom_Table()
                 Exit Sub
             Else
@@ -89,6 +91,7 @@ Partial Module mCheckgarmeRoDB
 
             If FoundField = False Then
                 cat.Tables.Delete("ConfRoom_Table")
+                oConn.Close()
                 Call Check_ConfRoom_Table()
                 Exit Sub
             Else
@@ -104,6 +107,7 @@ Partial Module mCheckgarmeRoDB
 
             If FoundField = False Then
                 cat.Tables.Delete("ConfRoom_Table")
+                oConn.Close()
                 Call Check_ConfRoom_Table()
                 Exit Sub
             Else
@@ -137,6 +141,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
             TableKey.Type = KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             ' Appending to the catalog creates the table in the database file at this point.
             cat.Tables.Append(objTable)
@@ -196,6 +201,7 @@ Partial Module mCheckgarmeRoDB
 
             If FoundField = False Then
                 cat.Tables.Delete("DialPlan_Table")
+                oConn.Close()
                 Call Check_DialPlan_Table()
                 Exit Sub
             Else
@@ -211,6 +217,7 @@ Partial Module mCheckgarmeRoDB
 
             If FoundField = False Then
                 cat.Tables.Delete("DialPlan_Table")
+                oConn.Close()
                 Call Check_DialPlan_Table()
                 Exit Sub
             Else
@@ -226,6 +233,7 @@ Partial Module mCheckgarmeRoDB
 
             If FoundField = False Then
                 cat.Tables.Delete("DialPlan_Table")
+                oConn.Close()
                 Call Check_DialPlan_Table()
                 Exit Sub
             Else
@@ -241,6 +249,7 @@ Partial Module mCheckgarmeRoDB
 
             If FoundField = False Then
                 cat.Tables.Delete("DialPlan_Table")
+                oConn.Close()
                 Call Check_DialPlan_Table()
                 Exit Sub
             Else
@@ -256,6 +265,7 @@ Partial Module mCheckgarmeRoDB
 
             If FoundField = False Then
                 cat.Tables.Delete("DialPlan_Table")
+                oConn.Close()
                 Call Check_DialPlan_Table()
                 Exit Sub
             Else
@@ -287,6 +297,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", DataTypeEnum.adVarWChar)
             TableKey.Type = KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             cat.Tables.Append(objTable)
 
