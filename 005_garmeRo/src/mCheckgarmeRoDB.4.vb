@@ -48,6 +48,7 @@ Partial Module mCheckgarmeRoDB
             ' against the dropped table.
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -63,6 +64,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -77,6 +79,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -90,6 +93,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -103,6 +107,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -116,6 +121,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -129,6 +135,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -142,6 +149,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -155,6 +163,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -168,6 +177,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -181,6 +191,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -194,6 +205,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -207,6 +219,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -220,6 +233,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -233,6 +247,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ExtLine_Table")
+                oConn.Close()
                 Check_ExtLine_Table()
                 Exit Sub
             End If
@@ -278,6 +293,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", ADOX.DataTypeEnum.adVarWChar)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             ' The table is only written to the database at this point; everything before it only
             ' builds the definition in memory.
@@ -334,6 +350,7 @@ Partial Module mCheckgarmeRoDB
             ' branch.
             If Not FoundField Then
                 cat.Tables.Delete("ForbiddenCountries_Table")
+                oConn.Close()
                 Check_ForbiddenCountries_Table()
                 Exit Sub
             End If
@@ -347,6 +364,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ForbiddenCountries_Table")
+                oConn.Close()
                 Check_ForbiddenCountries_Table()
                 Exit Sub
             End If
@@ -360,6 +378,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ForbiddenCountries_Table")
+                oConn.Close()
                 Check_ForbiddenCountries_Table()
                 Exit Sub
             End If
@@ -373,6 +392,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ForbiddenCountries_Table")
+                oConn.Close()
                 Check_ForbiddenCountries_Table()
                 Exit Sub
             End If
@@ -386,6 +406,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If Not FoundField Then
                 cat.Tables.Delete("ForbiddenCountries_Table")
+                oConn.Close()
                 Check_ForbiddenCountries_Table()
                 Exit Sub
             End If
@@ -416,6 +437,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("ID", ADOX.DataTypeEnum.adVarWChar)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             ' The table must exist in the database before default entries can be added below. Only
             ' a newly created or rebuilt table is seeded; a complete existing table keeps its rows
