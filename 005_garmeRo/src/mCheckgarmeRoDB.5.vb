@@ -46,6 +46,7 @@ Partial Module mCheckgarmeRoDB
             ' deep.
             If FoundField = False Then
                 cat.Tables.Delete("Login_Table")
+                oConn.Close()
                 Check_Login_Table()
                 Exit Sub
             End If
@@ -61,6 +62,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("Login_Table")
+                oConn.Close()
                 Check_Login_Table()
                 Exit Sub
             End If
@@ -74,6 +76,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("Login_Table")
+                oConn.Close()
                 Check_Login_Table()
                 Exit Sub
             End If
@@ -87,6 +90,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("Login_Table")
+                oConn.Close()
                 Check_Login_Table()
                 Exit Sub
             End If
