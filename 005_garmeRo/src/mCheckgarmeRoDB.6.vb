@@ -48,6 +48,7 @@ Partial Module mCheckgarmeRoDB
             If FoundField = False Then
 
                 cat.Tables.Delete("Proxy_Table")
+                mMain.oConn.Close()
                 Call Check_Proxy_Table()
                 Exit Sub
             End If
@@ -62,6 +63,7 @@ Partial Module mCheckgarmeRoDB
             If FoundField = False Then
 
                 cat.Tables.Delete("Proxy_Table")
+                mMain.oConn.Close()
                 Call Check_Proxy_Table()
                 Exit Sub
             End If
@@ -125,7 +127,7 @@ Partial Module mCheckgarmeRoDB
             Next c
             If FoundField = False Then
 
-                objTable.Columns.Append("IncallTo", ADOX.DataTypeEnum.adVarWChar, 2)
+                objTable.Columns.Append("IncallTo", ADOX.DataTypeEnum.adVarWChar, 20)
             End If
             FoundField = False
 
@@ -219,6 +221,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", , 0)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             cat.Tables.Append(objTable)
         End If
@@ -270,6 +273,7 @@ Partial Module mCheckgarmeRoDB
             If FoundField = False Then
 
                 cat.Tables.Delete("Queue_Table")
+                mMain.oConn.Close()
                 Call Check_Queue_Table()
                 Exit Sub
             End If
@@ -284,6 +288,7 @@ Partial Module mCheckgarmeRoDB
             If FoundField = False Then
 
                 cat.Tables.Delete("Queue_Table")
+                mMain.oConn.Close()
                 Call Check_Queue_Table()
                 Exit Sub
 
@@ -299,6 +304,7 @@ Partial Module mCheckgarmeRoDB
             If FoundField = False Then
 
                 cat.Tables.Delete("Queue_Table")
+                mMain.oConn.Close()
                 Call Check_Queue_Table()
                 Exit Sub
 
@@ -314,6 +320,7 @@ Partial Module mCheckgarmeRoDB
             If FoundField = False Then
 
                 cat.Tables.Delete("Queue_Table")
+                mMain.oConn.Close()
                 Call Check_Queue_Table()
                 Exit Sub
 
@@ -329,6 +336,7 @@ Partial Module mCheckgarmeRoDB
             If FoundField = False Then
 
                 cat.Tables.Delete("Queue_Table")
+                mMain.oConn.Close()
                 Call Check_Queue_Table()
                 Exit Sub
 
@@ -344,6 +352,7 @@ Partial Module mCheckgarmeRoDB
             If FoundField = False Then
 
                 cat.Tables.Delete("Queue_Table")
+                mMain.oConn.Close()
                 Call Check_Queue_Table()
                 Exit Sub
 
@@ -375,6 +384,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("ID", , 0)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             cat.Tables.Append(objTable)
         End If
