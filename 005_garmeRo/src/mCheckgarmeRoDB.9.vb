@@ -29,7 +29,8 @@ Partial Module mCheckgarmeRoDB
         Next
 
         If DeleteTable = True Then
-            cat.Tables.Delete("TelModell_Table")
+            If Not objTable Is Nothing Then cat.Tables.Delete("TelModell_Table")
+            oConn.Close()
             ' The string "False" is converted to the Boolean parameter. The second call sees no
             ' table, builds it fresh and fills its rows, and this call then stops.
             Check_TelModell_Table("False")
@@ -47,6 +48,7 @@ Partial Module mCheckgarmeRoDB
             ' its existing rows are lost.
             If FoundField = False Then
                 cat.Tables.Delete("TelModell_Table")
+                oConn.Close()
                 Check_TelModell_Table("False")
                 Exit Sub
             Else
@@ -63,6 +65,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("TelModell_Table")
+                oConn.Close()
                 Check_TelModell_Table("False")
                 Exit Sub
             Else
@@ -77,6 +80,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("TelModell_Table")
+                oConn.Close()
                 Check_TelModell_Table("False")
                 Exit Sub
             Else
@@ -106,6 +110,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", ADOX.DataTypeEnum.adVarWChar, 0)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
             cat.Tables.Append(objTable)
         End If
 
@@ -161,6 +166,7 @@ Partial Module mCheckgarmeRoDB
             ' through the recursive call.
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -175,6 +181,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -189,6 +196,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -203,6 +211,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -217,6 +226,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -231,6 +241,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -245,6 +256,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -259,6 +271,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -273,6 +286,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -287,6 +301,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("WeekDays_Table")
+                oConn.Close()
                 Check_WeekDays_Table()
                 Exit Sub
             Else
@@ -323,6 +338,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", ADOX.DataTypeEnum.adVarWChar, 0)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
             cat.Tables.Append(objTable)
 
             AddWeekDays()
