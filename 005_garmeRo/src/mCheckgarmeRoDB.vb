@@ -95,6 +95,7 @@ TableNotExist:
             ' stops the rest of this pass from touching the deleted table.
             If FoundField = False Then
                 cat.Tables.Delete("Admin_Table")
+                oConn.Close()
                 Call Check_Admin_Table()
                 Exit Sub
             End If
@@ -127,6 +128,7 @@ TableNotExist:
                 Call AddAdmin("AdminName")
             End If
             FoundField = False
+            oConn.Close()
         Else
             objTable = New ADOX.Table
             TableKey = New ADOX.Key
@@ -153,6 +155,7 @@ TableNotExist:
                              ADOX.DataTypeEnum.adVarWChar)
 
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             ' The table only exists in the database once it is appended to the catalog. The
             ' default row is therefore added after this call, never before.
@@ -207,6 +210,7 @@ TableNotExist:
             ' AktDay, StartHour, EndHour.
             If FoundField = False Then
                 cat.Tables.Delete("AnswerMachine_Table")
+                oConn.Close()
                 Call Check_AnswerMachine_Table()
                 Exit Sub
             End If
@@ -220,6 +224,7 @@ TableNotExist:
             Next oC1
             If FoundField = False Then
                 cat.Tables.Delete("AnswerMachine_Table")
+                oConn.Close()
                 Call Check_AnswerMachine_Table()
                 Exit Sub
             End If
@@ -233,6 +238,7 @@ TableNotExist:
             Next oC2
             If FoundField = False Then
                 cat.Tables.Delete("AnswerMachine_Table")
+                oConn.Close()
                 Call Check_AnswerMachine_Table()
                 Exit Sub
             End If
@@ -246,6 +252,7 @@ TableNotExist:
             Next oC3
             If FoundField = False Then
                 cat.Tables.Delete("AnswerMachine_Table")
+                oConn.Close()
                 Call Check_AnswerMachine_Table()
                 Exit Sub
             End If
@@ -259,6 +266,7 @@ TableNotExist:
             Next oC4
             If FoundField = False Then
                 cat.Tables.Delete("AnswerMachine_Table")
+                oConn.Close()
                 Call Check_AnswerMachine_Table()
                 Exit Sub
             End If
@@ -295,6 +303,7 @@ TableNotExist:
                              ADOX.DataTypeEnum.adVarWChar)
 
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             cat.Tables.Append(objTable)
 
@@ -343,6 +352,7 @@ TableNotExist:
             ' empty, then refills it with the default row.
             If FoundField = False Then
                 cat.Tables.Delete("AntiHacking_Table")
+                oConn.Close()
                 Call Check_AntiHacking_Table()
                 Exit Sub
             End If
@@ -357,6 +367,7 @@ TableNotExist:
             Next oC1
             If FoundField = False Then
                 cat.Tables.Delete("AntiHacking_Table")
+                oConn.Close()
                 Call Check_AntiHacking_Table()
                 Exit Sub
             End If
@@ -371,6 +382,7 @@ TableNotExist:
             Next oC2
             If FoundField = False Then
                 cat.Tables.Delete("AntiHacking_Table")
+                oConn.Close()
                 Call Check_AntiHacking_Table()
                 Exit Sub
             End If
@@ -384,6 +396,7 @@ TableNotExist:
             Next oC3
             If FoundField = False Then
                 cat.Tables.Delete("AntiHacking_Table")
+                oConn.Close()
                 Call Check_AntiHacking_Table()
                 Exit Sub
             End If
@@ -415,6 +428,7 @@ TableNotExist:
                              ADOX.DataTypeEnum.adVarWChar)
 
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
 
             cat.Tables.Append(objTable)
 
