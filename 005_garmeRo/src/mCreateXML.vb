@@ -17,11 +17,6 @@ Module mCreateXML
         ' file name.
         Dim fileName As String = LocalPath & "\Provisioning\" & "cfg" & mac & ".xml"
 
-        ' Kill throws when the file does not exist, which is why the check comes first. From here
-        ' on the old file is gone, so any later exception leaves no file at all for this MAC.
-        If File.Exists(fileName) Then
-            Kill(fileName)
-        End If
         ' Cargar el documento desde un archivo
 
         Dim doc As New XmlDocument()
@@ -213,9 +208,13 @@ Module mCreateXML
 
         End With
 
-        ' This save is relative to the current working directory, while the delete above uses
-        ' LocalPath. Both refer to the same file only when the working directory is LocalPath.
-        doc.Save("Provisioning\cfg" & mac & ".xml")
+        ' Kill throws when the file does not exist, which is why the check comes first. The old
+        ' file is removed only once the new document is complete.
+        If File.Exists(fileName) Then
+            Kill(fileName)
+        End If
+        ' This save uses the same LocalPath file name as the delete above.
+        doc.Save(fileName)
         m = "Archivo de configuration creado"
         MsgBox(m, MsgBoxStyle.OkOnly, "Info")
 
@@ -234,11 +233,6 @@ Module mCreateXML
         ' The MAC is used in the file name as typed, as in Create_GXP280.
         Dim fileName As String = LocalPath & "\Provisioning\" & "cfg" & mac & ".xml"
 
-        ' The old file is deleted before the template is read, so an exception further down leaves
-        ' no file for this MAC.
-        If File.Exists(fileName) Then
-            Kill(fileName)
-        End If
         ' Cargar el documento desde un archivo
 
         Dim doc As New XmlDocument()
@@ -457,7 +451,12 @@ Module mCreateXML
 
         End With
 
-        ' The save is relative to the working directory, as in Create_GXP280.
+        ' The old file is deleted only after the document is complete, so an exception above
+        ' leaves the existing file for this MAC.
+        If File.Exists(fileName) Then
+            Kill(fileName)
+        End If
+        ' The save is relative to the working directory.
         doc.Save("Provisioning\cfg" & mac & ".xml")
         m = "Archivo de configuration creado"
         MsgBox(m, MsgBoxStyle.OkOnly, "Info")
@@ -476,10 +475,6 @@ Module mCreateXML
         ' The MAC goes into the file name as typed.
         Dim fileName As String = LocalPath & "\Provisioning\" & "cfg" & mac & ".xml"
 
-        ' The old file is removed first, so a later exception leaves none.
-        If File.Exists(fileName) Then
-            Kill(fileName)
-        End If
         ' Cargar el documento desde un archivo
 
         Dim doc As New XmlDocument()
@@ -678,6 +673,11 @@ Module mCreateXML
         nodo1362 = doc.SelectSingleNode("/gs_provision/config/P1362")
         nodo1362.InnerText = frmProvisioning.bezLanguageID.Text
 
+        ' The old file is removed only once the document is complete, so an exception above leaves
+        ' it in place.
+        If File.Exists(fileName) Then
+            Kill(fileName)
+        End If
         ' Saved relative to the working directory, unlike the delete that uses LocalPath.
         doc.Save("Provisioning\cfg" & mac & ".xml")
         m = "Archivo de configuration creado para GXP2130/40/60"
@@ -698,11 +698,6 @@ Module mCreateXML
         ' The MAC is used in the file name as typed.
         Dim fileName As String = LocalPath & "\Provisioning\" & "cfg" & mac & ".xml"
 
-        ' Deleting first means an exception below leaves no .xml file for this MAC. The
-        ' extensionless copy written at the end is not deleted here.
-        If File.Exists(fileName) Then
-            Kill(fileName)
-        End If
         ' Cargar el documento desde un archivo
 
         Dim doc As New XmlDocument()
@@ -917,12 +912,16 @@ Module mCreateXML
         nodo1402 = doc.SelectSingleNode("/gs_provision/config/P1402")
         nodo1402.InnerText = "1" 'If screensaver does not exists you'll see standard bg color.
 
-        ' The save is relative to the working directory, while the delete at the top uses
-        ' LocalPath.
-        doc.Save("Provisioning\cfg" & mac & ".xml")
+        ' Deleting only after the document is built means an exception above leaves the old .xml
+        ' file for this MAC. The extensionless copy written below is not deleted here.
+        If File.Exists(fileName) Then
+            Kill(fileName)
+        End If
+        ' The save uses the same LocalPath file name as the delete above.
+        doc.Save(fileName)
         ' The same document is saved again without an extension, so both cfg<MAC>.xml and cfg<MAC>
         ' end up holding identical content.
-        doc.Save("Provisioning\cfg" & mac)
+        doc.Save(LocalPath & "\Provisioning\cfg" & mac)
         m = "Archivo de configuration creado para GXP2130/40/60"
         MsgBox(m, MsgBoxStyle.OkOnly, "Info")
 
