@@ -256,10 +256,10 @@ Module mGXP1610_20_25_28_30
         Dim P1402 As XmlNode = XML_Doc.SelectSingleNode("/gs_provision/config/P1402")
         P1402.InnerText = "1"
 
-        ' Both saves are relative to the current directory, while the delete above uses LocalPath.
+        ' Both saves use LocalPath, like the delete above.
         ' The same document is written twice, once as cfg<MAC>.xml and once without an extension.
-        XML_Doc.Save("Provisioning\cfg" & XS_PT_0 & ".xml")
-        XML_Doc.Save("Provisioning\cfg" & XS_PT_0)
+        XML_Doc.Save(XS_PT_1)
+        XML_Doc.Save(mMain.LocalPath & "\Provisioning\cfg" & XS_PT_0)
 
         m = "Archivo de configuration creado para " & frmProvisioning.cmbModell.Text
 
