@@ -172,11 +172,12 @@ Module mMain
         Dim objDirInfo As New System.IO.DirectoryInfo(AMFilePath)
         Dim objFiles() As System.IO.FileInfo = objDirInfo.GetFiles()
 
+        nNewFileName = 1
         For Each objFileInfo As System.IO.FileInfo In objFiles
             sInfoFileName = objFileInfo.Name
+            sReturnFileName = System.IO.Path.GetFileNameWithoutExtension(sInfoFileName)
+            If Val(sReturnFileName) + 1 > nNewFileName Then nNewFileName = Val(sReturnFileName) + 1
         Next
-        sReturnFileName = System.IO.Path.GetFileNameWithoutExtension(sInfoFileName)
-        nNewFileName = Val(sReturnFileName) + 1
         Return nNewFileName
     End Function
     Public Sub ShowEstatisticas()
@@ -188,6 +189,7 @@ Module mMain
 
         Dim pcCount As New PerformanceCounter("Memory", "Available KBytes")
         sUsagetMEM = Convert.ToString(pcCount.NextValue())
+        pcCount.Dispose()
         frmStart.bezUsageMEM.Text = sUsagetMEM
 
     End Sub
@@ -312,6 +314,7 @@ Module mMain
 
 
         Catch ex As Exception
+            sw.Close()
             bSaveStatus = False
         End Try
 
