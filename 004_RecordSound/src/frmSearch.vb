@@ -90,7 +90,7 @@ Public Class frmSearch
             End If
             recFile = Me.txtRecFile.Text
             Dim f As FileInfo = New FileInfo(recFile)
-            If Not (recFile.EndsWith(".wav")) Then
+            If Not (recFile.EndsWith(".wav", System.StringComparison.OrdinalIgnoreCase)) Then
                 txtRecFile.Text = txtRecFile.Text & ".wav"
                 txtRecFile.Refresh()
                 recFile = txtRecFile.Text
