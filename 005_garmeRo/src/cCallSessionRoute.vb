@@ -143,9 +143,11 @@ Public Class cCallSessionRoute
                     sToPeerName = DialPlan.Fields("LineName").Value.ToString
                     nToPeerType = eToPeerType.eline
                     ShowSystemMessages("dial to " & sDialNo & " via " & sToPeerName)
+                    DialPlan.Close()
                     Exit Do
 
                 End If
+                DialPlan.Close()
                 LenPrefix = LenPrefix - 1
                 Prefix = sUserDialedNo.Substring(0, Math.Max(LenPrefix, 0))
             Loop Until LenPrefix <= 0
