@@ -46,8 +46,8 @@ Public Class cCallSessionRoute
             End If
             DialPlan.Close()
             LenPrefix = LenPrefix - 1
-            Prefix = sUserDialedNo.Substring(0, LenPrefix)
-        Loop Until LenPrefix = 0
+            Prefix = sUserDialedNo.Substring(0, Math.Max(LenPrefix, 0))
+        Loop Until LenPrefix <= 0
         Return True
 
     End Function
