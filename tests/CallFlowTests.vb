@@ -532,6 +532,12 @@ Public Class CallFlowTests
                 Connected(a, c)
                 a.Expect("BYE", c)
             Next
+            For Each code In {"*13", "*15"}   ' no number: the not-saved prompt plays and the stored number stays
+                Dim c = a.Invite(code)
+                Connected(a, c)
+                a.InDialog(c, "BYE")
+                a.Expect("200", c)
+            Next
             Assert.Equal("95550000", UI.Run(Function() Setting("RedirectNb")))
             Dim ba = b.Invite("201")
             Dim inv = provider.Expect("INVITE")

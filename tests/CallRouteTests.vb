@@ -47,13 +47,15 @@ Public Class CallRouteTests
                    AddRow("DialPlan_Table", "Prefijo", "8049", "CallPrefix", "9", "LineName", "t3long", "Description", "t3")
                    AddRow("DialPlan_Table", "Prefijo", "877", "CallPrefix", "5", "LineName", "t3xpbx", "Description", "t3")
                    AddRow("Login_Table", "Login", "7209", "Password", "", "Nombre", "t3", "DivAlways", True, "DivAlwaysNb", "80497777")
+                   AddRow("Login_Table", "Login", "7210", "Password", "", "Nombre", "t3", "DivAlways", True, "DivAlwaysNb", "")
                    Try
                        ' (dialled, expected peer type, dial number (sToPeerName in cCallSession), target (sToOrbitID))
                        Dim cases = {Tuple.Create("7201", PEER_TYPE_USER, "7201", ""),
                                     Tuple.Create("80491234", PEER_TYPE_LINE, "91234", "t3long"),
                                     Tuple.Create("8301234", PEER_TYPE_LINE, "301234", "t3short"),
                                     Tuple.Create("877123", PEER_TYPE_REMOTE_PBX, "877123", "pbx2.test"),
-                                    Tuple.Create("7209", PEER_TYPE_LINE, "97777", "t3long")}
+                                    Tuple.Create("7209", PEER_TYPE_LINE, "97777", "t3long"),
+                                    Tuple.Create("7210", PEER_TYPE_USER, "", "")}
                        For Each c In cases
                            Dim nToPeerType As Integer = 0, sToOrbitID As String = "", sToPeerName As String = ""
                            ' The call as cCallSession.vb:89 makes it.
@@ -63,7 +65,7 @@ Public Class CallRouteTests
                            If c.Item2 <> PEER_TYPE_USER Then Assert.Equal(c.Item4, sToOrbitID)
                        Next
                    Finally
-                       Remove("select * from Login_Table where Login = '7209'")
+                       Remove("select * from Login_Table where Login = '7209' or Login = '7210'")
                        Remove("select * from DialPlan_Table where Description = 't3'")
                        Remove("select * from ExtLine_Table where LineName like 't3%'")
                    End Try
