@@ -434,6 +434,15 @@ Public Class CallFlowTests
             a.Expect("BYE", c, 15)
             Assert.False(File.Exists(message))
 
+            Dim seven = Enumerable.Range(1, 7).Select(Function(i) Path.Combine(UI.Home, "AnswerMachine/000" & i & ".wav")).ToList()
+            seven.ForEach(Sub(f) File.Copy(greeting, f, True))   ' above six messages the first plays without a count prompt
+            c = a.Invite("*1")
+            Connected(a, c)
+            UI.WaitFor(Function() UI.Forms.frmStart.grdCalls.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells(2).Value) = "Listen Answermachine"))
+            a.InDialog(c, "BYE")
+            a.Expect("200", c)
+            seven.ForEach(AddressOf File.Delete)
+
             c = a.Invite("*10")
             Connected(a, c)
             a.Expect("BYE", c)
