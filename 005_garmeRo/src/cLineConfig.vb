@@ -40,7 +40,7 @@ Public Class cLineConfig
         frmLineConfig.cmbConnectToUser.SelectedIndex = 0
 
         'Autom. Operator
-        frmLineConfig.cmbAutOperator.SelectedIndex = -1
+        frmLineConfig.cmbAutOperator.SelectedIndex = If(frmLineConfig.cmbAutOperator.Items.Count > 0, 0, -1)
 
         frmAddEditLine.ListBoxEnableCodec.Items.Clear()
         frmAddEditLine.ListBoxDisableCodec.Items.Clear()
