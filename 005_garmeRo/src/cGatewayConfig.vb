@@ -177,6 +177,17 @@ Public Class cGatewayConfig
         Dim sIncallTo As String = ""
         Dim objCodec = New cCodec
 
+        ' The stored name is read before saving, so an edited gateway can be found by its old name.
+        Dim sOldGatewayName As String = frmAddEditGateway.txtGatewayName.Text
+        Dim rsOldGateway As New ADODB.Recordset
+        Dim cmdOldGateway As New ADODB.Command
+        cmdOldGateway.ActiveConnection = oConn
+        cmdOldGateway.CommandText = "select LineName from ExtLine_Table Where Cdbl(LineID) = ?"
+        cmdOldGateway.Parameters.Append(cmdOldGateway.CreateParameter("LineID", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, CStr(nGatewayID)))
+        rsOldGateway.Open(cmdOldGateway, , ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        If Not rsOldGateway.EOF Then sOldGatewayName = rsOldGateway.Fields("LineName").Value.ToString
+        rsOldGateway.Close()
+
         'Save gateway
         bSaveGateway = SaveGateway(nGatewayID)
 
@@ -196,7 +207,7 @@ Public Class cGatewayConfig
             frmDialPlan.ComboLine.Items.Add(sExtLineName)
 
             'Remove from garmeRo if gateway exist
-            If nExtLineID > 0 Then frmStart.RemoveGateway(nExtLineID, sExtLineName)
+            If nExtLineID > 0 Then frmStart.RemoveGateway(nExtLineID, sOldGatewayName)
 
             'Add gateway
             sDisplayName = frmAddEditGateway.txtGatewayName.Text

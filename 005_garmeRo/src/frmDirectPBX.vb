@@ -116,6 +116,16 @@ Public Class frmDirectPBX
     Private Sub CheckSaveRemotePBX(ByVal nLineID As Integer)
 
         Dim strLineName As String = txtPbxName.Text
+        ' The stored name is read before saving, so an edited PBX can be found by its old name.
+        Dim strOldLineName As String = strLineName
+        Dim rsOldPBX As New ADODB.Recordset
+        Dim cmdOldPBX As New ADODB.Command
+        cmdOldPBX.ActiveConnection = oConn
+        cmdOldPBX.CommandText = "select LineName from ExtLine_Table Where Val(LineID) = ?"
+        cmdOldPBX.Parameters.Append(cmdOldPBX.CreateParameter("LineID", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, CStr(nLineID)))
+        rsOldPBX.Open(cmdOldPBX, , ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        If Not rsOldPBX.EOF Then strOldLineName = rsOldPBX.Fields("LineName").Value.ToString
+        rsOldPBX.Close()
         SaveRemotePBX()
 
         ' The dial plan list and the running line set are touched only while bStatusRun is set.
@@ -128,7 +138,7 @@ Public Class frmDirectPBX
             'Add Remote PBX to Global Line List
             If nLineID > 0 Then
                 ' Remove first so the same ID isn't added to the running line set twice.
-                frmStart.RemoveLine(nLineID, strLineName)
+                frmStart.RemoveLine(nLineID, strOldLineName)
                 frmStart.AddRemotePBX(nLineID, strLineName)
             End If
             '################################################################
