@@ -180,6 +180,7 @@ Public Class frmGatewayList
             cmdEdit.Enabled = True
 
         End If
+        mMain.ExtLine.Close()
 
     End Sub
 
