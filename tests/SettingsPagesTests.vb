@@ -66,6 +66,18 @@ Public Class SettingsPagesTests
                        Assert.Equal({strCaptionTexts(508), strCaptionTexts(990)}, Said())
                        Assert.Equal("0", Q("select * from ExtLine_Table Where LineName = ?", "Test Line").Fields("IncallType").Value)
                        Assert.Equal(strCaptionTexts(911), GridRow(l.grdLines, 2, "Test Line").Cells(4).Value)
+                       ' A renamed line keeps its one row.
+                       ClickRow(l.grdLines, 2, "Test Line")
+                       l.cmdEdit.PerformClick()
+                       a.txtLineName.Text = "Test Line 2"
+                       Yes(AddressOf a.cmdSave.PerformClick)
+                       Assert.Equal({strCaptionTexts(508), strCaptionTexts(990)}, Said())
+                       Assert.True(Q("select * from ExtLine_Table Where LineName = ?", "Test Line").EOF)
+                       ClickRow(l.grdLines, 2, "Test Line 2")
+                       l.cmdEdit.PerformClick()
+                       a.txtLineName.Text = "Test Line"
+                       Yes(AddressOf a.cmdSave.PerformClick)
+                       Said()
 
                        ClickRow(l.grdLines, 2, "Test Line")
                        Yes(AddressOf l.cmdDelete.PerformClick)
@@ -74,6 +86,7 @@ Public Class SettingsPagesTests
                        Assert.Null(GridRow(l.grdLines, 2, "Test Line"))
                    Finally
                        Remove("select * from ExtLine_Table Where LineName = ?", "Test Line")
+                       Remove("select * from ExtLine_Table Where LineName = ?", "Test Line 2")
                        Remove("select * from Login_Table Where Login = ?", "7701")
                        main.btnExit.PerformClick()
                    End Try
@@ -117,6 +130,10 @@ Public Class SettingsPagesTests
                        Assert.True(Q("select * from ExtLine_Table Where LineName = ?", "Test ATA").EOF)
                        Assert.Null(GridRow(s.grdLines, 1, "Test ATA"))
                        Assert.True(l.Visible)
+                       ' Delete with no gateway selected does nothing.
+                       l.grdGatewayList.ClearSelection()
+                       l.cmdDelete.PerformClick()
+                       Assert.Empty(Said())
                    Finally
                        Dim left = GridRow(s.grdLines, 1, "Test ATA")
                        If left IsNot Nothing Then s.grdLines.Rows.Remove(left)
