@@ -320,6 +320,7 @@ Public Class frmQueue
                 mMain.Login.MoveNext()
             Loop
         End If
+        mMain.Login.Close()
     End Sub
     Sub LoadDG_QueueList()
         With Me.grdQueueList
