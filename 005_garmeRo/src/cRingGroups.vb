@@ -56,8 +56,8 @@ Public Class cRingGroups
             If bStatusRun Then
                 ReadRingGroups()
                 NewRingGroup()
-                LogStatus("Ring Group " & frmRingGroups.txtRingGroupName.Text & " reseted")
-                ShowSystemMessages("Ring Group " & frmRingGroups.txtRingGroupName.Text & " reseted")
+                LogStatus("Ring Group " & SavedGroupName & " reseted")
+                ShowSystemMessages("Ring Group " & SavedGroupName & " reseted")
             End If
         Else
             LogStatus("Ring Group " & frmRingGroups.txtRingGroupName.Text & " NOT updated")
