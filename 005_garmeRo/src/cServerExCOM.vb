@@ -385,14 +385,14 @@ Public Class cServerExCOM
         ' nTimeOut is in milliseconds. It replaces the 1000 given to the constructor.
         aDTMFTimer.Interval = nTimeOut
         aDTMFTimer.Enabled = True
-        AddHandler aDTMFTimer.Elapsed, AddressOf OnRedirectExtTimedEvent
+        AddHandler aDTMFTimer.Elapsed, Sub(s As Object, ev As ElapsedEventArgs) OnRedirectExtTimedEvent(s, nSessionId)
     End Sub
 
-    Public Sub OnRedirectExtTimedEvent(ByVal source As Object, ByVal e As ElapsedEventArgs)
+    Public Sub OnRedirectExtTimedEvent(ByVal source As Object, ByVal nSessionId As Integer)
         ' System.Timers.Timer repeats by default. Disabling it on the first Elapsed makes it
         ' one-shot. The handler runs on a thread-pool thread, not the UI thread.
         CType(source, Timers.Timer).Enabled = False
-        m_objCallsession.SetDetectingDTMF(nNewSessionID)
+        m_objCallsession.SetDetectingDTMF(nSessionId)
     End Sub
 
     Public Sub SetRecordTimeOut(ByVal nSessionId As Integer, ByVal nTimeOut As Integer)
@@ -432,13 +432,13 @@ Public Class cServerExCOM
 
         aDTMFTimer.Interval = nTimeOut
         aDTMFTimer.Enabled = True
-        AddHandler aDTMFTimer.Elapsed, AddressOf GetRedirectExtTimedEvent
+        AddHandler aDTMFTimer.Elapsed, Sub(s As Object, ev As ElapsedEventArgs) GetRedirectExtTimedEvent(s, nSessionId)
     End Sub
 
-    Public Sub GetRedirectExtTimedEvent(ByVal source As Object, ByVal e As ElapsedEventArgs)
-        aDTMFTimer.Enabled = False
+    Public Sub GetRedirectExtTimedEvent(ByVal source As Object, ByVal nSessionId As Integer)
+        CType(source, Timers.Timer).Enabled = False
         Dim objFind As cCallData
-        objFind = FindSessionID(nNewSessionID)
+        objFind = FindSessionID(nSessionId)
 
         If Not objFind Is Nothing Then
             ' The thanks prompt is looped into the session until the call ends.
