@@ -682,6 +682,7 @@ Public Class frmStart
             'Load Gateway Lines
             LogStatus("Loading Gateways / ATA's")
             AddGateways()
+            If BtnStop.Enabled = False Then Exit Sub
 
             'Load Remote x-PBX Lines
             LogStatus("Loading Remote PBX")
