@@ -166,6 +166,15 @@ Public Class CallFlowTests
             Dim phone = p.Phone("201")
             phone.Register()
             Assert.Throws(Of TimeoutException)(Sub() phone.Expect("200", seconds:=1))
+
+            ' A line routed to a queue that does not exist stops the start: no gateway follows.
+            p.Line(9, "NoQueue", provider, "4", "Nobody")
+            p.Start()
+            UI.Run(Sub()
+                       Assert.Contains(strCaptionTexts(48), Said())
+                       Assert.True(UI.Forms.frmStart.BtnStart.Enabled)
+                       Assert.Equal(0, UI.Forms.frmStart.grdLines.RowCount)
+                   End Sub)
         End Using
     End Sub
 
