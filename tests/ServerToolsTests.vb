@@ -39,8 +39,8 @@ Public Class ServerToolsTests
             Send(st, "admin") : Upto(st, "Password:")
             Send(st, "wrong")
             Assert.Contains("Fail!!", Upto(st, "Login:"))
-            Send(st, "admin") : Upto(st, "Password:")
-            Send(st, "1234") : Upto(st, "Success!!")
+            ' A backspace on an empty line, then login and password in one packet.
+            Send(st, ChrW(8) & "admin" & vbCrLf & "1234") : Upto(st, "Success!!")
 
             Dim before = config()
             Dim values = before.Split(","c)
