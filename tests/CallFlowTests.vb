@@ -458,6 +458,15 @@ Public Class CallFlowTests
             Assert.False(UI.Run(Function() AnswerMachineAktive OrElse CBool(Setting("AnswerMachine"))))
         End Using
         File.Delete(greeting)
+
+        ' With messages 0010, 0001 and 0009 kept, the next message is 0011, whatever the folder's order.
+        Dim kept = {10, 1, 9}.Select(Function(n) Path.Combine(UI.Home, "AnswerMachine", n.ToString("0000") & ".wav")).ToArray()
+        Array.ForEach(kept, Sub(f) File.WriteAllText(f, ""))
+        Try
+            Assert.Equal(11, CInt(UI.Run(Function() AnswerMachineFileName(0))))
+        Finally
+            Array.ForEach(kept, AddressOf File.Delete)
+        End Try
     End Sub
 
     ''' <summary>A queue caller is answered and waits, the free agent is dialled; a caller who finds the agent
