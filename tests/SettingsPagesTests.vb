@@ -327,7 +327,9 @@ Public Class SettingsPagesTests
                        Assert.StartsWith(strCaptionTexts(168), Said().Single())
                        ClickRow(a.grdAnswerMachine, 1, sunday)
                        Yes(AddressOf a.cmdDeleteTime.PerformClick)
-                       Assert.StartsWith(strCaptionTexts(173) & " " & sunday, Said().Single())
+                       Dim told = Said()
+                       Assert.StartsWith(strCaptionTexts(173) & " " & sunday, told(0))
+                       Assert.Equal({strCaptionTexts(174)}, told.Skip(1))
                        Assert.True(Q("select * from AnswerMachine_Table Where AktDay = ?", sunday).EOF)
                        Assert.Null(GridRow(a.grdAnswerMachine, 1, sunday))
 
