@@ -90,12 +90,13 @@ Public Class frmAnswerMachine
         aktDayIndex = cmbWeekDay.SelectedIndex
     End Sub
     Private Sub grdAnswerMachine_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdAnswerMachine.CellClick
-        ' Full-row selection with MultiSelect off keeps the selected cells in the clicked row.
-        ' Items 0 to 3 are taken as ID, day, start and end.
-        aktTimeID = grdAnswerMachine.SelectedCells.Item(0).Value
-        aktDay = grdAnswerMachine.SelectedCells.Item(1).Value
-        aktStartTime = grdAnswerMachine.SelectedCells.Item(2).Value
-        aktEndTime = grdAnswerMachine.SelectedCells.Item(3).Value
+        ' Cells 0 to 3 of the clicked row are taken as ID, day, start and end. A header click
+        ' (row -1) changes nothing.
+        If e.RowIndex < 0 Then Exit Sub
+        aktTimeID = grdAnswerMachine.Rows(e.RowIndex).Cells(0).Value
+        aktDay = grdAnswerMachine.Rows(e.RowIndex).Cells(1).Value
+        aktStartTime = grdAnswerMachine.Rows(e.RowIndex).Cells(2).Value
+        aktEndTime = grdAnswerMachine.Rows(e.RowIndex).Cells(3).Value
     End Sub
     Private Sub grdAnswerMachine_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles grdAnswerMachine.ColumnHeaderMouseClick
         Dim nID As Integer = 0
