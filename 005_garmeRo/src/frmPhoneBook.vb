@@ -57,6 +57,7 @@ Public Class frmPhoneBook
         ' Cell indexes 0 to 8 assume the column order built in LoadDG_PhoneBookColumns and filled
         ' by ReadPhonebookDB: ID, Name, Contact, PhoneNb, EMail, Address, Zip, Town, Country.
         ' Reordering columns there means changing these indexes too.
+        If e.RowIndex < 0 Then Exit Sub
         aktID = dg_PhoneBook.CurrentRow.Cells(0).Value
         txtName.Text = dg_PhoneBook.CurrentRow.Cells(1).Value.ToString
         txtContact.Text = dg_PhoneBook.CurrentRow.Cells(2).Value.ToString
