@@ -172,14 +172,14 @@ Public Class frmAddCountry
             Exit Sub
         End If
 
-        If (txtCountry.Text = Trim("")) Then
+        If (Trim(txtCountry.Text) = "") Then
             m = strCaptionTexts(811)
             MsgBox(m, , strCaptionTexts(505))
             txtCountry.Focus()
             Exit Sub
         End If
 
-        If (txtPrefix.Text = Trim("")) Then
+        If (Trim(txtPrefix.Text) = "") Then
             m = strCaptionTexts(812)
             MsgBox(m, , strCaptionTexts(505))
             txtPrefix.Focus()
