@@ -39,6 +39,7 @@ Public Class SettingsDataTests
                 UI.Answer = DialogResult.OK
                 Assert.Equal(before, grid.Rows.Count)
                 Assert.Equal({strCaptionTexts(483) & " Zeta Test - 0049309999 ?"}, UI.TakeMessages())
+                Assert.DoesNotContain("Zeta Test", File.ReadAllText(xmlFile))
             Finally
                 UI.Answer = DialogResult.OK
                 main.btnExit.PerformClick()
