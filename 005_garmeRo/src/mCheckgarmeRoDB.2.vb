@@ -164,6 +164,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperatorDetail_Table")
+                oConn.Close()
                 ' Same rebuild as for AutOperator_Table: the call finds no table and recreates it
                 ' with all six columns.
                 Check_AutOperatorDetail_Table()
@@ -179,6 +180,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperatorDetail_Table")
+                oConn.Close()
                 Check_AutOperatorDetail_Table()
                 Exit Sub
             End If
@@ -192,6 +194,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperatorDetail_Table")
+                oConn.Close()
                 Check_AutOperatorDetail_Table()
                 Exit Sub
             End If
@@ -205,6 +208,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperatorDetail_Table")
+                oConn.Close()
                 Check_AutOperatorDetail_Table()
                 Exit Sub
             End If
@@ -218,6 +222,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperatorDetail_Table")
+                oConn.Close()
                 Check_AutOperatorDetail_Table()
                 Exit Sub
             End If
@@ -231,6 +236,7 @@ Partial Module mCheckgarmeRoDB
             Next
             If FoundField = False Then
                 cat.Tables.Delete("AutOperatorDetail_Table")
+                oConn.Close()
                 Check_AutOperatorDetail_Table()
                 Exit Sub
             End If
@@ -264,6 +270,7 @@ Partial Module mCheckgarmeRoDB
             cat.Tables.Append(objTable)
 
         End If
+        oConn.Close()
     End Sub
     ''' <summary>
     ''' Same check as the two subs above, for BlockedIP_Table. This one also releases the connection
