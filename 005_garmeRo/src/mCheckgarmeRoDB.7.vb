@@ -90,6 +90,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("ID", ADOX.DataTypeEnum.adVarWChar)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
             ' append table
             cat.Tables.Append(objTable)
         End If
@@ -187,6 +188,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", ADOX.DataTypeEnum.adVarWChar)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
             ' append table
             cat.Tables.Append(objTable)
         End If
@@ -275,6 +277,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("ID", ADOX.DataTypeEnum.adVarWChar)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
             ' append table
             cat.Tables.Append(objTable)
         End If

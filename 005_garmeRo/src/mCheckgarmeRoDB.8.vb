@@ -454,6 +454,7 @@ Partial Module mCheckgarmeRoDB
             TableKey.Name = "Primary Key"
             TableKey.Columns.Append("DNu", ADOX.DataTypeEnum.adVarWChar)
             TableKey.Type = ADOX.KeyTypeEnum.adKeyPrimary
+            objTable.Keys.Append(TableKey)
             ' The table enters the database here with DNu as its only column. Each append after
             ' this point changes the stored table directly.
             cat.Tables.Append(objTable)
