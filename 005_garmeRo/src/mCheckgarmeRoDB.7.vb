@@ -43,29 +43,29 @@ Partial Module mCheckgarmeRoDB
             Next
             ' After the drop, the call to itself finds no table and takes the create branch. Exit
             ' Sub is needed because that call has replaced cat and objTable.
-            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : Check_QueueDetail_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : oConn.Close() : Check_QueueDetail_Table() : Exit Sub
             ' FoundField is only ever set to True inside the loops, so it must be reset before
             ' each new search.
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "QueueName" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : Check_QueueDetail_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : oConn.Close() : Check_QueueDetail_Table() : Exit Sub
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "Extension" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : Check_QueueDetail_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : oConn.Close() : Check_QueueDetail_Table() : Exit Sub
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "QueueAgent" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : Check_QueueDetail_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : oConn.Close() : Check_QueueDetail_Table() : Exit Sub
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "Priority" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : Check_QueueDetail_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("QueueDetail_Table") : oConn.Close() : Check_QueueDetail_Table() : Exit Sub
             FoundField = False
         Else ' create table and key
             objTable = New ADOX.Table
@@ -94,6 +94,7 @@ Partial Module mCheckgarmeRoDB
             ' append table
             cat.Tables.Append(objTable)
         End If
+        oConn.Close()
     End Sub
     ''' <summary>
     ''' Makes sure RecordAllCalls_Table exists. Only a missing DNu drops and rebuilds the table. Any
@@ -126,7 +127,7 @@ Partial Module mCheckgarmeRoDB
             For Each itm As Object In objTable.Columns
                 If itm.Name = "DNu" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("RecordAllCalls_Table") : Check_RecordAllCalls_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("RecordAllCalls_Table") : oConn.Close() : Check_RecordAllCalls_Table() : Exit Sub
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "CallIdentifyer" Then FoundField = True : Exit For
@@ -229,32 +230,32 @@ Partial Module mCheckgarmeRoDB
             For Each itm As Object In objTable.Columns
                 If itm.Name = "ID" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : Check_RingGroups_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : oConn.Close() : Check_RingGroups_Table() : Exit Sub
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "RingGroupName" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : Check_RingGroups_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : oConn.Close() : Check_RingGroups_Table() : Exit Sub
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "Extension" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : Check_RingGroups_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : oConn.Close() : Check_RingGroups_Table() : Exit Sub
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "Name" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : Check_RingGroups_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : oConn.Close() : Check_RingGroups_Table() : Exit Sub
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "Priority" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : Check_RingGroups_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : oConn.Close() : Check_RingGroups_Table() : Exit Sub
             FoundField = False
             For Each itm As Object In objTable.Columns
                 If itm.Name = "ProcessMode" Then FoundField = True : Exit For
             Next
-            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : Check_RingGroups_Table() : Exit Sub
+            If FoundField = False Then cat.Tables.Delete("RingGroups_Table") : oConn.Close() : Check_RingGroups_Table() : Exit Sub
             FoundField = False
         Else ' create table and key
             objTable = New ADOX.Table
@@ -281,6 +282,7 @@ Partial Module mCheckgarmeRoDB
             ' append table
             cat.Tables.Append(objTable)
         End If
+        oConn.Close()
     End Sub
 
 End Module

@@ -48,6 +48,7 @@ Partial Module mCheckgarmeRoDB
             ' Without DNu the whole table, stored settings included, is deleted and rebuilt.
             If Not FoundField Then
                 cat.Tables.Delete("SipServer_Table")
+                oConn.Close()
                 ' The recursive call finds no table, so it takes the creation branch and adds a
                 ' fresh record.
                 Check_SipServer_Table()
