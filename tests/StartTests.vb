@@ -151,6 +151,12 @@ Public Class StartTests
                 AktLang = "English"
             End Try
             Assert.Empty(UI.TakeMessages())
+            ' A forced TelModell rebuild on a file without that table builds it afresh from modell.txt.
+            oConn.Execute("DROP TABLE TelModell_Table")
+            Check_TelModell_Table(True)
+            Db.ReopenAsStart()
+            Assert.Equal(File.ReadAllLines(Path.Combine(UI.Home, "modell.txt")).Length, Db.Count("select * from TelModell_Table"))
+            Assert.Equal({"Tel Modells updatet"}, UI.TakeMessages())
         End Sub)
     End Sub
 
