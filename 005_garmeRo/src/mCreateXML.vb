@@ -456,8 +456,8 @@ Module mCreateXML
         If File.Exists(fileName) Then
             Kill(fileName)
         End If
-        ' The save is relative to the working directory.
-        doc.Save("Provisioning\cfg" & mac & ".xml")
+        ' The save uses the same LocalPath file name as the delete above.
+        doc.Save(fileName)
         m = "Archivo de configuration creado"
         MsgBox(m, MsgBoxStyle.OkOnly, "Info")
 
@@ -678,8 +678,8 @@ Module mCreateXML
         If File.Exists(fileName) Then
             Kill(fileName)
         End If
-        ' Saved relative to the working directory, unlike the delete that uses LocalPath.
-        doc.Save("Provisioning\cfg" & mac & ".xml")
+        ' The save uses the same LocalPath file name as the delete above.
+        doc.Save(fileName)
         m = "Archivo de configuration creado para GXP2130/40/60"
         MsgBox(m, MsgBoxStyle.OkOnly, "Info")
 
