@@ -33,11 +33,6 @@ Module mGXP1610_20_25_28_30
         Dim XML_Doc As New XmlDocument
         Dim XML_Set As New XmlWriterSettings
 
-        'delete file when file already exist
-        If System.IO.File.Exists(XS_PT_1) Then
-            Kill(XS_PT_1)
-        End If
-
         'Load the template
         XML_Doc.Load(mMain.LocalPath & "\Templates\gxp1610_20_25_28_30.xml")
 
@@ -256,6 +251,10 @@ Module mGXP1610_20_25_28_30
         Dim P1402 As XmlNode = XML_Doc.SelectSingleNode("/gs_provision/config/P1402")
         P1402.InnerText = "1"
 
+        'delete file when file already exist
+        If System.IO.File.Exists(XS_PT_1) Then
+            Kill(XS_PT_1)
+        End If
         ' Both saves use LocalPath, like the delete above.
         ' The same document is written twice, once as cfg<MAC>.xml and once without an extension.
         XML_Doc.Save(XS_PT_1)
