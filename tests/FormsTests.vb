@@ -97,8 +97,24 @@ Public Class FormsTests
                        f.frmAddEditLogin.txtName.Text = "Hall 7301"
                        f.frmAddEditLogin.chkDivAlways.Checked = True
                        f.frmAddEditLogin.txtDivAlwaysNb.Text = "7399"
+                       ' Saved from another working directory, the file is still rewritten under LocalPath.
+                       Environment.CurrentDirectory = UI.Home & "/Templates"
                        f.frmAddEditLogin.cmdSave.PerformClick()
+                       Environment.CurrentDirectory = UI.Home
                        Assert.Equal({"Hall 7301 True 7399"}, Rows("select * from Login_Table where Login = '7301'", "Nombre", "DivAlways", "DivAlwaysNb"))
+                       Dim edited As New XmlDocument
+                       edited.Load(cfg.Replace("\", "/"))
+                       Assert.Equal("Hall 7301", edited.SelectSingleNode("/gs_provision/config/P3").InnerText)
+                       ' A static address of three parts writes no new file, but the phone keeps its old one.
+                       Raise(f.frmLoginList.grdUsers, "OnCellClick", New DataGridViewCellEventArgs(0, row))
+                       f.frmLoginList.cmdEdit.PerformClick()
+                       f.frmProvisioning.cmbModell.SelectedIndex = f.frmProvisioning.cmbModell.Items.IndexOf("GXP2130")
+                       f.frmProvisioning.rdbStaticIP.Checked = True
+                       f.frmProvisioning.txtTelIP.Text = "192.168.1"
+                       Assert.ThrowsAny(Of Exception)(Sub() f.frmAddEditLogin.cmdSave.PerformClick())
+                       Assert.True(File.Exists(cfg.Replace("\", "/")))
+                       f.frmLoginMain.Visible = False
+                       f.frmLoginList.Visible = True
                        ' A new extension starts without the forwarding of the one edited before.
                        f.frmLoginList.cmdNew.PerformClick()
                        Assert.False(f.frmAddEditLogin.chkDivAlways.Checked)
@@ -116,6 +132,7 @@ Public Class FormsTests
             phone.Expect("404")
         Finally
             UI.Answer = DialogResult.OK
+            Environment.CurrentDirectory = UI.Home
             CloseHub()
             pbx.Dispose()
             UI.Run(Sub() Remove("select * from Login_Table where Login = '7301'"))
