@@ -129,8 +129,6 @@ Public Class cQueue
         Dim Y As Integer = -1
         Dim XS_Q1_0 As String = ""
         Dim XS_Q1_1 As String = ""
-        Dim XL_Q1_5 As Integer = -1
-        Dim XS_Q1_7 As String = ""
 
         With frmQueue
             Try
@@ -201,8 +199,6 @@ Public Class cQueue
                     ' in NewQueue.
                     XS_Q1_0 = .lstMembers.Items(Y).Text
                     XS_Q1_1 = .lstMembers.Items(Y).SubItems(1).Text
-                    XL_Q1_5 = Y
-                    XS_Q1_7 = .cmbProcessMode.SelectedIndex
 
                     QueueDetail.Fields("QueueName").Value = sQueueName
                     QueueDetail.Fields("Extension").Value = XS_Q1_0
@@ -233,7 +229,6 @@ Public Class cQueue
     ''' </summary>
     Public Sub NewQueue()
         Dim X As Integer = 0
-        Dim XS_Q1_0 As String = ""
 
         mQueueFindFlag = False
 
@@ -352,12 +347,9 @@ Public Class cQueue
     ''' process mode.
     ''' </summary>
     Public Sub ReadQueues()
-        Dim XL_Q1_2 As Integer = 0
         Dim XS_Q1_0 As String = ""
         Dim XS_Q1_1 As String = ""
         Dim XL_Q1_3 As Integer = 0
-        Dim XS_Q1_5 As String = ""
-        Dim XS_Q1_6 As String = ""
         Dim XL_Q1_7 As Integer = 0
 
         'Fill the grid with all queues
