@@ -29,22 +29,22 @@ Public Class cQueue
     ''' leaves mQueueFindFlag set.
     ''' </summary>
     Public Sub CheckSaveQueue()
-        Dim XS_Q1_3 As String = ""
+        Dim sQueueName As String = ""
         Dim flagSave As Boolean = False
 
         With frmQueue
-            XS_Q1_3 = .txtQueueName.Text
+            sQueueName = .txtQueueName.Text
 
             'DB Open Queue
             Queue = New ADODB.Recordset
             SQL = "select QueueName from Queue_Table"
             ' Doubling single quotes keeps a name like O'Neil inside the SQL literal, giving
             ' 'O''Neil'.
-            SQL = SQL & " Where QueueName = '" & Replace(XS_Q1_3, "'", "''") & "'"
+            SQL = SQL & " Where QueueName = '" & Replace(sQueueName, "'", "''") & "'"
             Queue.Open(SQL, oConn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
             If Queue.EOF = False Then
-                m = strCaptionTexts(1168) & " -> " & XS_Q1_3 & vbNewLine
+                m = strCaptionTexts(1168) & " -> " & sQueueName & vbNewLine
                 m = m & strCaptionTexts(1169)
 
                 jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
@@ -99,25 +99,25 @@ Public Class cQueue
         End With
 
         ' The form is reset whether or not the save succeeded.
-        flagSave = SaveQueue(XS_Q1_3)
+        flagSave = SaveQueue(sQueueName)
 
         ReadQueues()
         NewQueue()
 
         If flagSave = True Then
-            LogStatus("Queue " & XS_Q1_3 & " updated")
-            ShowSystemMessages("Queue " & XS_Q1_3 & " updated")
+            LogStatus("Queue " & sQueueName & " updated")
+            ShowSystemMessages("Queue " & sQueueName & " updated")
 
             ' The running queue is reset only while bStatusRun is True.
             If bStatusRun = True Then
-                frmStart.ResetQueue(XS_Q1_3)
+                frmStart.ResetQueue(sQueueName)
 
-                LogStatus("Queue " & XS_Q1_3 & " reseted")
-                ShowSystemMessages("Queue " & XS_Q1_3 & " reseted")
+                LogStatus("Queue " & sQueueName & " reseted")
+                ShowSystemMessages("Queue " & sQueueName & " reseted")
             End If
         Else
-            LogStatus("Queue " & XS_Q1_3 & " NOT updated")
-            ShowSystemMessages("Queue " & XS_Q1_3 & " NOT updated")
+            LogStatus("Queue " & sQueueName & " NOT updated")
+            ShowSystemMessages("Queue " & sQueueName & " NOT updated")
         End If
     End Sub
 
@@ -127,8 +127,8 @@ Public Class cQueue
     ''' </summary>
     Public Function SaveQueue(ByVal sQueueName As String) As Boolean
         Dim Y As Integer = -1
-        Dim XS_Q1_0 As String = ""
-        Dim XS_Q1_1 As String = ""
+        Dim sExtension As String = ""
+        Dim sQueueAgent As String = ""
 
         With frmQueue
             Try
@@ -197,12 +197,12 @@ Public Class cQueue
 
                     ' Text holds the extension and SubItems(1) the agent, the two columns set up
                     ' in NewQueue.
-                    XS_Q1_0 = .lstMembers.Items(Y).Text
-                    XS_Q1_1 = .lstMembers.Items(Y).SubItems(1).Text
+                    sExtension = .lstMembers.Items(Y).Text
+                    sQueueAgent = .lstMembers.Items(Y).SubItems(1).Text
 
                     QueueDetail.Fields("QueueName").Value = sQueueName
-                    QueueDetail.Fields("Extension").Value = XS_Q1_0
-                    QueueDetail.Fields("QueueAgent").Value = XS_Q1_1
+                    QueueDetail.Fields("Extension").Value = sExtension
+                    QueueDetail.Fields("QueueAgent").Value = sQueueAgent
                     ' Every member gets Priority 0, so the list order is not stored.
                     QueueDetail.Fields("Priority").Value = 0
 
@@ -347,10 +347,10 @@ Public Class cQueue
     ''' process mode.
     ''' </summary>
     Public Sub ReadQueues()
-        Dim XS_Q1_0 As String = ""
-        Dim XS_Q1_1 As String = ""
-        Dim XL_Q1_3 As Integer = 0
-        Dim XL_Q1_7 As Integer = 0
+        Dim sQueueName As String = ""
+        Dim sInboundTelNb As String = ""
+        Dim nProcessMode As Integer = 0
+        Dim nID As Integer = 0
 
         'Fill the grid with all queues
         '--------------------------------------------------
@@ -367,13 +367,13 @@ Public Class cQueue
             Do
                 ' ID and ProcessMode are converted from text to Integer. A NULL ProcessMode
                 ' becomes "" and the conversion throws.
-                XL_Q1_7 = Queue.Fields("ID").Value.ToString
+                nID = Queue.Fields("ID").Value.ToString
 
-                XS_Q1_0 = Queue.Fields("QueueName").Value.ToString
-                XS_Q1_1 = Queue.Fields("InboundTelNb").Value.ToString
-                XL_Q1_3 = Queue.Fields("ProcessMode").Value.ToString
+                sQueueName = Queue.Fields("QueueName").Value.ToString
+                sInboundTelNb = Queue.Fields("InboundTelNb").Value.ToString
+                nProcessMode = Queue.Fields("ProcessMode").Value.ToString
 
-                frmQueue.grdQueueList.Rows.Add(XL_Q1_7, XS_Q1_0, XS_Q1_1, XL_Q1_3)
+                frmQueue.grdQueueList.Rows.Add(nID, sQueueName, sInboundTelNb, nProcessMode)
                 Queue.MoveNext()
             Loop Until Queue.EOF = True
 
