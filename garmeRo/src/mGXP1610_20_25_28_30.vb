@@ -8,9 +8,9 @@ Imports System.IO
 Module mGXP1610_20_25_28_30
 
     Public Sub Create_gxp1610_20_25_28_30(ByVal sTelType As String)
-        Dim XS_PT_0 As String = frmProvisioning.txtMAC.Text
+        Dim sMac As String = frmProvisioning.txtMAC.Text
         ' For MAC AABBCCDDEEFF this is LocalPath\Provisioning\cfgAABBCCDDEEFF.xml.
-        Dim XS_PT_1 As String = mMain.LocalPath & "\Provisioning\cfg" & XS_PT_0 & ".xml"
+        Dim fileName As String = mMain.LocalPath & "\Provisioning\cfg" & sMac & ".xml"
         Dim sBez As String = ""
         Dim sTelIP() As String
         Dim sTelIP_a As String = ""
@@ -252,13 +252,13 @@ Module mGXP1610_20_25_28_30
         P1402.InnerText = "1"
 
         'delete file when file already exist
-        If System.IO.File.Exists(XS_PT_1) Then
-            Kill(XS_PT_1)
+        If System.IO.File.Exists(fileName) Then
+            Kill(fileName)
         End If
         ' Both saves use LocalPath, like the delete above.
         ' The same document is written twice, once as cfg<MAC>.xml and once without an extension.
-        XML_Doc.Save(XS_PT_1)
-        XML_Doc.Save(mMain.LocalPath & "\Provisioning\cfg" & XS_PT_0)
+        XML_Doc.Save(fileName)
+        XML_Doc.Save(mMain.LocalPath & "\Provisioning\cfg" & sMac)
 
         m = "Archivo de configuration creado para " & frmProvisioning.cmbModell.Text
 
