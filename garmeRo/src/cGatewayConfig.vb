@@ -348,7 +348,6 @@ Public Class cGatewayConfig
                     ' SaveNewLine is False when no row matched the ID, so this block inserts. The
                     ' next block updates the existing row.
                     If SaveNewLine = False Then
-                        Dim guid1 = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
                         ExtLine = New ADODB.Recordset
                         SQL = "select * from ExtLine_Table"
 
@@ -380,7 +379,6 @@ Public Class cGatewayConfig
 
                 Try
                     If SaveNewLine = True Then
-                        Dim guid1 = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
                         ExtLine = New ADODB.Recordset
                         SQL = "select * from ExtLine_Table"
                         SQL = SQL & " Where Cdbl(LineID) = '" & Val(frmAddEditGateway.txtGatewayID.Text) & "'"

@@ -35,8 +35,8 @@ Public Class cLine
         Dim linen As String = ""
         Dim lRow As Integer
         Dim Monitor As String
-        ' monClass is the Recordset class's CLSID; the recordset for the query below is created with New.
-        Dim monClass As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
+        ' clsidRecordset is the Recordset class's CLSID; the recordset for the query below is created with New.
+        Dim clsidRecordset As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
         Dim ExtLine As New ADODB.Recordset
 

@@ -40,7 +40,7 @@ Public Class cUser
         ' login turns out to be in neither table.
         SetUserRegister(sUserLogin, True)
 
-        Dim monClass As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
+        Dim clsidRecordset As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
         Login = New ADODB.Recordset
 
         SQL = "select Login, Nombre, Alias, Codec, RingIncomingCall, Blocked FROM Login_Table"
@@ -54,7 +54,6 @@ Public Class cUser
         ' ExtLine_Table by its numeric value. For example, Val("201") gives 201, and a non-numeric
         ' login gives 0.
         If Login.EOF = True Then
-            Dim monClass2 As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
             ExtLine = New ADODB.Recordset
 
             SQL = "select LineID, LineName from ExtLine_Table"
