@@ -498,14 +498,14 @@ Public Class cCallSession
         Dim sDialToUserID As String
         Dim nToCallId As Integer
         Dim objCallDataFrom As cCallData
-        Dim G As Guid
+        Dim clsidRecordset As Guid
 
         ' The record found here is the one CallToAutOperator added under the incoming session id.
         objCallData = m_objCallList.FindCall(nSessionId) 'find the call
         If objCallData Is Nothing Then Return False
 
         sDialToUserID = ""
-        G = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
+        clsidRecordset = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
         AutOperator = New ADODB.Recordset
 
@@ -574,7 +574,7 @@ Public Class cCallSession
         Call ShowSystemMessages("RingGroup Call -> " & objCallDataFrom.m_sCallerId)
         Dim sDialToUserID As String = ""
         Dim objCallData As cCallData
-        Dim G As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
+        Dim clsidRecordset As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
         RingGroups = New ADODB.Recordset
 
@@ -1936,7 +1936,7 @@ Public Class cCallSession
         Dim objCallData As cCallData
         Dim nRetCode As Integer
         Dim objFriendCallData As cCallData
-        Dim G As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
+        Dim clsidRecordset As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
         Login = New ADODB.Recordset
         SQL = "select * from Login_Table"
@@ -2014,7 +2014,7 @@ Public Class cCallSession
         Dim objCallData As cCallData
         Dim l As Integer
         Dim i As Long
-        Dim G As Guid
+        Dim clsidRecordset As Guid
 
         l = 0
         l = sDialToNb.Length - 2
@@ -2035,7 +2035,7 @@ Public Class cCallSession
         i = sDialToNb.Substring(2, l)
 
         Do
-            G = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
+            clsidRecordset = New Guid("00000535-0000-0010-8000-00AA006D2EA4")
             ForbiddenCountries = New ADODB.Recordset
             SQL = "select Prefix from ForbiddenCountries_Table"
             SQL = SQL & " Where Val(Prefix) = '" & Val(i) & "'"
