@@ -193,7 +193,7 @@ Public Class frmProvisioning
     End Sub
 
     Private Sub cmbModell_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbModell.SelectedIndexChanged
-        Dim gZN As String = ""
+        Dim sTelType As String = ""
 
         ' Index 0 is the placeholder caption that ReadTelModells always adds first, so only a real
         ' model enables addressing and looks up the phone type.
@@ -226,10 +226,10 @@ Public Class frmProvisioning
             mMain.TelModell.Open(cmdModell, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If mMain.TelModell.EOF = False Then
                 Me.bezTelType.Text = CType(mMain.TelModell.Fields("Type").Value.ToString, String)
-                gZN = CType(mMain.TelModell.Fields("Type").Value.ToString, String)
+                sTelType = CType(mMain.TelModell.Fields("Type").Value.ToString, String)
                 ' For these phone types the internal ring tone defaults to row 2 instead of row 0,
                 ' overriding the defaults set just above.
-                If gZN = "gxp1405" Or gZN = "gxp1610_20_25_28_30" Or gZN = "gxp2130_40_60" Then
+                If sTelType = "gxp1405" Or sTelType = "gxp1610_20_25_28_30" Or sTelType = "gxp2130_40_60" Then
                     cmbExtenRingTone.SelectedIndex = 0
                     Me.bezExtToneIndex.Text = cmbExtenRingTone.SelectedIndex
                     Me.cmbExtenRingTone.Enabled = True
