@@ -22,7 +22,7 @@ Public Class cLine
             ' this ID is marked, and an empty grid changes nothing.
             m = frmStart.grdLines.Rows(lRow).Cells(0).Value.ToString
 
-            If CInt(nLineID) = frmStart.grdLines.Rows(lRow).Cells(0).Value Then
+            If nLineID = frmStart.grdLines.Rows(lRow).Cells(0).Value Then
                 frmStart.grdLines.Rows(lRow).Cells(2).Value = "Failed"
                 Exit For
             End If
@@ -42,7 +42,7 @@ Public Class cLine
 
         SQL = "select LineID, LineName, DisplayName"
         SQL = SQL & " FROM ExtLine_Table"
-        SQL = SQL & " Where Val(LineID) = '" & CInt(nLineID) & "'"
+        SQL = SQL & " Where Val(LineID) = '" & nLineID & "'"
 
         ExtLine.Open(SQL, oConn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 

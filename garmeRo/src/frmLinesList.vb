@@ -132,7 +132,7 @@ Public Class frmLinesList
         SQL = SQL & " Order By LineID"
         ExtLine.Open(SQL, oConn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
-        If Not CInt(ExtLine.EOF) = True Then
+        If Not ExtLine.EOF = True Then
             Do
                 ' Only a true flag is shown, as an X in the start-up column. The field must hold a
                 ' value CBool accepts.

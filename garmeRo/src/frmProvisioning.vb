@@ -225,8 +225,8 @@ Public Class frmProvisioning
             ' as a parameter of up to 255 characters, not inside the SQL text.
             mMain.TelModell.Open(cmdModell, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If mMain.TelModell.EOF = False Then
-                Me.bezTelType.Text = CType(mMain.TelModell.Fields("Type").Value.ToString, String)
-                sTelType = CType(mMain.TelModell.Fields("Type").Value.ToString, String)
+                Me.bezTelType.Text = mMain.TelModell.Fields("Type").Value.ToString
+                sTelType = mMain.TelModell.Fields("Type").Value.ToString
                 ' For these phone types the internal ring tone defaults to row 2 instead of row 0,
                 ' overriding the defaults set just above.
                 If sTelType = "gxp1405" Or sTelType = "gxp1610_20_25_28_30" Or sTelType = "gxp2130_40_60" Then
@@ -325,7 +325,7 @@ Public Class frmProvisioning
         mMain.TelModell.Open(SQL, mMain.oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If mMain.TelModell.EOF = False Then
             Do While mMain.TelModell.EOF = False
-                Me.cmbModell.Items.Add(CType(mMain.TelModell.Fields("Modell").Value.ToString, String))
+                Me.cmbModell.Items.Add(mMain.TelModell.Fields("Modell").Value.ToString)
                 mMain.TelModell.MoveNext()
             Loop
             Me.cmbModell.SelectedIndex = 0
