@@ -398,8 +398,8 @@ Public Class frmDirectPBX
 
             ' Selection Color
             .SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-            .DefaultCellStyle.SelectionBackColor = System.Drawing.Color.FromArgb(CInt(("75")), CInt(("192")), CInt(("255")))
-            .DefaultCellStyle.SelectionForeColor = System.Drawing.Color.FromArgb(CInt(("0")), CInt(("0")), CInt(("180")))
+            .DefaultCellStyle.SelectionBackColor = System.Drawing.Color.FromArgb(75, 192, 255)
+            .DefaultCellStyle.SelectionForeColor = System.Drawing.Color.FromArgb(0, 0, 180)
 
             .ColumnHeadersVisible = True
             .EnableHeadersVisualStyles = False

@@ -231,8 +231,8 @@ Public Class frmLinesList
             .EditMode = DataGridViewEditMode.EditProgrammatically
             .DefaultCellStyle.WrapMode = DataGridViewTriState.False
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
-            .DefaultCellStyle.SelectionBackColor = Drawing.Color.FromArgb(CInt("75"), CInt("192"), CInt("255"))
-            .DefaultCellStyle.SelectionForeColor = Drawing.Color.FromArgb(CInt("0"), CInt("0"), CInt("180"))
+            .DefaultCellStyle.SelectionBackColor = Drawing.Color.FromArgb(75, 192, 255)
+            .DefaultCellStyle.SelectionForeColor = Drawing.Color.FromArgb(0, 0, 180)
             .ColumnHeadersVisible = True
             .EnableHeadersVisualStyles = False
             .ColumnHeadersDefaultCellStyle.BackColor = Drawing.Color.FromArgb(216, 228, 248)

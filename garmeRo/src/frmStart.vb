@@ -1427,11 +1427,11 @@ Public Class frmStart
             .DefaultCellStyle.WrapMode = DataGridViewTriState.False
             'Alle Zeile wählen
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
-            .DefaultCellStyle.SelectionBackColor = Color.FromArgb(CType("75", Int32), CType("192", Int32), CType("255", Int32))
-            .DefaultCellStyle.SelectionForeColor = Color.FromArgb(CType("0", Int32), CType("0", Int32), CType("180", Int32))
+            .DefaultCellStyle.SelectionBackColor = Color.FromArgb(75, 192, 255)
+            .DefaultCellStyle.SelectionForeColor = Color.FromArgb(0, 0, 180)
             'Alternativ die Hintergrundfarbe der Zeilen einstellen
-            .RowsDefaultCellStyle.BackColor = Color.FromArgb(CType("255", Int32), CType("255", Int32), CType("225", Int32))
-            .AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(CType("255", Int32), CType("255", Int32), CType("200", Int32))
+            .RowsDefaultCellStyle.BackColor = Color.FromArgb(255, 255, 225)
+            .AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(255, 255, 200)
             'Die Spaltenueberschriften sichtbar machen
             .ColumnHeadersVisible = True
             .EnableHeadersVisualStyles = False
@@ -1519,11 +1519,11 @@ Public Class frmStart
             .DefaultCellStyle.WrapMode = DataGridViewTriState.False
             'Alle Zeile wählen
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
-            .DefaultCellStyle.SelectionBackColor = Color.FromArgb(CType("75", Int32), CType("192", Int32), CType("255", Int32))
-            .DefaultCellStyle.SelectionForeColor = Color.FromArgb(CType("0", Int32), CType("0", Int32), CType("180", Int32))
+            .DefaultCellStyle.SelectionBackColor = Color.FromArgb(75, 192, 255)
+            .DefaultCellStyle.SelectionForeColor = Color.FromArgb(0, 0, 180)
             'Alternativ die Hintergrundfarbe der Zeilen einstellen
-            .RowsDefaultCellStyle.BackColor = Color.FromArgb(CType("255", Int32), CType("255", Int32), CType("225", Int32))
-            .AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(CType("255", Int32), CType("255", Int32), CType("200", Int32))
+            .RowsDefaultCellStyle.BackColor = Color.FromArgb(255, 255, 225)
+            .AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(255, 255, 200)
             'Die Spaltenueberschriften sichtbar machen
             .ColumnHeadersVisible = True
             .EnableHeadersVisualStyles = False
@@ -1633,11 +1633,11 @@ Public Class frmStart
             .DefaultCellStyle.WrapMode = DataGridViewTriState.False
             'Alle Zeile wählen
             .SelectionMode = DataGridViewSelectionMode.FullRowSelect
-            .DefaultCellStyle.SelectionBackColor = Color.FromArgb(CType("75", Int32), CType("192", Int32), CType("255", Int32))
-            .DefaultCellStyle.SelectionForeColor = Color.FromArgb(CType("0", Int32), CType("0", Int32), CType("180", Int32))
+            .DefaultCellStyle.SelectionBackColor = Color.FromArgb(75, 192, 255)
+            .DefaultCellStyle.SelectionForeColor = Color.FromArgb(0, 0, 180)
             'Alternativ die Hintergrundfarbe der Zeilen einstellen
-            .RowsDefaultCellStyle.BackColor = Color.FromArgb(CType("255", Int32), CType("255", Int32), CType("225", Int32))
-            .AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(CType("255", Int32), CType("255", Int32), CType("200", Int32))
+            .RowsDefaultCellStyle.BackColor = Color.FromArgb(255, 255, 225)
+            .AlternatingRowsDefaultCellStyle.BackColor = Color.FromArgb(255, 255, 200)
             'Die Spaltenueberschriften sichtbar machen
             .ColumnHeadersVisible = True
             .EnableHeadersVisualStyles = False
