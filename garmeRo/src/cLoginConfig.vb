@@ -149,15 +149,15 @@ Public Class cLoginConfig
     ''' matches none of these five writes no file.
     ''' </summary>
     Private Sub CreateXML()
-        Dim stotype As String
+        Dim sTelType As String
 
-        stotype = frmProvisioning.bezTelType.Text
+        sTelType = frmProvisioning.bezTelType.Text
 
-        If stotype = "gxp280" Then Create_GXP280(stotype)
-        If stotype = "gxp1405" Then Create_GXP1405(stotype)
-        If stotype = "gxp1610_20_25_28_30" Then Create_gxp1610_20_25_28_30(stotype)
-        If stotype = "gxp2100" Then Create_GXP2100(stotype)
-        If stotype = "gxp2130_40_60" Then Create_GXP2130_40_60(stotype)
+        If sTelType = "gxp280" Then Create_GXP280(sTelType)
+        If sTelType = "gxp1405" Then Create_GXP1405(sTelType)
+        If sTelType = "gxp1610_20_25_28_30" Then Create_gxp1610_20_25_28_30(sTelType)
+        If sTelType = "gxp2100" Then Create_GXP2100(sTelType)
+        If sTelType = "gxp2130_40_60" Then Create_GXP2130_40_60(sTelType)
 
     End Sub
     ''' <summary>
