@@ -339,8 +339,8 @@ Module mMain
         If My.Computer.Network.IsAvailable Then
             Try
 
-                Dim gettutorials As New Uri("http://publicip.example/getip.php") 'from this site we get our Public IP
-                Dim webreq As HttpWebRequest = System.Net.HttpWebRequest.Create(gettutorials)
+                Dim publicIpUri As New Uri("http://publicip.example/getip.php") 'from this site we get our Public IP
+                Dim webreq As HttpWebRequest = System.Net.HttpWebRequest.Create(publicIpUri)
                 webreq.Method = "GET"
                 Dim webrsp As HttpWebResponse = webreq.GetResponse
                 Dim reader As New System.IO.StreamReader(webrsp.GetResponseStream)
