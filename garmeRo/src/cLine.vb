@@ -32,7 +32,7 @@ Public Class cLine
     End Sub
 
     Public Sub OnLineRegisterSuccess(ByVal nLineID As Integer)
-        Dim linen As String = ""
+        Dim sLineName As String = ""
         Dim lRow As Integer
         Dim Monitor As String
         ' clsidRecordset is the Recordset class's CLSID; the recordset for the query below is created with New.
@@ -53,7 +53,7 @@ Public Class cLine
             Exit Sub
         End If
 
-        linen = ExtLine.Fields("LineName").Value.ToString
+        sLineName = ExtLine.Fields("LineName").Value.ToString
         ExtLine.Close()
 
         '------------------------------------------------------------------------------
@@ -62,18 +62,18 @@ Public Class cLine
             ' This exit covers a line already shown as Registered, so a repeated success event is
             ' not logged or shown a second time.
             m = frmStart.grdLines.Rows(lRow).Cells(2).Value.ToString
-            If (frmStart.grdLines.Rows(lRow).Cells(1).Value = linen) And (frmStart.grdLines.Rows(lRow).Cells(2).Value = "Registered") Then
+            If (frmStart.grdLines.Rows(lRow).Cells(1).Value = sLineName) And (frmStart.grdLines.Rows(lRow).Cells(2).Value = "Registered") Then
                 Exit Sub
             End If
 
             ' Rows are matched here by LineName in column 1, not by the ID that the failure
             ' handler uses.
-            If linen = frmStart.grdLines.Rows(lRow).Cells(1).Value.ToString Then
+            If sLineName = frmStart.grdLines.Rows(lRow).Cells(1).Value.ToString Then
                 frmStart.grdLines.Rows(lRow).Cells(2).Value = "Registered"
                 Monitor = CStr(frmStart.grdLines.Rows(lRow).Cells(0).Value)
                 ' The timestamp is the short date, then the long time, in the current culture.
-                LogStatus("Line " & linen & " successfully registered " & FormatDateTime(Now, vbShortDate) & " - " & FormatDateTime(Now, vbLongTime))
-                ShowSystemMessages("Line " & linen & " successfully registered " & FormatDateTime(Now, vbShortDate) & " - " & FormatDateTime(Now, vbLongTime))
+                LogStatus("Line " & sLineName & " successfully registered " & FormatDateTime(Now, vbShortDate) & " - " & FormatDateTime(Now, vbLongTime))
+                ShowSystemMessages("Line " & sLineName & " successfully registered " & FormatDateTime(Now, vbShortDate) & " - " & FormatDateTime(Now, vbLongTime))
                 Exit For
             End If
         Next lRow
