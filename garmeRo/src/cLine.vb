@@ -34,7 +34,7 @@ Public Class cLine
     Public Sub OnLineRegisterSuccess(ByVal nLineID As Integer)
         Dim sLineName As String = ""
         Dim lRow As Integer
-        Dim Monitor As String
+        Dim sLineID As String
         ' clsidRecordset is the Recordset class's CLSID; the recordset for the query below is created with New.
         Dim clsidRecordset As New Guid("00000535-0000-0010-8000-00AA006D2EA4")
 
@@ -70,7 +70,7 @@ Public Class cLine
             ' handler uses.
             If sLineName = frmStart.grdLines.Rows(lRow).Cells(1).Value.ToString Then
                 frmStart.grdLines.Rows(lRow).Cells(2).Value = "Registered"
-                Monitor = CStr(frmStart.grdLines.Rows(lRow).Cells(0).Value)
+                sLineID = CStr(frmStart.grdLines.Rows(lRow).Cells(0).Value)
                 ' The timestamp is the short date, then the long time, in the current culture.
                 LogStatus("Line " & sLineName & " successfully registered " & FormatDateTime(Now, vbShortDate) & " - " & FormatDateTime(Now, vbLongTime))
                 ShowSystemMessages("Line " & sLineName & " successfully registered " & FormatDateTime(Now, vbShortDate) & " - " & FormatDateTime(Now, vbLongTime))
