@@ -33,8 +33,8 @@ Public Class cUser
         Dim Nombre As String = ""
         Dim lRow As Integer = 0
         Dim exist As Boolean = False
-        Dim Check1 As String = ""
-        Dim Check2 As String = ""
+        Dim sRingIncomingCallMark As String = ""
+        Dim sBlockedMark As String = ""
 
         ' The registered count is updated before any database lookup. It changes even when the
         ' login turns out to be in neither table.
@@ -105,14 +105,14 @@ Public Class cUser
         If Not Login.EOF Then
             ' An "X" marks a true flag in the grid; a false flag leaves the cell empty.
             If Login.Fields("RingIncomingCall").Value = True Then
-                Check1 = "X"
+                sRingIncomingCallMark = "X"
             Else
-                Check1 = ""
+                sRingIncomingCallMark = ""
             End If
             If Login.Fields("Blocked").Value = True Then
-                Check2 = "X"
+                sBlockedMark = "X"
             Else
-                Check2 = ""
+                sBlockedMark = ""
             End If
             Nombre = Login.Fields("Nombre").Value.ToString
             Dim Alias1 As String = Login.Fields("Alias").Value.ToString
@@ -125,7 +125,7 @@ Public Class cUser
 
             If exist = False Then
                 With frmStart.grdUser.Rows
-                    .Add(sUserLogin.ToString, Alias1.ToString, Nombre, Check1, Check2)
+                    .Add(sUserLogin.ToString, Alias1.ToString, Nombre, sRingIncomingCallMark, sBlockedMark)
                 End With
                 frmStart.grdUser.Sort(frmStart.grdUser.Columns(0), System.ComponentModel.ListSortDirection.Ascending)
                 frmStart.grdUser.Refresh()
