@@ -59,15 +59,15 @@ Public Class cCallList
 
     Public Sub DeleteAll()
 
-        Dim objea As System.Collections.IDictionaryEnumerator
+        Dim objEnum As System.Collections.IDictionaryEnumerator
         Dim i As Integer
         Dim al As New ArrayList
 
         'build the list 
-        objea = m_objCallList.GetEnumerator
-        While objea.MoveNext
+        objEnum = m_objCallList.GetEnumerator
+        While objEnum.MoveNext
             'directly use value ? Throws an ex if the 'm_objCallList ' HashTable has changed
-            al.Add(objea.Value)
+            al.Add(objEnum.Value)
         End While
 
         For i = 0 To (al.Count - 1)
@@ -87,17 +87,17 @@ Public Class cCallList
 
     Public Sub GetCallList()
 
-        Dim objea As System.Collections.IDictionaryEnumerator
+        Dim objEnum As System.Collections.IDictionaryEnumerator
         Dim i As Integer
         ' ShowCalls works on a snapshot, so changes to the table while it runs do not break the
         ' enumeration.
         Dim al As New ArrayList
 
         'build the list 
-        objea = m_objCallList.GetEnumerator
-        While objea.MoveNext
+        objEnum = m_objCallList.GetEnumerator
+        While objEnum.MoveNext
             'directly use value ? Throws an ex if the 'm_objCallList' HashTable has changed
-            al.Add(objea.Value)
+            al.Add(objEnum.Value)
         End While
 
         For i = 0 To (al.Count - 1)
