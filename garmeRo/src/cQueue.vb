@@ -49,8 +49,7 @@ Public Class cQueue
 
                 jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
 
-                ' 6 is the Yes result of MsgBox.
-                If jn = 6 Then
+                If jn = vbYes Then
                     mQueueFindFlag = True
                 Else
                     Queue.Close()
@@ -306,7 +305,7 @@ Public Class cQueue
 
             jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
 
-            If jn = 6 Then
+            If jn = vbYes Then
                 'Delete all entries with this ID
                 'DB Open Queue
                 Queue = New ADODB.Recordset

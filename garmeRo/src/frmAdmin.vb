@@ -117,7 +117,7 @@ Public Class frmAdmin
         If AktAdminFindFlag = 0 Then
             m = mLanguage.strCaptionTexts(125)
             jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
-            If jn = 6 Then
+            If jn = vbYes Then
                 CloseAdmin()
                 Admin = New ADODB.Recordset
                 SQL = "select * from Admin_Table"
@@ -146,7 +146,7 @@ Public Class frmAdmin
         If AktAdminFindFlag = 1 Then
             m = mLanguage.strCaptionTexts(508)
             jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
-            If jn = 6 Then
+            If jn = vbYes Then
                 CloseAdmin()
                 Admin = New ADODB.Recordset
                 SQL = "select * from Admin_Table"
@@ -186,7 +186,7 @@ Public Class frmAdmin
         If Not Admin.EOF = True Then
             m = mLanguage.strCaptionTexts(59) & " " & Admin.Fields("AdminName").Value.ToString
             jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
-            If jn = 6 Then
+            If jn = vbYes Then
                 Admin.Delete()
                 ClearFields()
                 ReadAdmins()

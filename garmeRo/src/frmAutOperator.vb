@@ -150,8 +150,7 @@ Public Class frmAutOperator
                 m = mLanguage.strCaptionTexts(1185) & " -> " & sAutOpName & vbNewLine
                 m = m & mLanguage.strCaptionTexts(1169)
                 jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
-                ' 6 is the Yes result of MsgBox.
-                If jn = 6 Then
+                If jn = vbYes Then
                     mAutOpFindFlag = True
                 Else
                     Exit Sub
@@ -262,7 +261,7 @@ Public Class frmAutOperator
         m = mLanguage.strCaptionTexts(1190) & " " & sAutOpName & " ?"
         jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
 
-        If jn = 6 Then
+        If jn = vbYes Then
             DeleteAutOpRows("AutOperator_Table", sAutOpName)
             DeleteAutOpRows("AutOperatorDetail_Table", sAutOpName)
 

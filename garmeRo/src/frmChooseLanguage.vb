@@ -46,8 +46,7 @@ Public Class frmChooseLanguage
         Else
             m = strCaptionTexts(701)
             jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
-            ' 6 is the Yes result of MsgBox.
-            If jn = 6 Then
+            If jn = vbYes Then
                 If LangConn.State = ADODB.ObjectStateEnum.adStateOpen Then
                     LangConn.Close()
                 End If

@@ -427,8 +427,8 @@ Public Class frmStart
         m = m & vbCrLf
         m = m & strCaptionTexts(42)
         jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
-        ' 6 is MsgBoxResult.Yes. Any other answer leaves the server running.
-        If jn = 6 Then StopPBX()
+        ' Any other answer leaves the server running.
+        If jn = vbYes Then StopPBX()
     End Sub
 
     Private Sub btnSettings_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSettings.Click
