@@ -21,6 +21,6 @@ Public Class cCallData
     Public m_unQueueId As UInteger = 0
     Public m_objBindCallData As cCallData = Nothing
     Public m_sCallWay As String = ""
-    Public m_nPlayWaveType As Integer = 100
+    Public m_nPlayWaveType As Integer = PLAY_WAVE_NONE_TYPE
     Public m_nQueueDialTonID As Integer
 End Class

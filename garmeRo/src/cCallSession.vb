@@ -85,10 +85,10 @@ Public Class cCallSession
             Call ShowSystemMessages(String.Concat(newcall))
             ' 3001 is routed by the caller's peer name and 3002 by line id. Any other peer type
             ' leaves nToPeerType at 0, so only the dial tone below is enabled.
-            If nFromPeerType = 3001 Then
+            If nFromPeerType = PEER_TYPE_USER Then
                 m_objRouteCallSIP.OnCallFromUser(sFromPeerName, sDialNo, sToPeerName, nToPeerType, sToOrbitID)
                 m = m
-            ElseIf nFromPeerType = 3002 Then
+            ElseIf nFromPeerType = PEER_TYPE_LINE Then
                 mInternCall = False
 
                 ' While redirect is on, every call of this type goes to sRedirectPBXNb whatever
@@ -164,7 +164,7 @@ Public Class cCallSession
                 Call CloseCall(m_objCallList.AddCall(nSessionId))
                 Exit Sub
 
-            ElseIf nToPeerType = 3003 Then
+            ElseIf nToPeerType = PEER_TYPE_REMOTE_PBX Then
                 ' The arguments shift here: sToPeerName arrives as sDialToNo and sToOrbitID as
                 ' sToPeerName. The target URI is therefore "sip:" + peer name + "@" + orbit id.
                 Call CallToRemotePBX(nSessionId, sCallerId, sToPeerName, sToOrbitID)
@@ -771,7 +771,7 @@ Public Class cCallSession
                 objBindCallData.m_sUserId = sDialToMainUserID
                 ' Type 3006 sends the later connect event to the branch of OnDialCallConnected
                 ' that accepts the waiting call, bridges it and clears one pickup leftover.
-                objBindCallData.m_nCallType = 3006
+                objBindCallData.m_nCallType = PEER_TYPE_PICKUP_FROM_LINE
 
                 BindTwoCall(objBindCallData, objMainCallData)
 
@@ -1258,12 +1258,12 @@ Public Class cCallSession
                     End If
                 Next
 
-            Case 3012
+            Case PEER_TYPE_TRANSFER_BLIND
 
                 objCallData = objCallDataFrom.m_objBindCallData
                 StartVoiceStream(objCallDataFrom, objCallData)
 
-            Case 3006
+            Case PEER_TYPE_PICKUP_FROM_LINE
 
                 objCallData = objCallDataFrom.m_objBindCallData
                 sCodec = objCallData.m_sCodec
@@ -1490,9 +1490,9 @@ Public Class cCallSession
             Else
                 objCallDataBind = objCallData.m_objBindCallData
             End If
-        ElseIf objCallData.m_nCallType = 3006 Then
+        ElseIf objCallData.m_nCallType = PEER_TYPE_PICKUP_FROM_LINE Then
             objCallDataBind = objCallData.m_objBindCallData
-        ElseIf objCallData.m_nCallType = 3012 Then
+        ElseIf objCallData.m_nCallType = PEER_TYPE_TRANSFER_BLIND Then
             objCallDataBind = objCallData.m_objBindCallData
 
         End If
@@ -1706,7 +1706,7 @@ Public Class cCallSession
         ' Marking the partner 3012 before the transferor closes sends its later connect event to
         ' the 3012 branch of OnDialCallConnected. That branch only bridges the two legs and does
         ' not accept again.
-        objCallDataBind.m_nCallType = 3012
+        objCallDataBind.m_nCallType = PEER_TYPE_TRANSFER_BLIND
 
         m_objServerExCOM.TransferCallAccept(objCallData) 'accepts the transfer and close the line with the transferee
         ' CloseCall closes only this record, so the bound partner (the transferee) stays up to be
@@ -1723,7 +1723,7 @@ Public Class cCallSession
         End If
 
         objCallDataTo = m_objCallList.AddCall(nToCallId) 'add a new call entry into the list
-        objCallDataTo.m_nCallType = 3012
+        objCallDataTo.m_nCallType = PEER_TYPE_TRANSFER_BLIND
         objCallDataTo.m_sUserId = sTransferTo
 
         Call BindTwoCall(objCallDataBind, objCallDataTo)

@@ -15,14 +15,14 @@ Public Class cDTMF
 
         ' For call type 3011 the digit is not handled here. It is sent to the bound call's id, not
         ' to nCallId, once with 0 and once with 1 as the first argument.
-        If objCallData.m_nCallType = 3011 Then
+        If objCallData.m_nCallType = PEER_TYPE_CALL_TO_LINE Then
             m_objServerExCOM.SendDTMF(0, objCallData.m_objBindCallData.m_nCallId, DTMFDigitPressed)
             m_objServerExCOM.SendDTMF(1, objCallData.m_objBindCallData.m_nCallId, DTMFDigitPressed)
         Else
             ' For call type 3005 the running prompt is stopped before the login attempt. A
             ' successful login enables the dial tone and returns. A failed login falls through to
             ' the no-valid-tone prompt below.
-            If objCallData.m_nCallType = 3005 Then
+            If objCallData.m_nCallType = PEER_TYPE_AUTOPERATOR Then
 
                 'Create a callLogin For this Operator
                 m_objServerExCOM.PlayWaveStopToSession(nSessionId)

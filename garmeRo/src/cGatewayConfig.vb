@@ -219,10 +219,10 @@ Public Class cGatewayConfig
             sGatewayIP = frmAddEditGateway.txtGatewayIP.Text
             Dim sHostName As String = frmAddEditGateway.txtGatewayIP.Text
             If frmGatewayConfig.RadioAutomaticOperator.Checked = True Then
-                nIncallType = 3005
+                nIncallType = PEER_TYPE_AUTOPERATOR
             End If
             If frmGatewayConfig.RadioPutInQueue.Checked Then
-                nIncallType = 3004
+                nIncallType = PEER_TYPE_QUEUE
             End If
 
             Dim i As Integer

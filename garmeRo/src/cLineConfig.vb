@@ -216,10 +216,10 @@ Public Class cLineConfig
             sDomain = frmAddEditLine.txtDomainRealm.Text
             sExtensionsBlinking = frmAddEditLine.txtDomainRealm.Text
             If frmLineConfig.RadioAutomaticOperator.Checked = True Then
-                IncallType = 3005
+                IncallType = PEER_TYPE_AUTOPERATOR
             End If
             If frmLineConfig.RadioPutInQueue.Checked = True Then
-                IncallType = 3004
+                IncallType = PEER_TYPE_QUEUE
             End If
             ' Codec numbers are joined in enabled-list order with no separator. For example,
             ' enabled codes 2, 3 and 4 give "234".
@@ -235,7 +235,7 @@ Public Class cLineConfig
 
             LogStatus(sLineName & " " & CStr(l) & " Successfull Added")
 
-            If IncallType = 3005 Then
+            If IncallType = PEER_TYPE_AUTOPERATOR Then
                 AutOperator = New Recordset
                 SQL = "select * from AutOperator_Table"
                 ' Single quotes are doubled to keep the name inside the SQL literal. For example,
@@ -259,7 +259,7 @@ Public Class cLineConfig
 
         ' IncallType is only set inside the running-exchange block, so the queue is reset only
         ' while the exchange is running.
-        If IncallType = 3004 Then
+        If IncallType = PEER_TYPE_QUEUE Then
             Call frmStart.ResetQueue(frmLineConfig.cmbQueue.Text)
         End If
 

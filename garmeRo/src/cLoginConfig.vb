@@ -360,7 +360,7 @@ Public Class cLoginConfig
                                 Exit For
                             End If
                         Next
-                        frmStart.AddUser(NewLogin, Password, sCodec, False, 3001, Alias1)
+                        frmStart.AddUser(NewLogin, Password, sCodec, False, PEER_TYPE_USER, Alias1)
                         LogStatus("Extension added " + NewLogin + " - " + NewLogin)
                     End If
                 Else
@@ -393,7 +393,7 @@ Public Class cLoginConfig
                                     Exit For
                                 End If
                             Next
-                            frmStart.AddUser(NewLogin, Password, sCodec, False, 3001, Alias1)
+                            frmStart.AddUser(NewLogin, Password, sCodec, False, PEER_TYPE_USER, Alias1)
                             LogStatus("Extension modifyed " + NewLogin + " - " + NewLogin)
                         End If
                     End If

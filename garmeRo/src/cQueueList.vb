@@ -187,7 +187,7 @@ Public Class cQueueList
         ' The agent leg joins the caller's main session. Hold music stops on both sides before the
         ' dial tone starts.
         objOPCallData.m_nMainSessionID = objQueueCallData.m_nMainSessionID
-        objOPCallData.m_nCallType = 3004
+        objOPCallData.m_nCallType = PEER_TYPE_QUEUE
 
         m_objServerExCOM.PlayWaveStopToSession(objOPCallData.m_nSessionId)
         m_objServerExCOM.PlayWaveStopToSession(objQueueCallData.m_nSessionId)

@@ -38,14 +38,14 @@ Public Class cServerExCOM
                                   ByVal sFromURI As String, ByVal sToURI As String, ByVal sFromIP As String, ByVal nFromPort As Integer)
         ' The caller string is passed as both name and id. 3002 marks calls that arrive on a line,
         ' and the line id is kept.
-        m_objCallsession.OnIncomingCall(nCallId, nLineId, sCallFrom, sCallFrom, sCallTo, 3002, "", sFromIP, nFromPort)
+        m_objCallsession.OnIncomingCall(nCallId, nLineId, sCallFrom, sCallFrom, sCallTo, PEER_TYPE_LINE, "", sFromIP, nFromPort)
     End Sub
 
 
     Public Overrides Sub OnIncomingCallFromUser(ByVal nSessionId As Integer, ByVal sCallerName As String, ByVal sCallerId As String, ByVal sCallTo As String, _
                                   ByVal sFromURI As String, ByVal sToURI As String, ByVal sFromIP As String, ByVal nFromPort As Integer)
         ' User calls pass -1 for the line id and 3001, unlike the line path above.
-        m_objCallsession.OnIncomingCall(nSessionId, -1, sCallerName, sCallerId, sCallTo, 3001, "", sFromIP, nFromPort)
+        m_objCallsession.OnIncomingCall(nSessionId, -1, sCallerName, sCallerId, sCallTo, PEER_TYPE_USER, "", sFromIP, nFromPort)
     End Sub
 
 
@@ -71,10 +71,10 @@ Public Class cServerExCOM
             Select Case sLineType
                 Case "ATA"
                     ' An ATA row is routed like a call from a line, with its LineID and 3002.
-                    m_objCallsession.OnIncomingCall(nCallId, nLineIDFrom, sCallFrom, sCallFrom, sCallTo, 3002, "", sFromIP, nFromPort)
+                    m_objCallsession.OnIncomingCall(nCallId, nLineIDFrom, sCallFrom, sCallFrom, sCallTo, PEER_TYPE_LINE, "", sFromIP, nFromPort)
                 Case "x-PBX"
                     ' An x-PBX row is routed like a user call, with line id -1 and 3001.
-                    m_objCallsession.OnIncomingCall(nCallId, -1, sCallFrom, sCallFrom, sCallTo, 3001, "", sFromIP, nFromPort)
+                    m_objCallsession.OnIncomingCall(nCallId, -1, sCallFrom, sCallFrom, sCallTo, PEER_TYPE_USER, "", sFromIP, nFromPort)
                 Case Else 'Handle other Formats Here
             End Select
         End If
@@ -308,7 +308,7 @@ Public Class cServerExCOM
 
     Public Overrides Sub OnVaxTeleTick(ByVal nTickId As Integer)
         ' Only tick 2001 drives the queue. Any other tick id is ignored.
-        If nTickId = 2001 Then
+        If nTickId = TICK_ID_QUEUE Then
             m_objQueueList.ProcessQueueTick()
         End If
 

@@ -768,7 +768,7 @@ Public Class frmStart
                         sDisplayName = sLogin
                     End If
                     sCodec = Login.Fields("Codec").Value.ToString
-                    bReturn = m_objServerExCOM.AddUser(sLogin, sPassword, "32014", nFlag, 3001, sDisplayName)
+                    bReturn = m_objServerExCOM.AddUser(sLogin, sPassword, "32014", nFlag, PEER_TYPE_USER, sDisplayName)
                     If bReturn Then
                         LogStatus("User " & sLogin & " added")
                     Else
@@ -859,15 +859,15 @@ Public Class frmStart
                 ' IncallType 2, 4 and 5 map to 3007, 3004 and 3005 in nIncallTo, and IncallTo
                 ' holds the target name.
                 If sIncallType = 2 Then
-                    nIncallTo = 3007
+                    nIncallTo = PEER_TYPE_RING_GROUP
                     sIncallOperatorName = sIncallTo
                 End If
                 If sIncallType = 4 Then
-                    nIncallTo = 3004
+                    nIncallTo = PEER_TYPE_QUEUE
                     sIncallOperatorName = sIncallTo
                 End If
                 If sIncallType = 5 Then
-                    nIncallTo = 3005
+                    nIncallTo = PEER_TYPE_AUTOPERATOR
                     sIncallOperatorName = sIncallTo
                 End If
                 ' The grid row is added as "registering" before AddLine, so it already exists when
@@ -883,7 +883,7 @@ Public Class frmStart
                     LogStatus(sLineName & " Successfull Added")
                     ' For 3005, the auto-attendant named in IncallTo has its DigitPlayWave loaded
                     ' and is registered with that wave ID.
-                    If nIncallTo = 3005 Then
+                    If nIncallTo = PEER_TYPE_AUTOPERATOR Then
                         AutOperator = New ADODB.Recordset
                         SQL = "select * from AutOperator_Table"
                         SQL = SQL & " Where AutOperatorName = '" & Replace(sIncallOperatorName, "'", "''") & "'"
@@ -897,7 +897,7 @@ Public Class frmStart
                         End If
                     End If
 
-                    If nIncallTo = 3004 Then
+                    If nIncallTo = PEER_TYPE_QUEUE Then
                         sQueueName = sIncallOperatorName
                         Dim objQueueData As cQueueReg
                         objQueueData = New cQueueReg
@@ -939,7 +939,7 @@ Public Class frmStart
                         m_objServerExCOM.m_objQueueList.LoadQueue(objQueueData, objQueueData.m_objQueueOPList)
                         ' Tick 2001 is set after the queue is loaded. ResetQueue kills the same ID
                         ' before reloading.
-                        m_objServerExCOM.SetVaxTeleTick(2001, 2000)
+                        m_objServerExCOM.SetVaxTeleTick(TICK_ID_QUEUE, 2000)
                     End If
                     ExtLine.MoveNext()
                 End If
@@ -991,7 +991,7 @@ Public Class frmStart
 
                 ' Each gateway is also added as a server user under its AuthUser with the same
                 ' password, before AddGateway. A failed AddUser is only logged.
-                Dim bReturn = m_objServerExCOM.AddUser(sAuthUser, sLinePassword, "32014", False, 3001, "")
+                Dim bReturn = m_objServerExCOM.AddUser(sAuthUser, sLinePassword, "32014", False, PEER_TYPE_USER, "")
                 If bReturn = False Then
                     LogStatus("User " & sAuthUser & " cannot be added")
                 Else
@@ -1019,16 +1019,16 @@ Public Class frmStart
                 End If
 
                 If sIncallType = 4 Then
-                    nIncallTo = 3004
+                    nIncallTo = PEER_TYPE_QUEUE
                     sIncallOperatorName = sIncallTo
                 End If
 
                 If sIncallType = 5 Then
-                    nIncallTo = 3005
+                    nIncallTo = PEER_TYPE_AUTOPERATOR
                     sIncallOperatorName = sIncallTo
                 End If
 
-                If nIncallTo = 3005 Then
+                If nIncallTo = PEER_TYPE_AUTOPERATOR Then
                     AutOperator = New ADODB.Recordset
                     SQL = "select * from AutOperator_Table"
                     SQL = SQL & " Where AutOperatorName = '" & Replace(sIncallOperatorName, "'", "''") & "'"
@@ -1041,7 +1041,7 @@ Public Class frmStart
                     End If
                 End If
 
-                If nIncallTo = 3004 Then
+                If nIncallTo = PEER_TYPE_QUEUE Then
                     sQueueName = sIncallOperatorName
                     Dim objQueueReg As cQueueReg
                     objQueueReg = New cQueueReg
@@ -1077,7 +1077,7 @@ Public Class frmStart
                         Loop
                     End If
                     m_objServerExCOM.m_objQueueList.LoadQueue(objQueueReg, objQueueReg.m_objQueueOPList)
-                    m_objServerExCOM.SetVaxTeleTick(2001, 2000)
+                    m_objServerExCOM.SetVaxTeleTick(TICK_ID_QUEUE, 2000)
                 End If
                 ExtLine.MoveNext()
             Loop
@@ -1138,7 +1138,7 @@ Public Class frmStart
 
     Public Sub AddUser(ByVal sLogin As String, ByVal sPassword As String, ByVal sCodecList As String, ByVal bBlocked As Boolean, ByVal nToPeerType As Integer, ByVal sAlias As String)
         Dim bReturn As Boolean = False
-        bReturn = m_objServerExCOM.AddUser(sLogin, sPassword, "32014", bBlocked, 3001, sAlias)
+        bReturn = m_objServerExCOM.AddUser(sLogin, sPassword, "32014", bBlocked, PEER_TYPE_USER, sAlias)
         If bReturn = True Then
             LogStatus("User " & sLogin & " added")
         Else
@@ -1221,7 +1221,7 @@ Public Class frmStart
     ''' </summary>
     Public Function AddGateway(ByVal nGatewayID As Integer, ByVal sGatewayName As String, ByVal sDisplayName As String, ByVal sUserName As String, ByVal sAuthUser As String, ByVal sPassword As String,
                             ByVal sGatewayIP As String, ByVal sSipProxy As String, ByVal sCodec As String) As Boolean
-        Dim bReturn = m_objServerExCOM.AddUser(sAuthUser, sPassword, "32014", False, 3001, "")
+        Dim bReturn = m_objServerExCOM.AddUser(sAuthUser, sPassword, "32014", False, PEER_TYPE_USER, "")
         If bReturn = False Then
             LogStatus("User " & sAuthUser & " cannot be added")
         Else
@@ -1264,16 +1264,16 @@ Public Class frmStart
         End If
 
         If sIncallType = 4 Then
-            nIncallTo = 3004
+            nIncallTo = PEER_TYPE_QUEUE
             sIncallOperatorName = sIncallTo
         End If
 
         If sIncallType = 5 Then
-            nIncallTo = 3005
+            nIncallTo = PEER_TYPE_AUTOPERATOR
             sIncallOperatorName = sIncallTo
         End If
 
-        If nIncallTo = 3005 Then
+        If nIncallTo = PEER_TYPE_AUTOPERATOR Then
             AutOperator = New ADODB.Recordset
             SQL = "select * from AutOperator_Table"
             SQL = SQL & " Where AutOperatorName = '" & Replace(sIncallOperatorName, "'", "''") & "'"
@@ -1286,7 +1286,7 @@ Public Class frmStart
             End If
         End If
 
-        If nIncallTo = 3004 Then
+        If nIncallTo = PEER_TYPE_QUEUE Then
             ' A queue goes through ResetQueue, which unloads the old queue music before loading it
             ' again.
             ResetQueue(sIncallOperatorName)
@@ -1318,7 +1318,7 @@ Public Class frmStart
     ''' queue removed before reloading, so changes to the queue or its agents take effect.
     ''' </summary>
     Public Sub ResetQueue(ByVal sQueueName As String)
-        m_objServerExCOM.KillVaxTeleTick(2001)
+        m_objServerExCOM.KillVaxTeleTick(TICK_ID_QUEUE)
 
         Dim objQueueUnLoad As cQueueData = m_objServerExCOM.m_objQueueList.FindQueue(sQueueName)
         If objQueueUnLoad IsNot Nothing Then
@@ -1355,7 +1355,7 @@ Public Class frmStart
             Loop
         End If
         m_objServerExCOM.m_objQueueList.LoadQueue(objQueueData, objQueueData.m_objQueueOPList)
-        m_objServerExCOM.SetVaxTeleTick(2001, 2000)
+        m_objServerExCOM.SetVaxTeleTick(TICK_ID_QUEUE, 2000)
     End Sub
 
     Public Function LoadWaveFile(ByVal sWaveFileName As String) As Integer
