@@ -12,7 +12,7 @@ Public Class cDTMFState
         SQL = "select * from SipServer_Table Where DNu = 1"
 
         ' Only the row with DNu = 1 holds the server settings.
-        SipServer.Open(SQL, oConn, 2, 3)
+        SipServer.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Try
             If SipServer.EOF = False Then
                 If SipServer("AnswerMachine").Value = True Then
@@ -36,7 +36,7 @@ Public Class cDTMFState
         SQL = SQL & " Where Login = '" & Replace(sCallerId, "'", "''") & "'"
         SQL = SQL & " Order By Login"
 
-        Login.Open(SQL, oConn, 2, 3)
+        Login.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Try
             If Login.EOF = False Then
                 If Login("DivAlways").Value = True Then
@@ -62,7 +62,7 @@ Public Class cDTMFState
         SQL = "select * from SipServer_Table"
         SQL = SQL & " Where val(DNu) = '" & 1 & "'"
 
-        SipServer.Open(SQL, oConn, 2, 3)
+        SipServer.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Try
             If SipServer.EOF = False Then
                 If SipServer("RedirectPBX").Value = True Then

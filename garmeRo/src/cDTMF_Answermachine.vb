@@ -45,7 +45,7 @@ Public Class cDTMF_Answermachine
                 ' 2 and 3 are the ADO adOpenDynamic cursor and adLockOptimistic lock, which let
                 ' the row be written. Only the row with DNu = 1 gets the greeting path; with no
                 ' such row nothing is stored, but the saved prompt still plays.
-                SipServer.Open(SQL, oConn, 2, 3)
+                SipServer.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                 If SipServer.EOF = False Then
 
                     SipServer.Update()

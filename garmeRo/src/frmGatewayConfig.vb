@@ -203,7 +203,7 @@ Public Class frmGatewayConfig
         ' Single quotes are doubled so a name with an apostrophe stays inside the SQL literal,
         ' e.g. O'Brien becomes 'O''Brien'.
         SQL = SQL & " Where RingGroupName = '" & Replace(sGroupName, "'", "''") & "'"
-        RingGroups.Open(SQL, oConn, 2, 3)
+        RingGroups.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
         'Llenando datos
         Dim x As ListViewItem
@@ -239,7 +239,7 @@ Public Class frmGatewayConfig
         ' Cdbl makes the query order numeric, so digit 2 comes before 10. Rows with a null Digit
         ' are already excluded by the filter above.
         SQL = SQL & " Order By Cdbl(Digit)"
-        AutOperatorDetail.Open(SQL, oConn, 2, 3)
+        AutOperatorDetail.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
         'Llenando datos
         Dim x As ListViewItem = Nothing
@@ -270,7 +270,7 @@ Public Class frmGatewayConfig
         ' before Replace.
         SQL = SQL & " Where QueueName = '" & Replace(CStr(sQueueName), "'", "''") & "'"
         SQL = SQL & " Order By ID ASC"
-        QueueDetail.Open(SQL, oConn, 2, 3)
+        QueueDetail.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
         'Llenando datos
         Dim x As ListViewItem

@@ -13,7 +13,7 @@ Module mAddRecords
         SQL = "select * from Admin_Table"
         ' 2 and 3 are the ADO values adOpenDynamic and adLockOptimistic, giving the updatable
         ' cursor that Delete and AddNew need.
-        Admin.Open(SQL, oConn, 2, 3)
+        Admin.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
         ' A deleted row stays current until MoveNext, so each row is deleted once and the loop
         ' stops at EOF. On an empty table the loop body never runs.
@@ -42,7 +42,7 @@ Module mAddRecords
     Public Sub AddAntiHacking()
         AntiHacking = New ADODB.Recordset
         SQL = "select * from AntiHacking_Table"
-        AntiHacking.Open(SQL, oConn, 2, 3)
+        AntiHacking.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
         AntiHacking.AddNew()
         AntiHacking.Fields("Requests").Value = "5"
@@ -102,7 +102,7 @@ Module mAddRecords
 
                     ForbiddenCountries = New ADODB.Recordset
                     SQL = "select Continent, Country, Prefix, CallsAllowed from ForbiddenCountries_Table"
-                    ForbiddenCountries.Open(SQL, oConn, 2, 3)
+                    ForbiddenCountries.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                     ForbiddenCountries.AddNew()
 
                     ForbiddenCountries.Fields("Continent").Value = sContinent
@@ -357,7 +357,7 @@ Module mAddRecords
                     ' Single quotes are doubled so a model name containing one stays a valid SQL
                     ' literal.
                     SQL += " Where Modell = '" & Replace(Modell, "'", "''") & "'"
-                    TelModell.Open(SQL, oConn, 2, 3)
+                    TelModell.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
                     If TelModell.EOF <> True Then
                         ' A null Type reads as an empty string here, so it is replaced by any
@@ -409,7 +409,7 @@ Module mAddRecords
         AllDaysOfTheWeek = New ADODB.Recordset
         SQL = "select * from WeekDays_Table"
         SQL += " Where AktLang = 'Spanish'"
-        AllDaysOfTheWeek.Open(SQL, oConn, 2, 3)
+        AllDaysOfTheWeek.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
         ' A language row is added only when none with that AktLang exists, so a rerun adds nothing
         ' and never overwrites names already stored.
@@ -436,7 +436,7 @@ Module mAddRecords
         ' AktLang values are matched exactly, so "Deutsch" and "Francaise" must stay spelled as
         ' written.
         SQL += " Where AktLang =  'Deutsch'"
-        AllDaysOfTheWeek.Open(SQL, oConn, 2, 3)
+        AllDaysOfTheWeek.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
         If AllDaysOfTheWeek.EOF = True Then
 
@@ -458,7 +458,7 @@ Module mAddRecords
 
         SQL = "select * from WeekDays_Table"
         SQL += " Where AktLang =  'English'"
-        AllDaysOfTheWeek.Open(SQL, oConn, 2, 3)
+        AllDaysOfTheWeek.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
         If AllDaysOfTheWeek.EOF = True Then
 
@@ -481,7 +481,7 @@ Module mAddRecords
 
         SQL = "select * from WeekDays_Table"
         SQL += " Where AktLang =  'Francaise'"
-        AllDaysOfTheWeek.Open(SQL, oConn, 2, 3)
+        AllDaysOfTheWeek.Open(SQL, oConn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
 
         If AllDaysOfTheWeek.EOF = True Then
 
