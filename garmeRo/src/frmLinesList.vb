@@ -154,27 +154,27 @@ Public Class frmLinesList
                 ' IncallType is compared as a number. A value other than 0, 1, 2, 4 or 5 leaves
                 ' both columns blank, and a non-numeric value makes CDbl throw. Type 0 shows no
                 ' target.
-                If CDbl(lngIncallType) = 0 Then
+                If CDbl(lngIncallType) = eIncallType.eReject Then
                     linefollow = mLanguage.strCaptionTexts(911)
                     linefollowTo = ""
                 End If
 
-                If CDbl(lngIncallType) = 1 Then
+                If CDbl(lngIncallType) = eIncallType.eUser Then
                     linefollow = mLanguage.strCaptionTexts(912)
                     linefollowTo = lngIncallTo
                 End If
 
-                If CDbl(lngIncallType) = 2 Then
+                If CDbl(lngIncallType) = eIncallType.eGroup Then
                     linefollow = mLanguage.strCaptionTexts(913)
                     linefollowTo = lngIncallTo
                 End If
 
-                If CDbl(lngIncallType) = 4 Then
+                If CDbl(lngIncallType) = eIncallType.eQueue Then
                     linefollow = mLanguage.strCaptionTexts(914)
                     linefollowTo = lngIncallTo
                 End If
 
-                If CDbl(lngIncallType) = 5 Then
+                If CDbl(lngIncallType) = eIncallType.eAutOperator Then
                     linefollow = mLanguage.strCaptionTexts(915)
                     linefollowTo = lngIncallTo
                 End If

@@ -858,15 +858,15 @@ Public Class frmStart
 
                 ' IncallType 2, 4 and 5 map to 3007, 3004 and 3005 in nIncallTo, and IncallTo
                 ' holds the target name.
-                If sIncallType = 2 Then
+                If sIncallType = eIncallType.eGroup Then
                     nIncallTo = PEER_TYPE_RING_GROUP
                     sIncallOperatorName = sIncallTo
                 End If
-                If sIncallType = 4 Then
+                If sIncallType = eIncallType.eQueue Then
                     nIncallTo = PEER_TYPE_QUEUE
                     sIncallOperatorName = sIncallTo
                 End If
-                If sIncallType = 5 Then
+                If sIncallType = eIncallType.eAutOperator Then
                     nIncallTo = PEER_TYPE_AUTOPERATOR
                     sIncallOperatorName = sIncallTo
                 End If
@@ -1018,12 +1018,12 @@ Public Class frmStart
 
                 End If
 
-                If sIncallType = 4 Then
+                If sIncallType = eIncallType.eQueue Then
                     nIncallTo = PEER_TYPE_QUEUE
                     sIncallOperatorName = sIncallTo
                 End If
 
-                If sIncallType = 5 Then
+                If sIncallType = eIncallType.eAutOperator Then
                     nIncallTo = PEER_TYPE_AUTOPERATOR
                     sIncallOperatorName = sIncallTo
                 End If
@@ -1263,12 +1263,12 @@ Public Class frmStart
             sIncallTo = Trim(ExtLine.Fields("IncallTo").Value.ToString)
         End If
 
-        If sIncallType = 4 Then
+        If sIncallType = eIncallType.eQueue Then
             nIncallTo = PEER_TYPE_QUEUE
             sIncallOperatorName = sIncallTo
         End If
 
-        If sIncallType = 5 Then
+        If sIncallType = eIncallType.eAutOperator Then
             nIncallTo = PEER_TYPE_AUTOPERATOR
             sIncallOperatorName = sIncallTo
         End If
