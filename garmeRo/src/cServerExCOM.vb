@@ -13,11 +13,6 @@ Public Class cServerExCOM
     Private m_objLine As New cLine(Me)
     Public m_objQueueList As New cQueueList(Me)
     Public objAutOpList As New cAutOpList(Me)
-    ''' <summary>
-    ''' Holds a single session id for whichever of the three timeouts was set last. A newer Set call
-    ''' overwrites it before an earlier timer fires.
-    ''' </summary>
-    Dim nNewSessionID As Integer = 0
     Public m_objCallsession As New cCallSession(Me)
     Dim m_objDTMFState As New cDTMFState
 
@@ -379,7 +374,6 @@ Public Class cServerExCOM
     Public Sub SetDTMFTimeout(ByVal nSessionId As Integer, ByVal nTimeOut As Integer)
         ' Clears collected digits so the timeout counts only input after this point.
         m_objCallsession.sDTMFDigitPressed = ""
-        nNewSessionID = nSessionId
         aDTMFTimer = New Timers.Timer(1000)
 
         ' nTimeOut is in milliseconds. It replaces the 1000 given to the constructor.
@@ -396,28 +390,19 @@ Public Class cServerExCOM
     End Sub
 
     Public Sub SetRecordTimeOut(ByVal nSessionId As Integer, ByVal nTimeOut As Integer)
-        nNewSessionID = nSessionId
         aDTMFTimer = New Timers.Timer(1000)
 
         aDTMFTimer.Interval = nTimeOut
         aDTMFTimer.Enabled = True
-        AddHandler aDTMFTimer.Elapsed, Sub(s As Object, ev As ElapsedEventArgs) CloseRecordSession(s, nSessionId)
+        AddHandler aDTMFTimer.Elapsed, Sub(s As Object, ev As ElapsedEventArgs) GetRecordTimedEvent(s, nSessionId)
     End Sub
 
-    Private Sub CloseRecordSession(ByVal source As Object, ByVal nSessionId As Integer)
+
+    Public Sub GetRecordTimedEvent(ByVal source As Object, ByVal nSessionId As Integer)
         CType(source, Timers.Timer).Enabled = False
-        Dim objFind As cCallData = FindSessionID(nSessionId)
-        If Not objFind Is Nothing Then
-            m_objCallsession.CloseCall(objFind)
-        End If
-    End Sub
-
-
-    Public Sub GetRecordTimedEvent(ByVal source As Object, ByVal e As ElapsedEventArgs)
-        aDTMFTimer.Enabled = False
         Dim objFind As cCallData
         ' If the session has already gone, nothing is closed.
-        objFind = FindSessionID(nNewSessionID)
+        objFind = FindSessionID(nSessionId)
 
         If Not objFind Is Nothing Then
             m_objCallsession.CloseCall(objFind)
@@ -427,7 +412,6 @@ Public Class cServerExCOM
 
 
     Public Sub SetRedirectExtTimeOut(ByVal nSessionId As Integer, ByVal nTimeOut As Integer)
-        nNewSessionID = nSessionId
         aDTMFTimer = New Timers.Timer(1000)
 
         aDTMFTimer.Interval = nTimeOut
