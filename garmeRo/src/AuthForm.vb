@@ -20,7 +20,7 @@ Public Class AuthForm
     Private Sub BtnConnect_Click(sender As System.Object, e As System.EventArgs) Handles BtnConnect.Click
         Dim strPass As String
 
-        If Admin IsNot Nothing AndAlso Admin.State = ADODB.ObjectStateEnum.adStateOpen Then Admin.Close()
+        CloseRecordset(Admin)
         Admin = New ADODB.Recordset
         SQL = "select * from Admin_Table"
         SQL = SQL + " Where AdminName = ?"
@@ -72,7 +72,7 @@ Public Class AuthForm
 
         ' set focus to an pre-entered login name?
 
-        If Admin IsNot Nothing AndAlso Admin.State = ADODB.ObjectStateEnum.adStateOpen Then Admin.Close()
+        CloseRecordset(Admin)
         Admin = New ADODB.Recordset
         SQL = "select * from Admin_Table"
         SQL = SQL + " Where AdminName = 'admin'"

@@ -17,12 +17,6 @@ Public Class cQueue
 
     End Sub
 
-    Private Sub CloseRecordset(ByVal rs As ADODB.Recordset)
-        If rs IsNot Nothing AndAlso rs.State <> ObjectStateEnum.adStateClosed Then
-            rs.Close()
-        End If
-    End Sub
-
     ''' <summary>
     ''' Checks run in this order: overwrite prompt, empty name, empty music path, music file exists,
     ''' at least one member. Any exit before SaveQueue writes nothing, but a confirmed overwrite

@@ -85,7 +85,7 @@ Public Class frmAddCountry
         grdCountry.Columns.Clear()
         Call LoadgrdCountryColumns()
 
-        CloseForbiddenCountries()
+        CloseRecordset(ForbiddenCountries)
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select ID, Continent, Country, Prefix, CallsAllowed from ForbiddenCountries_Table"
         ' Quotes are doubled so that a continent name containing an apostrophe does not end the
@@ -132,7 +132,7 @@ Public Class frmAddCountry
         ' compares against the same caption.
         cmbContinent.Items.Add(strCaptionTexts(809))
 
-        CloseForbiddenCountries()
+        CloseRecordset(ForbiddenCountries)
         ForbiddenCountries = New ADODB.Recordset
         ' Group By lists each continent once. Only continents that already have rows can be
         ' picked.
@@ -186,7 +186,7 @@ Public Class frmAddCountry
             Exit Sub
         End If
 
-        CloseForbiddenCountries()
+        CloseRecordset(ForbiddenCountries)
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select Continent, Country, Prefix from ForbiddenCountries_Table"
         ' Prefixes are compared by numeric value, so typing 0049 finds a stored 49, since both
@@ -214,7 +214,7 @@ Public Class frmAddCountry
 
         ' The query is repeated with ID and CallsAllowed so that the matched row itself is edited.
         ' If several rows share the prefix value, only the first is changed.
-        CloseForbiddenCountries()
+        CloseRecordset(ForbiddenCountries)
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select ID, Continent, Country, Prefix, CallsAllowed from ForbiddenCountries_Table"
         SQL = SQL & " Where Val(Prefix) = '" & Val(txtPrefix.Text) & "'"
@@ -258,7 +258,7 @@ Public Class frmAddCountry
         Dim Prefix As Integer = 0
         Dim CallsAllowed As Boolean = False
 
-        CloseForbiddenCountries()
+        CloseRecordset(ForbiddenCountries)
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select ID, Continent, Country, Prefix, CallsAllowed from ForbiddenCountries_Table"
         ' Until a row is clicked, the label still holds its designer text. Val of that text is 0,
@@ -295,7 +295,7 @@ Public Class frmAddCountry
         grdCountry.Columns.Clear()
         Call LoadgrdCountryColumns()
 
-        CloseForbiddenCountries()
+        CloseRecordset(ForbiddenCountries)
         ForbiddenCountries = New ADODB.Recordset
         SQL = "select ID, Continent, Country, Prefix, CallsAllowed from ForbiddenCountries_Table"
         SQL = SQL & " Where Continent = '" & Replace(cmbContinent.Text, "'", "''") & "'"
@@ -316,11 +316,6 @@ Public Class frmAddCountry
 
     End Sub
 
-    Private Sub CloseForbiddenCountries()
-        If ForbiddenCountries IsNot Nothing AndAlso ForbiddenCountries.State <> ADODB.ObjectStateEnum.adStateClosed Then
-            ForbiddenCountries.Close()
-        End If
-    End Sub
 
     ''' <summary>
     ''' One-time grid setup. Rows are added, changed and removed only by this code, never by the

@@ -127,7 +127,7 @@ Public Class frmAddEditLine
         Dim mLineName As String = txtLineName.Text
         Dim mLineID As Integer = 0
 
-        If mMain.ExtLine IsNot Nothing AndAlso mMain.ExtLine.State = ADODB.ObjectStateEnum.adStateOpen Then mMain.ExtLine.Close()
+        CloseRecordset(mMain.ExtLine)
         mMain.ExtLine = New ADODB.Recordset
 
         SQL = "select * from ExtLine_Table"
@@ -174,7 +174,7 @@ Public Class frmAddEditLine
 
         Dim mCodec As String = ""
 
-        If mMain.ExtLine IsNot Nothing AndAlso mMain.ExtLine.State = ADODB.ObjectStateEnum.adStateOpen Then mMain.ExtLine.Close()
+        CloseRecordset(mMain.ExtLine)
         mMain.ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
         SQL = SQL & " Where Val(LineID) = '" & mLineID & "'"

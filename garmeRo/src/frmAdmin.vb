@@ -9,7 +9,7 @@ Public Class frmAdmin
     End Sub
 
     Private Sub CloseAdmin()
-        If Admin IsNot Nothing AndAlso Admin.State = ADODB.ObjectStateEnum.adStateOpen Then Admin.Close()
+        CloseRecordset(Admin)
     End Sub
 
     Private Sub frmAdmin_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -57,7 +57,7 @@ Public Class frmDirectPBX
 
         Dim PassWord As String
 
-        CloseExtLine()
+        CloseRecordset(ExtLine)
         ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
         SQL = SQL & " Where Cdbl(LineID) = '" & nPBX_ID & "'"
@@ -93,7 +93,7 @@ Public Class frmDirectPBX
 
         Dim nLineID As Integer = 0
 
-        CloseExtLine()
+        CloseRecordset(ExtLine)
         ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
         SQL = SQL & " Order by Cdbl(LineID)"
@@ -186,7 +186,7 @@ Public Class frmDirectPBX
         ' -------------------------------------------------------
 
         Dim nLineID As Integer = 0
-        CloseExtLine()
+        CloseRecordset(ExtLine)
         ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
         ' Val on both sides matches IDs by number, so "007" and "7" find the same row.
@@ -218,7 +218,7 @@ Public Class frmDirectPBX
         ' ------------------------
         If Modusvar = False Then
 
-            CloseExtLine()
+            CloseRecordset(ExtLine)
             ExtLine = New ADODB.Recordset
             SQL = "select * from ExtLine_Table"
 
@@ -260,7 +260,7 @@ Public Class frmDirectPBX
         End If
 
         If Modusvar = True Then
-            CloseExtLine()
+            CloseRecordset(ExtLine)
             ExtLine = New ADODB.Recordset
             SQL = "select * from ExtLine_Table"
             SQL = SQL & " Where Val(LineID) = '" & nLineID & "'"
@@ -304,7 +304,7 @@ Public Class frmDirectPBX
         jn = MsgBox(m, MsgBoxStyle.YesNo, strCaptionTexts(505))
         If jn = vbYes Then
             'aus ExtLine_Table den Datensatz mit der ausgewählten LineID löschen
-            CloseExtLine()
+            CloseRecordset(ExtLine)
             ExtLine = New ADODB.Recordset
 
             SQL = "select LineID, LineName from ExtLine_Table"
@@ -320,11 +320,6 @@ Public Class frmDirectPBX
         End If
     End Sub
 
-    Private Sub CloseExtLine()
-        If ExtLine IsNot Nothing AndAlso ExtLine.State <> ADODB.ObjectStateEnum.adStateClosed Then
-            ExtLine.Close()
-        End If
-    End Sub
 
     ''' <summary>
     ''' Refills the grid with remote PBX rows sorted by name. An "X" in the last column means
@@ -340,7 +335,7 @@ Public Class frmDirectPBX
 
         grdPBX_List.Rows.Clear()
 
-        CloseExtLine()
+        CloseRecordset(ExtLine)
         ExtLine = New ADODB.Recordset
         SQL = "select * from ExtLine_Table"
 

@@ -386,9 +386,7 @@ Public Class frmGeneralForm
             Try
                 ' The shared mMain.SipServer recordset is replaced with a fresh one on the same
                 ' single row that Load read.
-                If mMain.SipServer IsNot Nothing AndAlso mMain.SipServer.State = ObjectStateEnum.adStateOpen Then
-                    mMain.SipServer.Close()
-                End If
+                CloseRecordset(mMain.SipServer)
                 mMain.SipServer = New Recordset
                 SQL = "select * from SipServer_Table Where DNu = 1"
                 mMain.SipServer.Open(SQL, mMain.oConn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)

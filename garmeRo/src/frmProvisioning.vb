@@ -213,7 +213,7 @@ Public Class frmProvisioning
             Me.bezLanguageID.Text = "auto"
             Me.cmbLanguage.Enabled = True
 
-            If mMain.TelModell IsNot Nothing AndAlso mMain.TelModell.State = ADODB.ObjectStateEnum.adStateOpen Then mMain.TelModell.Close()
+            CloseRecordset(mMain.TelModell)
             mMain.TelModell = New ADODB.Recordset
             SQL = "select Modell, Type from TelModell_Table"
             SQL = SQL & " Where Modell = ?"

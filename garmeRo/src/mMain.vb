@@ -154,6 +154,15 @@ Module mMain
     Public wav31a As Integer = 0
     Public wav32 As Integer = 0
 
+    ''' <summary>
+    ''' Closes a recordset that is open; one that is Nothing or already closed is left as it is.
+    ''' </summary>
+    Public Sub CloseRecordset(ByVal rs As ADODB.Recordset)
+        If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+            rs.Close()
+        End If
+    End Sub
+
     Public Function SecToTime(ByVal Seconds As Long, Optional ByRef rHour As Long = 0, Optional ByRef rMinute As Long = 0, _
     Optional ByRef rSecond As Long = 0) As String
         rHour = Seconds \ 3600
