@@ -316,7 +316,6 @@ Public Class frmAddCountry
 
     End Sub
 
-
     ''' <summary>
     ''' One-time grid setup. Rows are added, changed and removed only by this code, never by the
     ''' user.

@@ -4,12 +4,8 @@ Public Class frmAdmin
     Private AktAdminFindFlag As Integer = 0
 
     Private Sub frmAdmin_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        CloseAdmin()
-        Me.Dispose()
-    End Sub
-
-    Private Sub CloseAdmin()
         CloseRecordset(Admin)
+        Me.Dispose()
     End Sub
 
     Private Sub frmAdmin_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -53,7 +49,7 @@ Public Class frmAdmin
 
         If e.RowIndex < 0 Then Exit Sub
         bezDNu.Text = grdAdmin.Rows(e.RowIndex).Cells(0).Value
-        CloseAdmin()
+        CloseRecordset(Admin)
         Admin = New ADODB.Recordset
         SQL = "select * from Admin_Table"
         SQL += " Where Cdbl(DNu) = '" & CDbl(bezDNu.Text) & "'"
@@ -82,7 +78,7 @@ Public Class frmAdmin
         txtPassword.Text = ""
         grdAdmin.Rows.Clear()
 
-        CloseAdmin()
+        CloseRecordset(Admin)
         Admin = New ADODB.Recordset
         SQL = "select * from Admin_Table"
         SQL += " Order By AdminName"
@@ -118,7 +114,7 @@ Public Class frmAdmin
             m = mLanguage.strCaptionTexts(125)
             jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
             If jn = vbYes Then
-                CloseAdmin()
+                CloseRecordset(Admin)
                 Admin = New ADODB.Recordset
                 SQL = "select * from Admin_Table"
                 SQL += " Where AdminName = '" & Replace(txtAdminName.Text, "'", "''") & "'"
@@ -147,7 +143,7 @@ Public Class frmAdmin
             m = mLanguage.strCaptionTexts(508)
             jn = MsgBox(m, MsgBoxStyle.YesNo, mLanguage.strCaptionTexts(505))
             If jn = vbYes Then
-                CloseAdmin()
+                CloseRecordset(Admin)
                 Admin = New ADODB.Recordset
                 SQL = "select * from Admin_Table"
                 SQL += " Where Cdbl(DNu) = '" & CDbl(bezDNu.Text) & "'"
@@ -177,7 +173,7 @@ Public Class frmAdmin
             Exit Sub
         End If
 
-        CloseAdmin()
+        CloseRecordset(Admin)
         Admin = New ADODB.Recordset
         SQL = "select * from Admin_Table"
         SQL += " Where Cdbl(DNu) = '" & CDbl(bezDNu.Text) & "'"

@@ -117,15 +117,7 @@ Public Class frmDirectPBX
 
         Dim strLineName As String = txtPbxName.Text
         ' The stored name is read before saving, so an edited PBX can be found by its old name.
-        Dim strOldLineName As String = strLineName
-        Dim rsOldPBX As New ADODB.Recordset
-        Dim cmdOldPBX As New ADODB.Command
-        cmdOldPBX.ActiveConnection = oConn
-        cmdOldPBX.CommandText = "select LineName from ExtLine_Table Where Val(LineID) = ?"
-        cmdOldPBX.Parameters.Append(cmdOldPBX.CreateParameter("LineID", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, CStr(nLineID)))
-        rsOldPBX.Open(cmdOldPBX, , ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-        If Not rsOldPBX.EOF Then strOldLineName = rsOldPBX.Fields("LineName").Value.ToString
-        rsOldPBX.Close()
+        Dim strOldLineName As String = StoredLineName(nLineID, strLineName)
         SaveRemotePBX()
 
         ' The dial plan list and the running line set are touched only while bStatusRun is set.
@@ -319,7 +311,6 @@ Public Class frmDirectPBX
             End If
         End If
     End Sub
-
 
     ''' <summary>
     ''' Refills the grid with remote PBX rows sorted by name. An "X" in the last column means
