@@ -178,15 +178,7 @@ Public Class cGatewayConfig
         Dim objCodec = New cCodec
 
         ' The stored name is read before saving, so an edited gateway can be found by its old name.
-        Dim sOldGatewayName As String = frmAddEditGateway.txtGatewayName.Text
-        Dim rsOldGateway As New ADODB.Recordset
-        Dim cmdOldGateway As New ADODB.Command
-        cmdOldGateway.ActiveConnection = oConn
-        cmdOldGateway.CommandText = "select LineName from ExtLine_Table Where Cdbl(LineID) = ?"
-        cmdOldGateway.Parameters.Append(cmdOldGateway.CreateParameter("LineID", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, CStr(nGatewayID)))
-        rsOldGateway.Open(cmdOldGateway, , ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
-        If Not rsOldGateway.EOF Then sOldGatewayName = rsOldGateway.Fields("LineName").Value.ToString
-        rsOldGateway.Close()
+        Dim sOldGatewayName As String = StoredLineName(nGatewayID, frmAddEditGateway.txtGatewayName.Text)
 
         'Save gateway
         bSaveGateway = SaveGateway(nGatewayID)

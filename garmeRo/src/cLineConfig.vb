@@ -159,19 +159,7 @@ Public Class cLineConfig
 
         ' The stored name is read before saving, so an edited line can be found by its old name.
         Dim sOldLineName As String = frmAddEditLine.txtLineName.Text
-        If mLineID > 0 Then
-            Dim rsOldLine As New Recordset
-            Dim cmdOldLine As New Command
-            cmdOldLine.ActiveConnection = oConn
-            cmdOldLine.CommandText = "select LineName from ExtLine_Table Where Val(LineID) = ?"
-            cmdOldLine.Parameters.Append(cmdOldLine.CreateParameter("LineID", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, 255, CStr(mLineID)))
-            rsOldLine.Open(cmdOldLine, , CursorTypeEnum.adOpenForwardOnly,
-            LockTypeEnum.adLockReadOnly)
-            If Not rsOldLine.EOF Then
-                sOldLineName = rsOldLine.Fields("LineName").Value.ToString
-            End If
-            rsOldLine.Close()
-        End If
+        If mLineID > 0 Then sOldLineName = StoredLineName(mLineID, sOldLineName)
 
         ' Nothing is pushed to the running exchange unless the record was validated and saved.
         bOK = SaveLine(mLineID)

@@ -163,6 +163,22 @@ Module mMain
         End If
     End Sub
 
+    ''' <summary>
+    ''' The LineName stored for a line, gateway or remote PBX ID, read before an edit is saved;
+    ''' sName when no row has that ID.
+    ''' </summary>
+    Public Function StoredLineName(ByVal nLineID As Integer, ByVal sName As String) As String
+        Dim rsLine As New ADODB.Recordset
+        Dim cmdLine As New ADODB.Command
+        cmdLine.ActiveConnection = oConn
+        cmdLine.CommandText = "select LineName from ExtLine_Table Where Val(LineID) = ?"
+        cmdLine.Parameters.Append(cmdLine.CreateParameter("LineID", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 255, CStr(nLineID)))
+        rsLine.Open(cmdLine, , ADODB.CursorTypeEnum.adOpenForwardOnly, ADODB.LockTypeEnum.adLockReadOnly)
+        If Not rsLine.EOF Then sName = rsLine.Fields("LineName").Value.ToString
+        rsLine.Close()
+        Return sName
+    End Function
+
     Public Function SecToTime(ByVal Seconds As Long, Optional ByRef rHour As Long = 0, Optional ByRef rMinute As Long = 0, _
     Optional ByRef rSecond As Long = 0) As String
         rHour = Seconds \ 3600
