@@ -111,7 +111,6 @@ Friend Class Pbx
                        rs.Delete()
                    Next
                    Ex.m_objCallsession.m_objCallList.m_objCallList.Clear()   ' calls a failed test left behind
-                   Ex.m_objCallsession.sDTMFDigitPressed = ""
                    UI.Forms.frmStart.txtListenIP.Text = ""
                    UI.Forms.frmStart.txtSipPort.Text = ""
                End Sub)
@@ -399,7 +398,7 @@ Public Class CallFlowTests
     Public Sub AnswerMachine()
         Dim greeting = Path.Combine(UI.Home, "SystemMsg/AnswerMachine/answermachine.wav"), message = Path.Combine(UI.Home, "AnswerMachine/0001.wav")
         Using p As New Pbx
-            p.Extension("201")
+            p.Extension("201", "202")
             Dim provider = p.Phone("5550007")
             p.Line(7, "Provider", provider, "1", "201")
             p.Row("AnswerMachine_Table", "DayNb", CInt(Now.DayOfWeek + 6) Mod 7 + 1, "AktDay", Now.DayOfWeek.ToString(), "StartHour", "00:00", "EndHour", "23:59")
@@ -407,17 +406,22 @@ Public Class CallFlowTests
             p.Setting("AnswerMachineMusic", "")
             p.Setting("RecordMessage", True)
             p.Start()
-            Dim a = p.Registered("201")
+            Dim a = p.Registered("201"), b = p.Registered("202")
 
             Dim c = a.Invite("*11")
             Connected(a, c)
             UI.WaitFor(Function() File.Exists(greeting))   ' prompt, beep, then the recording starts
             a.Digit(c, "3")   ' no code: "*" starts the digits afresh, then 5 saves
             a.Digit(c, "*")
+            Dim other = b.Invite("*99")   ' another call's digit stays out of 201's
+            Connected(b, other)
+            b.Digit(other, "3")
             a.Digit(c, "5")
             a.Expect("BYE", c)
             Assert.Equal(UI.Home & "\SystemMsg\AnswerMachine\answermachine.wav", UI.Run(Function() Setting("AnswerMachineMusic")))
             Assert.True(New FileInfo(greeting).Length > 44)
+            b.InDialog(other, "BYE")
+            UI.WaitFor(Function() Pbx.Calls().Count = 0)
 
             p.Stop()
             p.Start()

@@ -18,6 +18,7 @@ Public Class cCallData
     Public m_nCallType As Integer = 0
     Public m_bConnected As Boolean = False
     Public m_DTMFDigitPressed As String = ""
+    Public m_DTMFDigitBuffer As String = "" 'DTMF digits pressed since the last reset
     Public m_unQueueId As UInteger = 0
     Public m_objBindCallData As cCallData = Nothing
     Public m_sCallWay As String = ""

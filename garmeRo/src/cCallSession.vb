@@ -10,11 +10,6 @@ Public Class cCallSession
 
     Dim SQL As String = ""
 
-    ''' <summary>
-    ''' One buffer for every call this object handles.
-    ''' </summary>
-    Public sDTMFDigitPressed As String = "" 'DTMF digits pressed
-
     Dim m_objServerExCOM As cServerExCOM 'pointer to the ServerExCOM class
 
     Dim m_objRouteCallSIP As New cCallSessionRoute 'pointer to the route calls class
@@ -1765,21 +1760,20 @@ Public Class cCallSession
 
         If objCallData Is Nothing Then Exit Sub
 
-        ' sDTMFDigitPressed is the class field, shared by every call this object handles. Digits
-        ' from different calls add to one buffer until a "*", a matched code or an attendant or
-        ' line digit clears it.
+        ' Each call collects its own digits until a "*", a matched code or an attendant or line
+        ' digit clears them.
         If Not sDigit = "*" Then
-            sDTMFDigitPressed = sDTMFDigitPressed & sDigit
+            objCallData.m_DTMFDigitBuffer = objCallData.m_DTMFDigitBuffer & sDigit
 
             ' The call record keeps the buffer as it stood before any reset, and that is what
             ' SetDetectingDTMF reads. "*" itself is never stored.
-            objCallData.m_DTMFDigitPressed = sDTMFDigitPressed
+            objCallData.m_DTMFDigitPressed = objCallData.m_DTMFDigitBuffer
         End If
 
 
         If sDigit = "*" Then
             sDigit = ""
-            sDTMFDigitPressed = ""
+            objCallData.m_DTMFDigitBuffer = ""
 
             Call SetDetectingDTMF(nCallId)
 
@@ -1790,9 +1784,9 @@ Public Class cCallSession
                 ' Example: on a user call, pressing 5 gives buffer "5" and acts at once. Pressing
                 ' 3 then 5 gives "35", which matches nothing here; "*" then hands "35" to
                 ' SetDetectingDTMF, which ignores it.
-                If sDTMFDigitPressed = "5" Then
+                If objCallData.m_DTMFDigitBuffer = "5" Then
                     sDigit = ""
-                    sDTMFDigitPressed = ""
+                    objCallData.m_DTMFDigitBuffer = ""
                     Call SetDetectingDTMF(nCallId)
                     Exit Sub
                 End If
@@ -1800,9 +1794,9 @@ Public Class cCallSession
 
 
             If objCallData.m_nCallType = PEER_TYPE_USER Then
-                If sDTMFDigitPressed = "7" Then
+                If objCallData.m_DTMFDigitBuffer = "7" Then
                     sDigit = ""
-                    sDTMFDigitPressed = ""
+                    objCallData.m_DTMFDigitBuffer = ""
                     Call SetDetectingDTMF(nCallId)
 
                     Exit Sub
@@ -1814,13 +1808,13 @@ Public Class cCallSession
             ' after each one.
             If objCallData.m_nCallType = PEER_TYPE_AUTOPERATOR Then
                 sDigit = ""
-                sDTMFDigitPressed = ""
+                objCallData.m_DTMFDigitBuffer = ""
                 Call m_objDTMF.DetectingDTMF(objCallData)
             End If
 
             If objCallData.m_nCallType = PEER_TYPE_LINE Then
                 sDigit = ""
-                sDTMFDigitPressed = ""
+                objCallData.m_DTMFDigitBuffer = ""
 
                 Call m_objDTMF.DetectingDTMF(objCallData)
             End If

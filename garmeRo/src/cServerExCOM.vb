@@ -372,8 +372,8 @@ Public Class cServerExCOM
 
 
     Public Sub SetDTMFTimeout(ByVal nSessionId As Integer, ByVal nTimeOut As Integer)
-        ' Clears collected digits so the timeout counts only input after this point.
-        m_objCallsession.sDTMFDigitPressed = ""
+        ' Clears the call's collected digits so the timeout counts only input after this point.
+        FindSessionID(nSessionId).m_DTMFDigitBuffer = ""
         aDTMFTimer = New Timers.Timer(1000)
 
         ' nTimeOut is in milliseconds. It replaces the 1000 given to the constructor.
