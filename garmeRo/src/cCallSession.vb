@@ -1838,9 +1838,8 @@ Public Class cCallSession
         sDigit = sDigitDTMF
         Select Case sDigit
 
-            ' The string is compared with numbers under Option Strict Off, so it is converted to a
-            ' number: "5" and "05" both match. A non-numeric value such as "" throws
-            ' InvalidCastException.
+            ' The numbers are converted to the strings "5" and "7" and compared as text, so "05",
+            ' "" or "#" matches nothing.
             Case 5, 7
                 Call m_objDTMF_Answermachine.DetectDTMFAnswermachine(objCallData)
 
