@@ -342,6 +342,29 @@ Public Class CallFlowTests
             c = refused.Invite("u15")
             refused.Expect("486", c)
             UI.WaitFor(Function() Pbx.Calls().Count = 0 AndAlso Pbx.Grid().Count = 0)
+
+            ' A member's ringing reaches its own caller, not a later caller waiting in the queue; the
+            ' member declining then ends the group's call and the other member's ringing.
+            c = toGroup.Invite("u12")
+            Dim ring = e201.Expect("INVITE")
+            e202.Expect("INVITE")
+            Dim waiting = toQueue.Invite("u13")
+            Connected(toQueue, waiting)
+            e201.Reply(ring, 180)
+            toGroup.Expect("180", c)
+            e201.Reply(ring, 486)
+            toGroup.Expect("486", c)
+            e202.Expect("CANCEL")
+            toQueue.InDialog(waiting, "BYE")
+            UI.WaitFor(Function() Pbx.Calls().Count = 0)
+            ' A member the engine can no longer reach: the caller is refused and the member already
+            ' ringing is cancelled.
+            e202.Register(0)
+            c = toGroup.Invite("u12")
+            e201.Expect("INVITE")
+            toGroup.Expect("486", c)
+            e201.Expect("CANCEL")
+            UI.WaitFor(Function() Pbx.Calls().Count = 0 AndAlso Pbx.Grid().Count = 0)
         End Using
     End Sub
 

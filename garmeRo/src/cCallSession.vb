@@ -590,9 +590,10 @@ Public Class cCallSession
                 ' returns True with nobody ringing.
                 If m_objServerExCOM.IsRegistered(sDialToUserID) Then
                     nDialTctCallId = m_objServerExCOM.DialCallToUser(sCallerId, sDialToUserID, "32104", nOnDialCallTimeOut) 'creates the incoming call client -> subscriber
-                    ' The first failed dial closes the incoming call and returns False. Members
-                    ' dialled before it stay in the list.
+                    ' The first failed dial closes the members dialled before it and the incoming
+                    ' call, and returns False.
                     If nDialTctCallId = -1 Then
+                        Call CloseRingGroupCall(nToCallId)
                         Call CloseCall(objCallDataFrom)
                         Call ShowSystemMessages("DialCallToUser not found")
                         Return False
@@ -1002,8 +1003,8 @@ Public Class cCallSession
         objCallData = m_objCallList.FindCall(nCallId)
         If objCallData Is Nothing Then Exit Sub
 
-        ' An unbound call borrows the first inbound call found, bound one way only, so the
-        ' provisional response reaches that caller.
+        ' An unbound call borrows the inbound call of its own main session, bound one way only,
+        ' so the provisional response reaches that caller.
         If objCallData.m_objBindCallData Is Nothing Then
             objCallDataBind = New cCallData
             nMainToCallId = 0
@@ -1017,7 +1018,7 @@ Public Class cCallSession
 
                 objCallDataBind = m_objCallList.FindCall(nMainToCallId)
 
-                If objCallDataBind.m_sCallWay = "Inbound" Then
+                If (objCallDataBind.m_sCallWay = "Inbound") And (objCallDataBind.m_nMainSessionID = objCallData.m_nMainSessionID) Then
                     objCallData.m_objBindCallData = objCallDataBind
 
                     Exit Do
@@ -1450,9 +1451,9 @@ Public Class cCallSession
             objCallDataBind = objCallData.m_objBindCallData
 
         ElseIf objCallData.m_nCallType = PEER_TYPE_RING_GROUP Then
-            ' With no partner the ring was never answered, so all unanswered legs of the group are
-            ' closed.
-            If objCallData.m_objBindCallData Is Nothing Then
+            ' A leg that was never answered, even one a ringing response bound to its caller,
+            ' closes all unanswered legs of the group.
+            If Not objCallData.m_bConnected Then
                 Call CloseRingGroupCall(objCallData.m_nRingGroupID)
             End If
             objCallDataBind = objCallData.m_objBindCallData
