@@ -550,6 +550,14 @@ Public Class CallFlowTests
             a.InDialog(ab, "BYE")
             c.Expect("BYE", ca)
             UI.WaitFor(Function() Pbx.Calls().Count = 0)
+            ' Blind to a target that cannot be dialled: 201 is hung up rather than left alone.
+            ab = a.Invite("202")
+            ba = Answer(b)
+            Connected(a, ab)
+            b.InDialog(ba, "REFER", "Refer-To: <sip:204@127.0.0.1>" & vbCrLf & "Referred-By: <sip:202@127.0.0.1>" & vbCrLf)
+            b.Expect("BYE", ba)
+            a.Expect("BYE", ab)
+            UI.WaitFor(Function() Pbx.Calls().Count = 0)
             ' Attended: 201 calls 202, 202 calls 203 and then joins 201 to 203.
             ab = a.Invite("202")
             ba = Answer(b)

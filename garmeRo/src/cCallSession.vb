@@ -1712,8 +1712,8 @@ Public Class cCallSession
 
         nToCallId = m_objServerExCOM.DialCallToUser(sTransferee, sTransferTo, "32104", nOnDialCallTimeOut) 'creates the incoming call transferee -> transferto
         If nToCallId = -1 Then
-            m_objServerExCOM.SendResponse1(objCallData, 404, "User Not Found") 'reject the transfer call
-            Call CloseCall(objCallData)
+            m_objServerExCOM.SendResponse1(objCallDataBind, 404, "User Not Found") 'reject the transfer call
+            Call CloseCall(objCallDataBind)
             Call ShowSystemMessages("DialCallToUser not found")
             Exit Sub
         End If
