@@ -43,6 +43,7 @@ Public Class SettingsPagesTests
                    Dim main = Open("Lines")
                    Try
                        Dim l = UI.Forms.frmLinesList
+                       ClickHeader(l, l.grdLines)
                        l.cmdNew.PerformClick()
                        Dim a = UI.Forms.frmAddEditLine, c = UI.Forms.frmLineConfig
                        a.txtLineName.Text = "Test Line"
@@ -101,6 +102,7 @@ Public Class SettingsPagesTests
                    Dim main = Open("Gateways")
                    Dim s = UI.Forms.frmStart
                    Try
+                       ClickHeader(UI.Forms.frmGatewayList, UI.Forms.frmGatewayList.grdGatewayList)
                        UI.Forms.frmGatewayList.cmdNew.PerformClick()
                        Dim a = UI.Forms.frmAddEditGateway, c = UI.Forms.frmGatewayConfig
                        Dim id = a.txtGatewayID.Text
@@ -151,6 +153,7 @@ Public Class SettingsPagesTests
                    Dim main = Open("Direct_PBX")
                    Try
                        Dim p = UI.Forms.frmDirectPBX
+                       ClickHeader(p, p.grdPBX_List)
                        p.cmdSave.PerformClick()
                        Assert.Equal({strCaptionTexts(1405)}, Said())
                        Dim id = p.txtRemotePBX_ID.Text
@@ -225,6 +228,7 @@ Public Class SettingsPagesTests
                    Dim main = Open("RingGroups")
                    Try
                        Dim r = UI.Forms.frmRingGroups
+                       ClickHeader(r, r.grdRingGroupList)
                        r.txtRingGroupName.Text = "Test RG"
                        r.cmdSave.PerformClick()
                        Assert.Equal({strCaptionTexts(1117)}, Said())
@@ -456,6 +460,17 @@ Public MustInherit Class SettingsHub
 
     Protected Shared Sub Raise(target As Object, method As String, e As EventArgs)
         target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>The page's click and double-click handlers of grid, for a column header with no row
+    ''' selected, which the page ignores. Mono's grid raises no cell click for a header, so they are called.</summary>
+    Protected Shared Sub ClickHeader(page As Form, grid As DataGridView)
+        grid.ClearSelection()
+        grid.CurrentCell = Nothing
+        For Each handler In {"_CellClick", "_CellDoubleClick"}
+            Dim m = page.GetType().GetMethod(grid.Name & handler, BindingFlags.NonPublic Or BindingFlags.Instance)
+            If m IsNot Nothing Then m.Invoke(page, {grid, New DataGridViewCellEventArgs(0, -1)})
+        Next
     End Sub
 
     Protected Shared Function GridRow(grid As DataGridView, col As Integer, text As String) As DataGridViewRow

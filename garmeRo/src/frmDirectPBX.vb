@@ -53,6 +53,7 @@ Public Class frmDirectPBX
     End Sub
 
     Private Sub grdPBX_List_CellClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdPBX_List.CellClick
+        If e.RowIndex < 0 Then Exit Sub
         nPBX_ID = grdPBX_List.CurrentRow.Cells(0).Value
 
         Dim PassWord As String

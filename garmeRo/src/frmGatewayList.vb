@@ -75,11 +75,13 @@ Public Class frmGatewayList
 	End Sub
 	
     Private Sub grdGatewayList_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdGatewayList.CellClick
+        If e.RowIndex < 0 Then Exit Sub
         mGatewayID = grdGatewayList.SelectedCells(0).Value
 
     End Sub
 
     Private Sub grdGatewayList_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles grdGatewayList.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         mGatewayID = grdGatewayList.SelectedCells(0).Value
 
         Me.Visible = False

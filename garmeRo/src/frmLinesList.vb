@@ -78,12 +78,14 @@ Public Class frmLinesList
     Private Sub grdLines_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdLines.CellClick
 
         ' The first selected cell is read as the line ID, so its value must convert with CInt.
+        If e.RowIndex < 0 Then Exit Sub
         mLineID = CInt(grdLines.SelectedCells(0).Value)
 
     End Sub
 
     Private Sub grdLines_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdLines.CellDoubleClick
 
+        If e.RowIndex < 0 Then Exit Sub
         mLineID = CInt(grdLines.SelectedCells(0).Value)
         Me.Visible = False
         frmLineMain.Visible = True

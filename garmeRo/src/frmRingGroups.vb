@@ -78,9 +78,9 @@ Public Class frmRingGroups
 
     End Sub
     Private Sub grdRingGroupList_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdRingGroupList.CellClick
+        If e.RowIndex < 0 Then Exit Sub
         Dim RingGroup As String = ""
-        ' The cell at position 1 of the selected row is used as the ring group name. A row must be
-        ' selected or this index fails.
+        ' The cell at position 1 of the selected row is used as the ring group name.
         Dim Membername As String = CStr(grdRingGroupList.SelectedCells(1).Value)
         Dim LoginName As String = ""
         Dim MemberFound As String = ""
