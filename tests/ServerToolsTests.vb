@@ -151,16 +151,19 @@ Public Class ServerToolsTests
                    End Sub)
             CloseModal("frmUpdate")
 
-            ' The installed version itself: nothing to download, also on a second check in one session.
-            version = installed.TrimStart("v"c)
-            upd = check()
-            UI.Run(Sub()
-                       Assert.Equal(strCaptionTexts(559), upd.lblVersionServer.Text)
-                       Assert.False(upd.btnDownload.Enabled)
-                       upd.btnExit.PerformClick()
-                   End Sub)
-            CloseModal("frmUpdate")
-            Assert.Equal({"/update/version.txt", "/update/garmeRo-setup.zip", "/update/version.txt"}, served)
+            ' The installed version itself, or a lower one with a two-digit part: nothing to download,
+            ' also on a second check in one session.
+            For Each older In {installed.TrimStart("v"c), "0.99.0.0"}
+                version = older
+                upd = check()
+                UI.Run(Sub()
+                           Assert.Equal(strCaptionTexts(559), upd.lblVersionServer.Text)
+                           Assert.False(upd.btnDownload.Enabled)
+                           upd.btnExit.PerformClick()
+                       End Sub)
+                CloseModal("frmUpdate")
+            Next
+            Assert.Equal({"/update/version.txt", "/update/garmeRo-setup.zip", "/update/version.txt", "/update/version.txt"}, served)
         Finally
             server.Stop()
             UI.Run(Sub() AktProgrammVersion = installed)

@@ -5,8 +5,8 @@ Public Class frmUpdate
 #Region " Variables "
 
     Private mReader As StreamReader
-    Private nInstalledVersion As Integer = 0
-    Private nUpdateVersion As Integer = 0
+    Private nInstalledVersion As New Version
+    Private nUpdateVersion As New Version
     Private sUpdateVersion As String = ""
     Private UpdateVersionFile As String = "http://pbx-updates.example/update/version.txt"
     Private ServerUpdatePBXFile As String = "http://pbx-updates.example/update/garmeRo-setup.zip"
@@ -46,7 +46,7 @@ Public Class frmUpdate
                                                  mMain.LocalPath & "\version.txt")
 
                 mMain.AktProgrammVersion = mMain.AktProgrammVersion.TrimStart("v"c)
-                nInstalledVersion = Val(mMain.AktProgrammVersion.Replace(".", ""))
+                Version.TryParse(mMain.AktProgrammVersion, nInstalledVersion)
                 mFileInfo = mMain.LocalPath & "\version.txt"
 
                 If File.Exists(mFileInfo) Then
@@ -54,7 +54,7 @@ Public Class frmUpdate
                     sUpdateVersion = mReader.ReadLine
                     mReader.Close()
                     mReader.Dispose()
-                    nUpdateVersion = Val(sUpdateVersion.Replace(".", ""))
+                    Version.TryParse(sUpdateVersion, nUpdateVersion)
                     If nUpdateVersion > nInstalledVersion Then
                         lblVersionServer.Text = mLanguage.strCaptionTexts(558) & " " & sUpdateVersion
                         btnDownload.Enabled = True
