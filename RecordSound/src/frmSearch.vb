@@ -95,6 +95,13 @@ Public Class frmSearch
                 txtRecFile.Refresh()
                 recFile = txtRecFile.Text
             End If
+            If (File.Exists(recFile)) Then
+                m = New FileInfo(recFile).FullName & " exist, overwrite ?"
+                If MsgBox(m, vbOKCancel, "Attention") = vbCancel Then
+                    cmdStartRecord.Text = "Start"
+                    Exit Sub
+                End If
+            End If
             bezStatus.ForeColor = Color.Red
             bezStatus.Text = "Recording"
             ' Record returns whether recording began. Stop is enabled only on success, and Record
