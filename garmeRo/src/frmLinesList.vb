@@ -77,8 +77,8 @@ Public Class frmLinesList
 
     Private Sub grdLines_CellClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grdLines.CellClick
 
-        ' The first selected cell is read as the line ID, so its value must convert with CInt.
         If e.RowIndex < 0 Then Exit Sub
+        ' The first selected cell is read as the line ID, so its value must convert with CInt.
         mLineID = CInt(grdLines.SelectedCells(0).Value)
 
     End Sub
